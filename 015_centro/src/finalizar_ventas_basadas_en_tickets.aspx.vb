@@ -1,0 +1,13 @@
+Imports system.IO
+Partial Class finalizar_ventas_basadas_en_tickets
+	Inherits System.Web.UI.Page
+	Dim claseSeguridad As New centro.seguridad
+	''' <summary>
+	''' Connection, adapter, reader and query text live only per request.
+	''' </summary>
+	Dim strConexion As OleDb.OleDbConnection
+	Dim adaptadorDatos As OleDb.OleDbDataAdapter
+	Dim rcConsulta As OleDb.OleDbDataReader
+	Dim cSQL As String
+
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class modifica_empresa
+    Inherits Global.System.Web.UI.Page
+
+End Class

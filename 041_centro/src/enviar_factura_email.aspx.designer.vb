@@ -1,0 +1,17 @@
+Option Explicit On
+
+
+'''<summary>
+'''Clase facturacion_mantenimiento_facturas_enviar_factura_email.
+'''</summary>
+Partial Public Class facturacion_mantenimiento_facturas_enviar_factura_email
+
+    '''<summary>
+    '''Control form1.
+    '''</summary>
+    '''<remarks>
+    '''Campo generado automáticamente.
+    '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+    '''</remarks>
+    Protected WithEvents form1 As Global.System.Web.UI.HtmlControls.HtmlForm
+End Class

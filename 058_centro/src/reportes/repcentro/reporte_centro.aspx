@@ -1,0 +1,15 @@
+<%@ Page Language="vb" AutoEventWireup="false" Inherits="centro.reporte_centro" CodeFile="reporte_centro.aspx.vb" %>
+<%@ Register assembly="CrystalDecisions.Web, Version=13.0.4000.0, Culture=neutral, PublicKeyToken=692fbea5521e1304" namespace="CrystalDecisions.Web" tagprefix="CR" %>
+<!DOCTYPE HTML PUBLIC "-//W3C//DTD HTML 4.0 Transitional//EN">
+<HTML>
+	<HEAD>
+		<title id="TituloVentana" runat="server"></title>
+	</HEAD>
+	<body >
+		<form id="forma" method="post" runat="server">
+			<CR:CrystalReportViewer id="CrystalReportViewer1" runat="server" Height="50px" ReportSourceID="CrystalReportSource1" HasCrystalLogo="False"></CR:CrystalReportViewer>
+    <CR:CrystalReportSource ID="CrystalReportSource1" runat="server" EnableViewState="False">
+    </CR:CrystalReportSource>
+		</form>
+	</body>
+</HTML>

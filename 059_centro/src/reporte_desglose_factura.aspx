@@ -1,0 +1,22 @@
+<%@ Page Language="VB" AutoEventWireup="false" CodeFile="reporte_desglose_factura.aspx.vb" Inherits="facturacion_mantenimiento_facturas_reporte_desglose_factura" %>
+
+<%@ Register Assembly="CrystalDecisions.Web" Namespace="CrystalDecisions.Web" TagPrefix="CR" %>
+
+<!DOCTYPE html PUBLIC "-//W3C//DTD XHTML 1.0 Transitional//EN" "http://www.w3.org/TR/xhtml1/DTD/xhtml1-transitional.dtd">
+
+<html xmlns="http://www.w3.org/1999/xhtml">
+<head runat="server">
+    <title></title>
+</head>
+<body>
+    <form id="form1" runat="server">
+    <div>
+    <CR:CrystalReportViewer ID="CrystalReportViewer1" runat="server" 
+            ReportSourceID="CrystalReportSource1" Height="50px" 
+            HasCrystalLogo="False" />
+    <CR:CrystalReportSource ID="CrystalReportSource1" runat="server" EnableViewState="False">
+        </CR:CrystalReportSource> 
+    </div>
+    </form>
+</body>
+</html>

@@ -1,0 +1,20 @@
+<%@ Page Language="vb" Debug="true" AutoEventWireup="false" CodeFile="listado.aspx.vb" Inherits="reportes_listados_listado" %>
+<%@ Register Assembly="CrystalDecisions.Web, Version=11.0.3300.0, Culture=neutral, PublicKeyToken=692FBEA5521E1304"
+    Namespace="CrystalDecisions.Web" TagPrefix="CR" %>
+<!DOCTYPE html PUBLIC "-//W3C//DTD XHTML 1.0 Transitional//EN" "http://www.w3.org/TR/xhtml1/DTD/xhtml1-transitional.dtd">
+
+<html xmlns="http://www.w3.org/1999/xhtml">
+<head runat="server">
+    <title>Listados</title>
+</head>
+<body>
+    <form id="form1" runat="server">
+    <div>
+    <CR:CrystalReportViewer ID="CrystalReportViewer1" runat="server" ReportSourceID="CrystalReportSource1"
+        Height="50px" HasCrystalLogo="False" />
+    <CR:CrystalReportSource ID="CrystalReportSource1" runat="server" EnableViewState="False">
+    </CR:CrystalReportSource>   
+    </div>
+    </form>
+</body>
+</html>

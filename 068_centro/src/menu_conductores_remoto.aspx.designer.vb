@@ -1,0 +1,4 @@
+Partial Public Class remoto_conductoresremoto_menu_conductores_remoto
+
+
+End Class
