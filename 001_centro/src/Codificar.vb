@@ -29,7 +29,7 @@ Public Module Codificar
         LlenarCeros = Cadena2
     End Function
 
-    Public Function QuitarCambioDeLinea(ByVal Cadena As String, ByVal Sql As String) As String
+    Public Function QuitarCambioDeLinea(ByVal Cadena As String, Optional ByVal Sql As String = "") As String
         Dim CadenaSalida As String
         CadenaSalida = Replace(Cadena, Chr(10), " ") & "&sql=" & Sql
         QuitarCambioDeLinea = CadenaSalida

@@ -6,7 +6,7 @@ Imports System.Web.UI.WebControls
 Namespace Global.ASP
     <System.Runtime.CompilerServices.CompilerGlobalScope()>
     Public Class lectura_aspx
-        Inherits Global.lectura
+        Inherits Global.centro.lectura
 
         Private Shared dependenciesLoaded As Boolean
         Private Shared wrappedFileDependencies As Object
