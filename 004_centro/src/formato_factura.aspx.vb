@@ -508,7 +508,7 @@ Partial Public Class formato_factura
                         'Generamos un archivo para poder hacer una vista previa del ticket
                         Dim i_filename, i_fso, i_file
                         i_filename = Application("FolderFacturas") + "FacturaPrevia.txt" 'Loc. relativa del file
-                        i_fso = Server.CreateObject("Scripting.FileSystemObject")
+                        i_fso = CreateObject("Scripting.FileSystemObject")
                         i_file = i_fso.CreateTextFile(Server.MapPath(i_filename))
                         i_file.writeLine(strSalida)
                         i_file.close()

@@ -62,9 +62,9 @@
 
     idenvalidar = Session("idenvalidar")
 
-    cnn = Server.CreateObject("Adodb.connection")
-	rsTemporal = Server.CreateObject("Adodb.recordset")
-	rsTemporal2 = Server.CreateObject("Adodb.recordset")
+    cnn = CreateObject("Adodb.connection")
+	rsTemporal = CreateObject("Adodb.recordset")
+	rsTemporal2 = CreateObject("Adodb.recordset")
 
 	cnn.ConnectionString = Application("ConexionAsp")
 	cnn.Open()

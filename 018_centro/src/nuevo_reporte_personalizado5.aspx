@@ -3,9 +3,9 @@
 <!-- #include file="../../comunes/sql.aspx.vb" -->
 <%
 identificador = Session("idenvalidar")
-Conn = Server.CreateObject("Adodb.connection")
-rsCatalogos = Server.CreateObject("Adodb.recordset")
-rsSQL = Server.CreateObject("Adodb.recordset")
+Conn = CreateObject("Adodb.connection")
+rsCatalogos = CreateObject("Adodb.recordset")
+rsSQL = CreateObject("Adodb.recordset")
 
 Conn.ConnectionString = Application("ConexionAsp")
 Conn.Open

@@ -1531,16 +1531,16 @@ namespace ASP {
             // null. So identificador.Length below never throws, even when the session holds no
             // identifier.
             string identificador = System.Convert.ToString(this.Session["idenvalidar"]);
-            object cuentas = this.Server.CreateObject("Adodb.connection");
+            object cuentas = Microsoft.VisualBasic.Interaction.CreateObject("Adodb.connection");
             // The recordset is created up front but opened only after the permission query has
             // finished. It shares the same connection, which must still be open at that point.
-            object rconsumo = this.Server.CreateObject("Adodb.recordset");
+            object rconsumo = Microsoft.VisualBasic.Interaction.CreateObject("Adodb.recordset");
             // The connection string comes from application state. If that entry is missing, Open
             // fails and the page cannot render its menu.
             LateSet(cuentas, "ConnectionString", this.Application["ConexionAsp"]);
             LateCall(cuentas, "Open");
             
-            object comando = this.Server.CreateObject("Adodb.command");
+            object comando = Microsoft.VisualBasic.Interaction.CreateObject("Adodb.command");
             LateSet(comando, "ActiveConnection", cuentas);
             // The left outer join returns one row per granted option. A user with no rows in
             // TOpcionesAut still comes back as a single row whose opcion is NULL. That is why the

@@ -20,9 +20,9 @@
 
 	Dim SqlOpciones
 
-	ConexionAsp=Server.CreateObject("Adodb.connection")
-	RecuperaOpciones=Server.CreateObject("Adodb.recordset")
-	RecuperaFE=Server.CreateObject("Adodb.recordset")
+	ConexionAsp=CreateObject("Adodb.connection")
+	RecuperaOpciones=CreateObject("Adodb.recordset")
+	RecuperaFE=CreateObject("Adodb.recordset")
 
 	ConexionAsp.ConnectionString=Application("ConexionAsp")
 	ConexionAsp.Open

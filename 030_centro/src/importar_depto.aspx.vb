@@ -692,7 +692,7 @@ NextVehiculo:
         Dim Bitacora As Object
 
         Try
-            Dim objFileSystem As Object = Server.CreateObject("Scripting.FileSystemObject")
+            Dim objFileSystem As Object = CreateObject("Scripting.FileSystemObject")
             Bitacora = objFileSystem.CreateTextFile(Server.MapPath(Traza))
             Bitacora.writeLine("Conductores")
             Dim i As Integer

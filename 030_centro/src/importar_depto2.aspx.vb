@@ -752,7 +752,7 @@ siguientevehi:
         mensaje = "/centro/temporales/bitacora_transfiere_depto.txt"
         Try
             'Crear el archivo Texto
-            fs = Server.CreateObject("Scripting.FileSystemObject")
+            fs = CreateObject("Scripting.FileSystemObject")
             A = fs.OpenTextFile(Server.MapPath(mensaje), 8, True)
             A.writeLine("--------------------------------------------- " & Fechas.FechaHora(Now) & "--------------------------------------------")
             A.writeLine("Empresa: " & Server.HtmlDecode(LRazonSocial.Text))

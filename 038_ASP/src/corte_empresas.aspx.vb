@@ -834,14 +834,14 @@ Partial Public Class facturacion_marcar_desmarcar_corte_empresas_aspx
         Dim Rexportarid, rfacturas, rmanualmente, rdocini, rpagoscuenta, OpPagFact, Rfecope, OpFact, OpRepFact
         Dim RfacturarRFID, rkilometraje, Rfacdepenc, Rlistados, RfmlTexto, PAdmvas, suspension, PFact, rCorteEmpresa
         Dim identificador = Session("idenvalidar")
-        Dim conn = Server.CreateObject("Adodb.connection")
-        Dim rs = Server.CreateObject("Adodb.recordset")
-        Dim rs2 = Server.CreateObject("Adodb.recordset")
+        Dim conn = CreateObject("Adodb.connection")
+        Dim rs = CreateObject("Adodb.recordset")
+        Dim rs2 = CreateObject("Adodb.recordset")
         Dim sql
         conn.ConnectionString = Application("ConexionAsp")
         conn.Open()
         sql = "select * from Tusuarios left outer join TOpcionesAut on Tusuarios.numusuario=TopcionesAut.numusuario where identificador=?"
-        Dim cmd = Server.CreateObject("Adodb.command")
+        Dim cmd = CreateObject("Adodb.command")
         cmd.ActiveConnection = conn
         cmd.CommandText = sql
         Dim valorIdentificador As String = CStr("" & identificador)

@@ -305,7 +305,7 @@ Public Class exportar_depto
             ' transaction is rolled back and the department keeps its identifiers.
             Dim fso As Object
             ' Crea el objeto FileSystemObject.
-            fso = Server.CreateObject("Scripting.FileSystemObject")
+            fso = CreateObject("Scripting.FileSystemObject")
             ' Crea el archivo y devuelve un objeto TextStream
             ' para escribir en el archivo.
             Dim f As Object = fso.CreateTextFile(Server.MapPath(archivo0))

@@ -277,7 +277,7 @@ Partial Class exportar_depto2
         Dim fileSystemObject As Object
         Dim tf As Object
         Try
-            fileSystemObject = Server.CreateObject("Scripting.FileSystemObject")
+            fileSystemObject = CreateObject("Scripting.FileSystemObject")
             Dim rutaBase As String = System.IO.Path.GetFullPath(Server.MapPath("/centro/temporales/"))
             If Not rutaBase.EndsWith(System.IO.Path.DirectorySeparatorChar.ToString()) Then
                 rutaBase = rutaBase & System.IO.Path.DirectorySeparatorChar

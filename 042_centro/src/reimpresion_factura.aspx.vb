@@ -516,7 +516,7 @@ Public Class reimpresion_factura
                     '--------------------------------------------------------------
                     Dim fs As Object
                     'Si se quita este codigo cambian los caracteres acentuados
-                    fs = Server.CreateObject("Scripting.FileSystemObject")
+                    fs = CreateObject("Scripting.FileSystemObject")
                     sw = fs.CreateTextFile(Server.MapPath(querystring))
                     sw.writeLine(cadena_impresion)
                     sw.close()

@@ -560,7 +560,7 @@ Public Class reimpresion_facturas
                 Case Else
 
                     Path = RutaArchivoSerie()
-                    Archivo = Server.CreateObject("Scripting.FileSystemObject")
+                    Archivo = CreateObject("Scripting.FileSystemObject")
                     TArchivo = Archivo.CreateTextFile(Server.MapPath(Path))
 
                     TArchivo.writeLine(SalidaP)
@@ -659,7 +659,7 @@ Public Class reimpresion_facturas
                             Dim TArchivo As Object
 
                             Path = RutaArchivoSerie()
-                            Archivo = Server.CreateObject("Scripting.FileSystemObject")
+                            Archivo = CreateObject("Scripting.FileSystemObject")
                             TArchivo = Archivo.CreateTextFile(Server.MapPath(Path))
 
                             TArchivo.writeLine(Salida)

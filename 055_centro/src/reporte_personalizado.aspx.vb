@@ -325,7 +325,7 @@ Partial Public Class reporte_personalizado
                 Case "Texto"
                     Dim Archivo As String = "\centro\temporales\MovimientosGasolinera.txt"
                     Dim oFso, oFile
-                    oFso = Server.CreateObject("Scripting.FileSystemObject")
+                    oFso = CreateObject("Scripting.FileSystemObject")
                     oFile = oFso.CreateTextFile(Server.MapPath(Archivo))
                     While reader.Read
                         oFile.writeLine(reader("Movim"))
@@ -364,7 +364,7 @@ Partial Public Class reporte_personalizado
         Dim Archivo As String = "\centro\temporales\MovimientosGasolinera.txt"
         Dim oFso, oFile
         Dim Renglon, Columna As Integer
-        oFso = Server.CreateObject("Scripting.FileSystemObject")
+        oFso = CreateObject("Scripting.FileSystemObject")
         oFile = oFso.CreateTextFile(Server.MapPath(Archivo))
         For Renglon = 0 To Datos.Items.Count - 1
             For Columna = 0 To Datos.Items(0).Cells.Count - 1

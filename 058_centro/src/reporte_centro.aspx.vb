@@ -335,7 +335,7 @@ Public Class reporte_centro
                     Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(ex.Message, Countqry))
                 End Try
 
-                Dim filesystemObject As Object = Server.CreateObject("Scripting.FileSystemObject")
+                Dim filesystemObject As Object = CreateObject("Scripting.FileSystemObject")
                 Dim tw As Object = filesystemObject.CreateTextFile(Server.MapPath(afile))
                 'Crear archivo
                 Try

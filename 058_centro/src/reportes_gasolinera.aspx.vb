@@ -1079,7 +1079,7 @@ Public Class reportes_gasolinera
 
         'PASO 2
 
-        DatosTXT = Server.CreateObject("Scripting.FileSystemObject")
+        DatosTXT = CreateObject("Scripting.FileSystemObject")
 
         ' The output file is created under \centro\temporales\ before the procedure runs. Its name
         ' comes from step 1, so an empty name from the database would point at the folder itself.

@@ -144,7 +144,7 @@ Partial Public Class exportar_id
         End Try
 
         sRuta = "/centro/temporales/exporta_id.txt"
-        fs = Server.CreateObject("Scripting.FileSystemObject")
+        fs = CreateObject("Scripting.FileSystemObject")
         fileout = fs.CreateTextFile(Server.MapPath(sRuta))
 
         Try

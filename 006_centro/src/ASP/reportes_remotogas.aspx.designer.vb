@@ -22,7 +22,7 @@ Public Class remotogas_reportesremotogas_reportes_remotogas_aspx
         MyBase.New()
         Me.AppRelativeVirtualPath = "~/remotogas/reportesremotogas/reportes_remotogas.aspx"
         If Not __initialized Then
-            __stringResource = Me.ReadStringResource()
+            __stringResource = ReadStringResource(GetType(remotogas_reportesremotogas_reportes_remotogas_aspx))
             Dim dependencies(13) As String
             dependencies(0) = "~/remotogas/comunesremotogas/session_remoto.asp"
             dependencies(1) = "~/remoto/comunesremoto/arriba.asp"
@@ -805,12 +805,12 @@ Public Class remotogas_reportesremotogas_reportes_remotogas_aspx
         Dim bFacturaRapida
         Dim manualmente
         Dim idenvalidar = Session("idenvalidar")
-        cnn = Server.CreateObject("Adodb.connection")
+        cnn = CreateObject("Adodb.connection")
         Dim bListados
         Dim bProd
         Dim bCorteEmpresas
-        Dim rsTemporal = Server.CreateObject("Adodb.recordset")
-        Dim rsTemporal2 = Server.CreateObject("Adodb.recordset")
+        Dim rsTemporal = CreateObject("Adodb.recordset")
+        Dim rsTemporal2 = CreateObject("Adodb.recordset")
         cnn.ConnectionString = Application("ConexionAsp")
         Dim bPresupuestoConductor
         Dim bReimpresionfac
@@ -1137,12 +1137,12 @@ Public Class remotogas_reportesremotogas_reportes_remotogas_aspx
 
     <System.Diagnostics.DebuggerNonUserCode()>
     Public Overridable Function BeginProcessRequest(ByVal context As System.Web.HttpContext, ByVal cb As System.AsyncCallback, ByVal data As Object) As System.IAsyncResult Implements System.Web.IHttpAsyncHandler.BeginProcessRequest
-        Return Me.AspCompatBeginProcessRequest(context, cb, data)
+        Return Me.AsyncPageBeginProcessRequest(context, cb, data)
     End Function
 
     <System.Diagnostics.DebuggerNonUserCode()>
     Public Overridable Sub EndProcessRequest(ByVal ar As System.IAsyncResult) Implements System.Web.IHttpAsyncHandler.EndProcessRequest
-        Me.AspCompatEndProcessRequest(ar)
+        Me.AsyncPageEndProcessRequest(ar)
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()>

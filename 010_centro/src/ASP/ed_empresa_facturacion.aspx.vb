@@ -855,9 +855,9 @@ Partial Public Class facturacion_ed_empresa_facturacion_aspx
 
         ' These are late-bound ADO COM objects. The calls on them only compile because the file
         ' has Option Strict Off.
-        Cx = Server.CreateObject("Adodb.connection")
-        Rs = Server.CreateObject("Adodb.recordset")
-        Rs2 = Server.CreateObject("Adodb.recordset")
+        Cx = CreateObject("Adodb.connection")
+        Rs = CreateObject("Adodb.recordset")
+        Rs2 = CreateObject("Adodb.recordset")
 
         ' The connection string is read from application state, so it must be set there before
         ' this page runs.

@@ -361,9 +361,9 @@ Namespace Global.ASP
             Dim op89 = Nothing
             Dim verFacturacion
             usuario = Me.Session("idenvalidar")
-            Dim conn = Server.CreateObject("Adodb.connection")
-            Dim recordset = Server.CreateObject("Adodb.recordset")
-            Dim recordset2 = Server.CreateObject("Adodb.recordset")
+            Dim conn = CreateObject("Adodb.connection")
+            Dim recordset = CreateObject("Adodb.recordset")
+            Dim recordset2 = CreateObject("Adodb.recordset")
             conn.ConnectionString = Application("ConexionAsp")
             conn.Open()
             Dim seleccion = "select * from Tusuarios left outer join TOpcionesAut on Tusuarios.numusuario=TopcionesAut.numusuario where identificador='" & Replace(CStr(usuario), "'", "''") & "'"

@@ -708,16 +708,16 @@ Namespace Global.ASP
             Dim permiso89, consultaUsuario, depuracion, modifEmpresa, modifEstacion, modifCondVeh, modifUsuario, bajaCondVeh, bajaEmpresa, bajaEstacion
             Dim bajaUsuario, exportarId, facturas, facturaCredito, facturaDeposito, facturaRapida, manualmente
             Dim identificador = Session("idenvalidar")
-            conexion = Server.CreateObject("Adodb.connection")
+            conexion = CreateObject("Adodb.connection")
             Dim listados, productos, corteCredito
-            Dim rsOpciones = Server.CreateObject("Adodb.recordset")
-            Dim rsFacturacion = Server.CreateObject("Adodb.recordset")
+            Dim rsOpciones = CreateObject("Adodb.recordset")
+            Dim rsFacturacion = CreateObject("Adodb.recordset")
             Dim presupuesto, reimpresion, repCentro, repEmpresa, formatosTexto, sqlQuery, suspCondVeh, suspEmpresa, suspUsuario, transfiereDepto
             Dim comando
             conexion.ConnectionString = Application("ConexionAsp")
             conexion.Open()
             sqlQuery = "select * from Tusuarios left outer join TOpcionesAut on Tusuarios.numusuario=TopcionesAut.numusuario where identificador=?"
-            comando = Server.CreateObject("Adodb.command")
+            comando = CreateObject("Adodb.command")
             comando.ActiveConnection = conexion
             comando.CommandText = sqlQuery
             comando.Parameters.Append(comando.CreateParameter("identificador", 200, 1, Len(identificador & "") + 1, identificador & ""))

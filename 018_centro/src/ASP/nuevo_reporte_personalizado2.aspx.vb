@@ -350,10 +350,10 @@ Namespace Global.ASP
             Dim verAdministracion, opcion87, opcion81, opcion85, opcion13, opcion91, opcion15, opcion113, opcion34, opcion89, opcion44, opcion51, opcion12, opcion112, opcion32, opcion42, opcion31, opcion11, opcion111, opcion41, opcion97, opcion73, opcion77, opcion75, opcion79, opcion65
             ' Session("idenvalidar") picks the user whose permission rows drive the menu.
             Dim identificador = Session("idenvalidar")
-            Dim conexion = Server.CreateObject("Adodb.connection")
+            Dim conexion = CreateObject("Adodb.connection")
             Dim opcion61, opcion69, opcion107
-            Dim rs = Server.CreateObject("Adodb.recordset")
-            Dim rsConfiguracion = Server.CreateObject("Adodb.recordset")
+            Dim rs = CreateObject("Adodb.recordset")
+            Dim rsConfiguracion = CreateObject("Adodb.recordset")
             Dim opcion93, opcion83, opcion59, opcion57, opcion63, sql, opcion33, opcion14, opcion43, opcion95
             conexion.ConnectionString = Application("ConexionAsp")
             conexion.Open()

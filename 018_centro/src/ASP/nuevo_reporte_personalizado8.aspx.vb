@@ -465,10 +465,10 @@ Namespace Global.ASP
             ' The session value selects the user row. Below, each single quote in it is doubled
             ' before it goes into the string literal of the query.
             Dim identificador = Session("idenvalidar")
-            conexion = Server.CreateObject("Adodb.connection")
+            conexion = CreateObject("Adodb.connection")
             Dim listados, productos, corte
-            Dim rs = Server.CreateObject("Adodb.recordset")
-            Dim rsConfig = Server.CreateObject("Adodb.recordset")
+            Dim rs = CreateObject("Adodb.recordset")
+            Dim rsConfig = CreateObject("Adodb.recordset")
             Dim presupuesto, reimpresion, repcentro, repempresa, formatostexto, sql, suspconductor, suspempresa, suspusuario, transferir
             ' The connection string is read from application state, so it has to be set there
             ' before this page is requested.

@@ -1943,10 +1943,10 @@ Namespace Global.ASP
             Dim identificador As Object = Session("idenvalidar")
             ' Server.CreateObject creates COM objects by ProgID, which is why the page runs in
             ' AspCompat mode.
-            conn = Server.CreateObject("Adodb.connection")
+            conn = CreateObject("Adodb.connection")
             Dim listados, productos, corteEmpresas As Object
-            Dim rs As Object = Server.CreateObject("Adodb.recordset")
-            Dim rs2 As Object = Server.CreateObject("Adodb.recordset")
+            Dim rs As Object = CreateObject("Adodb.recordset")
+            Dim rs2 As Object = CreateObject("Adodb.recordset")
             Dim presupuesto, reimpresion, repCentro, repEmpresa, formatosTexto, sql, suspConductor, suspEmpresa, suspUsuario, transfiereDepto As Object
             ' The connection string comes from application state under the key ConexionAsp.
             conn.ConnectionString = Application("ConexionAsp")

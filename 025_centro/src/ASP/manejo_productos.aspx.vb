@@ -812,9 +812,9 @@ Namespace Global.ASP
             ' off and every "= False" test treats it as off too.
             Dim sql, Opcion1, Opcion2, Opcion3, Opcion4, Opcion5, Opcion6, Opcion7, OpcionT0, OpcionT1, OpcionT2, OpcionT3, OpcionEsta0, OpcionEsta2, OpcionEsta4, OpcionEsta5
             Dim OpcionEsta7, OpcionEsta8, OpcionEsta9, OpcionEsta0R, OpcionEsta2R, OpcionEsta3R, OpcionRepoC, OpcionRepoE, OpcionFac, OpcionFacE, OpcionFac0, OpcionFac6, OpcionA3, OpcionVenta, OpcionCon, OpcionMan, OpcionF7, OpcionPro, OpcionEx, OpcionCore, OpcionMov, OpcionEmp
-            Conn = Server.CreateObject("Adodb.connection")
-            rs = Server.CreateObject("Adodb.recordset")
-            rs2 = Server.CreateObject("Adodb.recordset")
+            Conn = CreateObject("Adodb.connection")
+            rs = CreateObject("Adodb.recordset")
+            rs2 = CreateObject("Adodb.recordset")
             ' The connection string comes from application state, so each request opens its own
             ' connection with it.
             Conn.ConnectionString = Application("ConexionAsp")

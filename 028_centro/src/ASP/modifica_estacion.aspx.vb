@@ -939,12 +939,12 @@ Namespace Global.ASP
             Dim permiso_administracion
             ' The user identifier comes from the session, not from the posted idenvalidar field.
             Dim usuario = Session("idenvalidar")
-            Dim iConn = Server.CreateObject("Adodb.connection")
+            Dim iConn = CreateObject("Adodb.connection")
             Dim permiso_reporte_listados
             Dim permiso_listados
             Dim permiso_corte_empresas
-            Dim icConexionQuery = Server.CreateObject("Adodb.recordset")
-            Dim prsBase = Server.CreateObject("Adodb.recordset")
+            Dim icConexionQuery = CreateObject("Adodb.recordset")
+            Dim prsBase = CreateObject("Adodb.recordset")
             Dim permiso_pagofacturas
             Dim permiso_canc_pagos_cuenta
             Dim permiso_manualmente

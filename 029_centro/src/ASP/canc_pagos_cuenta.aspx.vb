@@ -778,10 +778,10 @@ Namespace Global.ASP
             ' as False in the Administracion test.
             Dim mtenerconfiguracion, menudevoluciones, menuotorgadas, menucancela, menuvehiculos, conexion, menuadminstr, menucentro, menuadm_estaciones_consultas, menumodificacion, menudescarga, menuclaves, menuadmdepto, menuusuarios, menuadm_estaciones, menuconfig, menureporte, menuabono, menuconductores, menuadm_estados, menunuevo, menureactiva, menuentradas, menuadeudos, menusalidas, menuasigna, menumanualmente As Object
             Dim idenval As Object = Session("idenvalidar")
-            conexion = Server.CreateObject("Adodb.connection")
+            conexion = CreateObject("Adodb.connection")
             Dim menuauditores, menuautoriza, menufacturacion As Object
-            Dim rstact As Object = Server.CreateObject("Adodb.recordset")
-            Dim rstconfg As Object = Server.CreateObject("Adodb.recordset")
+            Dim rstact As Object = CreateObject("Adodb.recordset")
+            Dim rstconfg As Object = CreateObject("Adodb.recordset")
             Dim q_ver_estado, menudesasigna, menureportescentro, menuconsultas, menuprocesos, cad, menubaja, menuestaciones, menueditar, menutransfiere_depto As Object
             conexion.ConnectionString = Application("ConexionAsp")
             conexion.Open()

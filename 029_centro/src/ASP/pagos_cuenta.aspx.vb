@@ -700,10 +700,10 @@ Namespace Global.ASP
             ' This session value identifies the signed-in user. The option rows found for it
             ' decide every menu flag below.
             Dim identvalidar As Object = Session("idenvalidar")
-            CnSQL = Server.CreateObject("Adodb.connection")
+            CnSQL = CreateObject("Adodb.connection")
             Dim POperacionPagos, PManejoProductos, PFacturas
-            Dim Rs As Object = Server.CreateObject("Adodb.recordset")
-            Dim Rs2 As Object = Server.CreateObject("Adodb.recordset")
+            Dim Rs As Object = CreateObject("Adodb.recordset")
+            Dim Rs2 As Object = CreateObject("Adodb.recordset")
             Dim PPresupuesto, PReImpresion, ReportesF, ReportesV, POperacionCPagos, Sql, PConductores, PAplicativos, POpcionesConfiguracion, AdmProductos2
 
             CnSQL.ConnectionString = Application("ConexionAsp")

@@ -1423,10 +1423,10 @@ Namespace Global.ASP
             Dim verAdministracion, pagosCuenta, permiso81, cancPagosCuenta, abonoCargoEmpresa, conexion, verConfiguracion, consultaEmpresa, verEstaciones, consultaConductor, permiso89, consultaUsuario, depuracion, modificaEmpresa, modificaEstacion, modificaConductor, modificaUsuario, bajaConductor, bajaEmpresa, bajaEstacion, bajaUsuario, exportarId, reporteFacturas, facturaCredito, facturaDeposito, facturaRapida, finalizarVenta As Object
             ' The permission lookup is keyed on the identifier held in session under idenvalidar.
             Dim identificador As Object = Session("idenvalidar")
-            conexion = Server.CreateObject("Adodb.connection")
+            conexion = CreateObject("Adodb.connection")
             Dim reporteListados, manejoProductos, corteEmpresas As Object
-            Dim rsOpciones As Object = Server.CreateObject("Adodb.recordset")
-            Dim rsConfig As Object = Server.CreateObject("Adodb.recordset")
+            Dim rsOpciones As Object = CreateObject("Adodb.recordset")
+            Dim rsConfig As Object = CreateObject("Adodb.recordset")
             Dim presupuesto, reimpresion, reporteCentro, reporteEmpresa, formatosTexto, sql, suspendeConductor, suspendeEmpresa, suspendeUsuario, transfiereDepto As Object
             ' The connection string is read from application state under ConexionAsp.
             conexion.ConnectionString = Application("ConexionAsp")

@@ -808,9 +808,9 @@ Namespace Global.ASP
             identificador = Session("idenvalidar")
             ' Server.CreateObject on these ADO objects needs ASP compatibility (a single-threaded
             ' apartment). The constructor and BeginProcessRequest set that up.
-            Conn = Server.CreateObject("Adodb.connection")
-            rsmm = Server.CreateObject("Adodb.recordset")
-            rsfacelec = Server.CreateObject("Adodb.recordset")
+            Conn = CreateObject("Adodb.connection")
+            rsmm = CreateObject("Adodb.recordset")
+            rsfacelec = CreateObject("Adodb.recordset")
             ' The connection is opened and closed within this one render, so no connection
             ' outlives the request.
             Conn.ConnectionString = Application("ConexionAsp")

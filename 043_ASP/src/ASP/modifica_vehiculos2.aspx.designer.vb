@@ -42,8 +42,8 @@ Namespace ASP
         End Property
 
         <System.Diagnostics.DebuggerNonUserCodeAttribute()>
-        Private Function __BuildControlMensaje() As LorleVel.msgBox
-            Dim __ctrl As New LorleVel.msgBox()
+        Private Function __BuildControlMensaje() As BunnyBear.msgBox
+            Dim __ctrl As New BunnyBear.msgBox()
             Me.Mensaje = __ctrl
             __ctrl.ApplyStyleSheetSkin(Me)
             __ctrl.ID = "Mensaje"
@@ -1922,7 +1922,7 @@ Namespace ASP
         <System.Diagnostics.DebuggerNonUserCodeAttribute()>
         Private Sub __BuildControlTree(ByVal __ctrl As vehiculos_modifica_vehiculos2_aspx)
             Me.InitializeCulture()
-            Dim mensajeCtrl As LorleVel.msgBox = Me.__BuildControlMensaje()
+            Dim mensajeCtrl As BunnyBear.msgBox = Me.__BuildControlMensaje()
             Dim __parser As IParserAccessor = CType(__ctrl, IParserAccessor)
             __parser.AddParsedSubObject(mensajeCtrl)
             __parser.AddParsedSubObject(Me.__BuildControlforma())
@@ -1938,9 +1938,9 @@ Namespace ASP
             Dim Presupuesto, ReimpresionFacturas, ReporteCentro, ReporteEmpresa, FormatosTexto, sql, SuspConductor, SuspEmpresa, SuspUsuario, TransferirDepto
 
             identificador = Session("idenvalidar")
-            conexion = Server.CreateObject("Adodb.connection")
-            rsOpciones = Server.CreateObject("Adodb.recordset")
-            rsConfiguracion = Server.CreateObject("Adodb.recordset")
+            conexion = CreateObject("Adodb.connection")
+            rsOpciones = CreateObject("Adodb.recordset")
+            rsConfiguracion = CreateObject("Adodb.recordset")
             conexion.ConnectionString = Application("ConexionAsp")
             conexion.Open()
             sql = "select * from Tusuarios left outer join TOpcionesAut on Tusuarios.numusuario=TopcionesAut.numusuario where identificador='" & Replace(CStr(identificador), "'", "''") & "'"

@@ -1551,10 +1551,10 @@ Namespace Global.ASP
             Me.WriteUTF8ResourceString(__w, 4322, 403, True)
             Dim MenuAdministracion, PagosCuenta, FacturaCancelacion, CancPagos, EmpresaAbonoCargo, Conexion, Configuracion, EmpresaConsulta, EstacionConsulta, CondVehiConsulta, PreciosEspeciales, UsuarioConsulta, Depuracion, EmpresaAltaModif, EstacionAltaModif, CondVehiAltaModif, UsuarioAltaModif, CondVehiBaja, EmpresaBaja, EstacionBaja, UsuarioBaja, ExportarId, Facturas, FacturaCredito, FacturaDeposito, FacturaRapida, FinalizarVenta
             Dim IdSesion = Session("idenvalidar")
-            Conexion = Server.CreateObject("Adodb.connection")
+            Conexion = CreateObject("Adodb.connection")
             Dim Listados, ManejoProductos, CorteEmpresas
-            Dim Permisos = Server.CreateObject("Adodb.recordset")
-            Dim RsConfig = Server.CreateObject("Adodb.recordset")
+            Dim Permisos = CreateObject("Adodb.recordset")
+            Dim RsConfig = CreateObject("Adodb.recordset")
             Dim CondVehiPresupuesto, Reimpresion, ReportesCentro, ReportesEmpresa, FormatosTexto, sqlstr, CondVehiSuspender, EmpresaSuspender, UsuarioSuspender, TransferirDepto
             Conexion.ConnectionString = Application("ConexionAsp")
             Conexion.Open()

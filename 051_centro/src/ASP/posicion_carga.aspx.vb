@@ -574,9 +574,9 @@ Namespace Global.ASP
             ' If the session has no identifier, "" & idenvalidar below turns Nothing into an empty
             ' string, and that empty string is the value bound to the query.
             Dim idenvalidar As Object = Session("idenvalidar")
-            conConexion = Server.CreateObject("Adodb.connection")
-            rsOpciones = Server.CreateObject("Adodb.recordset")
-            rsFacturacionElectronica = Server.CreateObject("Adodb.recordset")
+            conConexion = CreateObject("Adodb.connection")
+            rsOpciones = CreateObject("Adodb.recordset")
+            rsFacturacionElectronica = CreateObject("Adodb.recordset")
 
             ' The connection string comes from application state, not from configuration read
             ' here.
@@ -588,7 +588,7 @@ Namespace Global.ASP
             ' text. Because of the left outer join, a user with no granted options still returns
             ' one row, with no opcion value.
             strSQLOpciones = "select * from Tusuarios left outer join TOpcionesAut on Tusuarios.numusuario=TopcionesAut.numusuario where identificador=?"
-            cmdOpciones = Server.CreateObject("Adodb.command")
+            cmdOpciones = CreateObject("Adodb.command")
             cmdOpciones.ActiveConnection = conConexion
             cmdOpciones.CommandText = strSQLOpciones
             ' 200 is adVarChar and 1 is adParamInput. The size is the length plus one, so it is

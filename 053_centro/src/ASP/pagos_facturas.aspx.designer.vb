@@ -1562,10 +1562,10 @@ Namespace Global.ASP
             Me.WriteUTF8ResourceString(__w, 2039, 403, True)
             Dim administracion, pagosCuenta, opcion81, cancPagosCuenta, abonoCargo, conexion, configuracion, consultaEmpresa, estaciones, consultaConductor, opcion89, consultaUsuario, depuracion, modifEmpresa, modifEstacion, modifConductor, modifUsuario, bajaConductor, bajaEmpresa, bajaEstacion, bajaUsuario, exportarId, repFacturas, facturaCredito, facturaDeposito, facturaRapida, finalizarVenta As Object
             Dim identificador = Session("idenvalidar")
-            conexion = Server.CreateObject("Adodb.connection")
+            conexion = CreateObject("Adodb.connection")
             Dim listados, manejoProductos, corteEmpresas As Object
-            Dim rs = Server.CreateObject("Adodb.recordset")
-            Dim rs2 = Server.CreateObject("Adodb.recordset")
+            Dim rs = CreateObject("Adodb.recordset")
+            Dim rs2 = CreateObject("Adodb.recordset")
             Dim presupuesto, reimpresion, repCentro, repEmpresa, formatosTexto, sqlText, suspConductor, suspEmpresa, suspUsuario, transferirDepto As Object
             conexion.ConnectionString = Application("ConexionAsp")
             conexion.Open()

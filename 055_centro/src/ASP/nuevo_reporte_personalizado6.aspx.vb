@@ -1047,9 +1047,9 @@ Namespace Global.ASP
             Dim conexion As Object
             Dim sql As Object
             Dim identificador As Object = Session("idenvalidar")
-            conexion = Server.CreateObject("Adodb.connection")
-            Dim rsOpciones As Object = Server.CreateObject("Adodb.recordset")
-            Dim rsConfig As Object = Server.CreateObject("Adodb.recordset")
+            conexion = CreateObject("Adodb.connection")
+            Dim rsOpciones As Object = CreateObject("Adodb.recordset")
+            Dim rsConfig As Object = CreateObject("Adodb.recordset")
             ' The connection string is read from application state on every render.
             conexion.ConnectionString = Application("ConexionAsp")
             conexion.Open()

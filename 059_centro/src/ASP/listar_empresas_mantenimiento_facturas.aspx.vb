@@ -683,10 +683,10 @@ Public Class facturacion_mantenimiento_facturas_listar_empresas_mantenimiento_fa
         ' The signed-in user is picked by the idenvalidar session value. Appending "" turns a
         ' missing value into text before its quotes are doubled.
         Dim identificador = Session("idenvalidar")
-        conexion = Server.CreateObject("Adodb.connection")
+        conexion = CreateObject("Adodb.connection")
         Dim opc61, opc69, opc107
-        Dim rs = Server.CreateObject("Adodb.recordset")
-        Dim rsConfig = Server.CreateObject("Adodb.recordset")
+        Dim rs = CreateObject("Adodb.recordset")
+        Dim rsConfig = CreateObject("Adodb.recordset")
         Dim opc93, opc83, opc59, opc57, opc63, sql, opc33, opc14, opc43, opc95
         ' The connection string comes from application state. One connection serves both queries
         ' and is closed before any output depends on it.

@@ -674,10 +674,10 @@ Namespace Global.ASP
             Dim menuAdministracion, pagosCuenta, opcion81, cancPagosCuenta, abonoCargo, conexion, configuracion, consultaEmpresa, estaciones, consultaConductor, opcion89, consultaUsuario, depuracion, modificaEmpresa, modificaEstacion, modificaConductor, modificaUsuario, bajaConductor, bajaEmpresa, bajaEstacion, bajaUsuario, exportarId, reporteFacturas, facturaCredito, facturaDeposito, facturaRapida, finalizaManual As Object
             ' The user is looked up by the identifier stored in session under "idenvalidar".
             Dim identificador As Object = Session("idenvalidar")
-            conexion = Server.CreateObject("Adodb.connection")
+            conexion = CreateObject("Adodb.connection")
             Dim listados, manejoProductos, corteEmpresas As Object
-            Dim rs As Object = Server.CreateObject("Adodb.recordset")
-            Dim rs2 As Object = Server.CreateObject("Adodb.recordset")
+            Dim rs As Object = CreateObject("Adodb.recordset")
+            Dim rs2 As Object = CreateObject("Adodb.recordset")
             Dim presupuesto, reimpresion, reporteCentro, reporteEmpresa, formatosTexto, sql, suspendeConductor, suspendeEmpresa, suspendeUsuario, transfiereDepto As Object
             conexion.ConnectionString = Application("ConexionAsp")
             conexion.Open()

@@ -623,9 +623,9 @@ Partial Public Class usuarios_alta_usuario_aspx
         ' If the session has no identifier, CStr yields an empty string and the query compares
         ' identificador with ''.
         Dim iden As Object = Session("idenvalidar")
-        Dim con As Object = Server.CreateObject("Adodb.connection")
-        Dim R As Object = Server.CreateObject("Adodb.recordset")
-        Dim R1 As Object = Server.CreateObject("Adodb.recordset")
+        Dim con As Object = CreateObject("Adodb.connection")
+        Dim R As Object = CreateObject("Adodb.recordset")
+        Dim R1 As Object = CreateObject("Adodb.recordset")
         Dim SqlString As Object
         ' The connection string comes from application state. If it is not set, Open fails.
         con.ConnectionString = Application("ConexionAsp") 'tomo los datos de la aplicacion

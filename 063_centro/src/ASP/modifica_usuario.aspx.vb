@@ -637,10 +637,10 @@ Namespace Global.ASP
             ' Menu permissions come from the session value idenvalidar, not from the hidden
             ' idenvalidar field or from the account being edited on this page.
             Dim identificador As Object = Session("idenvalidar")
-            Dim conexion As Object = Server.CreateObject("Adodb.connection")
+            Dim conexion As Object = CreateObject("Adodb.connection")
             Dim listados, productos, corteEmpresas As Object
-            Dim rsOpciones As Object = Server.CreateObject("Adodb.recordset")
-            Dim rsConfig As Object = Server.CreateObject("Adodb.recordset")
+            Dim rsOpciones As Object = CreateObject("Adodb.recordset")
+            Dim rsConfig As Object = CreateObject("Adodb.recordset")
             Dim presupuesto, reimpresion, reporteCentro, reporteEmpresa, formatosTexto, sql, suspendeConductor, suspendeEmpresa, suspendeUsuario, transfiereDepto As Object
             ' One connection, taken from the ConexionAsp application value, serves both queries
             ' below.

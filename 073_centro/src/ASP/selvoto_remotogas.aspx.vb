@@ -116,10 +116,10 @@ Public Class remotogas_selvoto_remotogas_aspx
         ' is True, so a permission with no row counts as denied in every test below.
         Dim administracion, pagosCuenta, opcion81, cancPagosCuenta, abonoCargo, conexion, configuracion, consultaEmpresa, consultaEstacion, consultaConductor, opcion89, consultaUsuario, depuracion, modificaEmpresa, modificaEstacion, modificaConductor, modificaUsuario, bajaConductor, bajaEmpresa, bajaEstacion, bajaUsuario, exportarId, repFacturas, facturaCredito, facturaDeposito, facturaRapida, finalizarManual As Object
         Dim identificador As Object = Session("idenvalidar")
-        conexion = Server.CreateObject("Adodb.connection")
+        conexion = CreateObject("Adodb.connection")
         Dim listados, productos, corteEmpresas As Object
-        Dim rsOpciones As Object = Server.CreateObject("Adodb.recordset")
-        Dim rsConfig As Object = Server.CreateObject("Adodb.recordset")
+        Dim rsOpciones As Object = CreateObject("Adodb.recordset")
+        Dim rsConfig As Object = CreateObject("Adodb.recordset")
         Dim presupuesto, reimpresion, repCentro, repEmpresa, formatosTexto, sql, suspConductor, suspEmpresa, suspUsuario, transferirDepto As Object
         conexion.ConnectionString = Application("ConexionAsp")
         conexion.Open()

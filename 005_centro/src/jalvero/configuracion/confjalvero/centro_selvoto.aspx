@@ -44,11 +44,11 @@
     Dim PagosALaCuenta
     Dim ConsultaPagos
 
-    bd = Server.CreateObject("Adodb.connection")
-    Consulta = Server.CreateObject("Adodb.recordset")
+    bd = CreateObject("Adodb.connection")
+    Consulta = CreateObject("Adodb.recordset")
 
     Dim Consulta_FE
-    Consulta_FE = Server.CreateObject("Adodb.recordset")
+    Consulta_FE = CreateObject("Adodb.recordset")
 
     bd.ConnectionString = Application("ConexionAsp")
     bd.Open

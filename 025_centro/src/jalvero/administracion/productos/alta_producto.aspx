@@ -17,11 +17,11 @@
 	idenvalidar=Session("idenvalidar")
 
 		Dim Conexion
-		Conexion = Server.CreateObject("Adodb.connection")
+		Conexion = CreateObject("Adodb.connection")
 		Dim Rs_opciones
-		Rs_opciones = Server.CreateObject("Adodb.recordset")
+		Rs_opciones = CreateObject("Adodb.recordset")
 		Dim Rs
-		Rs = Server.CreateObject("Adodb.recordset")
+		Rs = CreateObject("Adodb.recordset")
 
 		Conexion.ConnectionString = Application("ConexionAsp")
 		Conexion.Open()

@@ -15,9 +15,9 @@ Dim sqlmm
 Dim rsmm,rsfacelec
 Dim Conn
 	identificador=Session("idenvalidar")
-	conn = Server.CreateObject("Adodb.connection")
-	rsmm = Server.CreateObject("Adodb.recordset")
-	rsfacelec = Server.CreateObject("Adodb.recordset")
+	conn = CreateObject("Adodb.connection")
+	rsmm = CreateObject("Adodb.recordset")
+	rsfacelec = CreateObject("Adodb.recordset")
 	Conn.ConnectionString = Application("ConexionAsp")
 	Conn.Open()
 	sqlmm="select * from Tusuarios left outer join TOpcionesAut on Tusuarios.numusuario=TopcionesAut.numusuario where identificador='" & Replace(Convert.ToString(identificador), "'", "''") & "'"

@@ -1,5 +1,5 @@
-<%@ Page language="vb" AutoEventWireup="false" Inherits="centro.reporte_remotogas" CodeFile="reporte_remotogas.aspx.vb" %>
-<%@ Register Assembly="CrystalDecisions.Web, Version=10.2.3600.0, Culture=neutral, PublicKeyToken=692fbea5521e1304" Namespace="CrystalDecisions.Web" TagPrefix="CR" %>
+<%@ Page language="vb" AutoEventWireup="false" Inherits="centro.reporte_remotogas" CodeBehind="reporte_remotogas.aspx.vb" %>
+<%@ Register Assembly="CrystalDecisions.Web" Namespace="CrystalDecisions.Web" TagPrefix="CR" %>
 
 <HTML>
 	<HEAD>

@@ -1,0 +1,1 @@
+<%@ Page Language="VB" AutoEventWireup="false" Inherits="ASP.radecycentro_aspx" ClassName="radecycentro_pagina" %>
