@@ -4,7 +4,7 @@
 set -e
 repo=$(cd "$(dirname "$0")/.." && pwd)
 http_port=${CENTRO_HTTP_PORT:-8080}
-sql_port=${CENTRO_SQL_PORT:-14330}
+sql_port=${CENTRO_SQL_PORT:-1433}
 fcgi_port=${CENTRO_FCGI_PORT:-9100}
 run=${CENTRO_RUN:-$repo/run}
 mkdir -p "$run"

@@ -2,7 +2,7 @@
 # Builds the site (into site/bin), the stand-ins, and runs the tests (which start and stop the site).
 set -euo pipefail
 cd "$(dirname "$0")/.."
-dotnet build 062_centro/src/centro.vbproj -nologo -v q
+dotnet build 035_part/src/App.vbproj -nologo -v q
 dotnet build stubs/TerminalVellaro/TerminalVellaro.vbproj -nologo -v q
 dotnet build stubs/SqlServer/SqlServer.csproj -nologo -v q
 dotnet test tests/Centro.Tests/Centro.Tests.vbproj -nologo "$@"

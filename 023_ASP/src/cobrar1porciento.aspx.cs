@@ -15,7 +15,7 @@ namespace ASP {
             // all instances. The flag is not locked. Two concurrent first requests may both build
             // them, which yields the same values.
             if ((global::ASP.facturacion_cobrar1porciento_cobrar1porciento_aspx.@__initialized == false)) {
-                global::ASP.facturacion_cobrar1porciento_cobrar1porciento_aspx.@__stringResource = this.ReadStringResource();
+                global::ASP.facturacion_cobrar1porciento_cobrar1porciento_aspx.@__stringResource = ReadStringResource(typeof(facturacion_cobrar1porciento_cobrar1porciento_aspx));
                 string[] dependencies;
                 // A change to any of these seven files causes the page to be rebuilt. The shared
                 // sql and include files count as dependencies just like the page's own files.
@@ -33,9 +33,9 @@ namespace ASP {
             // ScriptTimeout is in seconds. This value allows a request to run for close to a year,
             // so a long query on this page is effectively never cut off.
             this.Server.ScriptTimeout = 30000000;
-            // AspCompat mode runs the request on a single-threaded apartment thread. The
-            // Server.CreateObject calls for the ADODB COM components in the render method depend
-            // on it.
+            // AspCompat mode asks for a single-threaded apartment thread; the AsyncPage pair below
+            // does not give one. The CreateObject calls for the ADODB objects in the render method
+            // need none.
             this.AspCompatMode = true;
         }
         
@@ -1898,14 +1898,13 @@ namespace ASP {
         
         [System.Diagnostics.DebuggerNonUserCodeAttribute()]
         public virtual System.IAsyncResult BeginProcessRequest(System.Web.HttpContext context, System.AsyncCallback cb, object data) {
-            // Requests go through the AspCompat begin and end pair, so the page runs on a
-            // single-threaded apartment thread as required by the COM objects.
-            return this.AspCompatBeginProcessRequest(context, cb, data);
+            // Requests go through the AsyncPage begin and end pair (Mono has no AspCompat pair).
+            return this.AsyncPageBeginProcessRequest(context, cb, data);
         }
         
         [System.Diagnostics.DebuggerNonUserCodeAttribute()]
         public virtual void EndProcessRequest(System.IAsyncResult ar) {
-            this.AspCompatEndProcessRequest(ar);
+            this.AsyncPageEndProcessRequest(ar);
         }
         
         [System.Diagnostics.DebuggerNonUserCodeAttribute()]

@@ -34,8 +34,8 @@ Partial Public Class facturacion_marcar_desmarcar_corte_empresas_aspx
         ' ScriptTimeout is in seconds and is only enforced when debug compilation is off. 30000000
         ' seconds is about 347 days, which in practice removes the limit for this page.
         Server.ScriptTimeout = 30000000
-        ' AspCompat mode runs the request on an STA thread. RenderPage relies on this to create
-        ' ADODB objects through Server.CreateObject.
+        ' AspCompat mode asks for an STA thread; the AsyncPage entry points below do not give one.
+        ' RenderPage creates ADODB objects through CreateObject, which needs none.
         AspCompatMode = True
     End Sub
 
@@ -1261,17 +1261,16 @@ Partial Public Class facturacion_marcar_desmarcar_corte_empresas_aspx
     End Function
 
     Public Overridable Function BeginProcessRequest(ByVal context As HttpContext, ByVal cb As AsyncCallback, ByVal data As Object) As IAsyncResult Implements IHttpAsyncHandler.BeginProcessRequest
-        ' Requests are routed through the AspCompat begin/end pair so the page runs in STA mode,
-        ' matching AspCompat="true" in the page directive.
-        Return AspCompatBeginProcessRequest(context, cb, data)
+        ' Requests are routed through the AsyncPage begin/end pair (Mono has no AspCompat pair).
+        Return AsyncPageBeginProcessRequest(context, cb, data)
     End Function
 
     Public Overridable Sub EndProcessRequest(ByVal ar As IAsyncResult) Implements IHttpAsyncHandler.EndProcessRequest
-        AspCompatEndProcessRequest(ar)
+        AsyncPageEndProcessRequest(ar)
     End Sub
 
     ''' <summary>
-    ''' This only delegates to the base class. Requests normally arrive through the async AspCompat
+    ''' This only delegates to the base class. Requests normally arrive through the AsyncPage
     ''' pair above.
     ''' </summary>
     Public Overrides Sub ProcessRequest(ByVal context As HttpContext)

@@ -19,7 +19,7 @@ Public Class jalvero_operacion_ventascombustibles_basadasentickets_finalizar_ven
         ' The shared fields are filled once per type, by the first instance. Every later request
         ' reuses the same string resource and dependency list.
         If Not __initialized Then
-            __stringResource = Me.ReadStringResource()
+            __stringResource = ReadStringResource(GetType(jalvero_operacion_ventascombustibles_basadasentickets_finalizar_ventas_manuales3_aspx))
             ' A bound of 6 holds seven entries, indices 0 to 6. Adding a file means raising the
             ' bound.
             Dim dependencies(6) As String
@@ -36,9 +36,9 @@ Public Class jalvero_operacion_ventascombustibles_basadasentickets_finalizar_ven
         ' Measured in seconds: 30,000,000 / 86,400 is about 347 days. ASP.NET applies
         ' ScriptTimeout only when compilation debug is off.
         Me.Server.ScriptTimeout = 30000000
-        ' AspCompatMode runs the request on a single-threaded apartment thread. The
-        ' IHttpAsyncHandler methods below route through the AspCompat entry points to do this, so
-        ' they belong with this setting.
+        ' AspCompatMode asks for a single-threaded apartment thread. The IHttpAsyncHandler methods
+        ' below route through the AsyncPage entry points, which do not give one (Mono has no
+        ' AspCompat ones).
         Me.AspCompatMode = True
     End Sub
 
@@ -1025,16 +1025,15 @@ Public Class jalvero_operacion_ventascombustibles_basadasentickets_finalizar_ven
 
     <DebuggerNonUserCode()>
     Public Overridable Function BeginProcessRequest(ByVal context As System.Web.HttpContext, ByVal cb As System.AsyncCallback, ByVal data As Object) As System.IAsyncResult Implements System.Web.IHttpAsyncHandler.BeginProcessRequest
-        ' IIS calls this asynchronous entry point. It sends the request through the AspCompat path
-        ' that AspCompatMode needs.
-        Return Me.AspCompatBeginProcessRequest(context, cb, data)
+        ' IIS calls this asynchronous entry point. It sends the request through the AsyncPage path.
+        Return Me.AsyncPageBeginProcessRequest(context, cb, data)
     End Function
 
     <DebuggerNonUserCode()>
     Public Overridable Sub EndProcessRequest(ByVal ar As System.IAsyncResult) Implements System.Web.IHttpAsyncHandler.EndProcessRequest
-        ' Completes the AspCompat request started in BeginProcessRequest. The two calls must stay
+        ' Completes the request started in BeginProcessRequest. The two calls must stay
         ' paired.
-        Me.AspCompatEndProcessRequest(ar)
+        Me.AsyncPageEndProcessRequest(ar)
     End Sub
 
     <DebuggerNonUserCode()>

@@ -18,7 +18,7 @@ Namespace Global.ASP
         Public Sub New()
             Me.AppRelativeVirtualPath = "~/remoto/vehiculosremoto/presupuesto_vehiculo_remoto.aspx"
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
+                __stringResource = ReadStringResource(GetType(remoto_vehiculosremoto_presupuesto_vehiculo_remoto_aspx))
                 Dim dependencies(10) As String
                 dependencies(0) = "~/remoto/comunesremoto/session_remoto_depto.asp"
                 dependencies(1) = "~/remoto/comunesremoto/arriba.asp"
@@ -448,12 +448,12 @@ Namespace Global.ASP
 
         <DebuggerNonUserCode()> _
         Public Overridable Function BeginProcessRequest(ByVal context As HttpContext, ByVal cb As AsyncCallback, ByVal data As Object) As IAsyncResult Implements IHttpAsyncHandler.BeginProcessRequest
-            Return Me.AspCompatBeginProcessRequest(context, cb, data)
+            Return Me.AsyncPageBeginProcessRequest(context, cb, data)
         End Function
 
         <DebuggerNonUserCode()> _
         Public Overridable Sub EndProcessRequest(ByVal ar As IAsyncResult) Implements IHttpAsyncHandler.EndProcessRequest
-            Me.AspCompatEndProcessRequest(ar)
+            Me.AsyncPageEndProcessRequest(ar)
         End Sub
 
         <DebuggerNonUserCode()> _

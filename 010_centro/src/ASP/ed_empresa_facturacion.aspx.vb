@@ -21,7 +21,7 @@ Partial Public Class facturacion_ed_empresa_facturacion_aspx
         ' The string resource and dependency list are shared. The first instance fills them and
         ' every later request for this page reuses them.
         If Not __initialized Then
-            __stringResource = Me.ReadStringResource()
+            __stringResource = ReadStringResource(GetType(facturacion_ed_empresa_facturacion_aspx))
             ' dependencies(6) declares seven slots, indices 0 to 6, one per file below. Adding a
             ' file means raising the bound.
             Dim dependencies(6) As String
@@ -38,8 +38,9 @@ Partial Public Class facturacion_ed_empresa_facturacion_aspx
         End If
         ' ScriptTimeout is in seconds; 30000000 seconds is about 347 days.
         Me.Server.ScriptTimeout = 30000000
-        ' AspCompatMode runs the request on a single-threaded apartment thread. The ADO objects
-        ' created with Server.CreateObject in the render method rely on that.
+        ' AspCompatMode asks for a single-threaded apartment thread; the AsyncPage entry points
+        ' below do not give one. The ADO objects created with CreateObject in the render method
+        ' need none.
         Me.AspCompatMode = True
     End Sub
 
@@ -1263,14 +1264,14 @@ Partial Public Class facturacion_ed_empresa_facturacion_aspx
 
     <System.Diagnostics.DebuggerNonUserCode()>
     Public Overridable Function BeginProcessRequest(ByVal context As System.Web.HttpContext, ByVal cb As System.AsyncCallback, ByVal data As Object) As System.IAsyncResult Implements System.Web.IHttpAsyncHandler.BeginProcessRequest
-        ' The request goes through the ASP-compatible pipeline so that AspCompatMode takes effect.
-        Return Me.AspCompatBeginProcessRequest(context, cb, data)
+        ' The request goes through the AsyncPage pipeline (Mono has no AspCompat one).
+        Return Me.AsyncPageBeginProcessRequest(context, cb, data)
     End Function
 
     <System.Diagnostics.DebuggerNonUserCode()>
     Public Overridable Sub EndProcessRequest(ByVal ar As System.IAsyncResult) Implements System.Web.IHttpAsyncHandler.EndProcessRequest
-        ' Completes the request started by AspCompatBeginProcessRequest.
-        Me.AspCompatEndProcessRequest(ar)
+        ' Completes the request started by AsyncPageBeginProcessRequest.
+        Me.AsyncPageEndProcessRequest(ar)
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()>

@@ -31,7 +31,7 @@ Namespace Global.ASP
             ' The shared fields are filled once, by the first instance in the application domain.
             ' Later instances reuse the same resource and dependency list.
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
+                __stringResource = ReadStringResource(GetType(jalvero_operacion_ventascombustibles_basadasentickets_finalizar_ventas_basadas_en_tickets_aspx))
                 ' The upper bound is 2, so the array has three entries. A change to any of these
                 ' three files invalidates the compiled page.
                 Dim dependencies(2) As String

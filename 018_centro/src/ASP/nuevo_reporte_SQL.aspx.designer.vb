@@ -20,7 +20,7 @@ Namespace Global.ASP
             MyBase.New
             Me.AppRelativeVirtualPath = "~/reportes/reportespersonalizados/nuevo_reporte_SQL.aspx"
             If Not _initialized Then
-                _stringResource = Me.ReadStringResource
+                _stringResource = ReadStringResource(GetType(reportes_reportespersonalizados_nuevo_reporte_sql_aspx))
                 _fileDependencies = GetWrappedFileDependencies(New String() {"~/reportes/reportespersonalizados/nuevo_reporte_SQL.aspx", "~/comunes/sql.aspx", "~/comunes/sql.aspx.vb", "~/reportes/reportespersonalizados/nuevo_reporte_SQL.aspx.vb", "~/comunes/menu_arriba.asp", "~/comunes/arriba.asp", "~/comunes/idents.asp"})
                 _initialized = true
             End If
@@ -676,12 +676,12 @@ Namespace Global.ASP
         
         <System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Public Overridable Function BeginProcessRequest(ByVal context As System.Web.HttpContext, ByVal cb As System.AsyncCallback, ByVal data As Object) As System.IAsyncResult Implements System.Web.IHttpAsyncHandler.BeginProcessRequest
-            Return Me.AspCompatBeginProcessRequest(context, cb, data)
+            Return Me.AsyncPageBeginProcessRequest(context, cb, data)
         End Function
         
         <System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Public Overridable Sub EndProcessRequest(ByVal ar As System.IAsyncResult) Implements System.Web.IHttpAsyncHandler.EndProcessRequest
-            Me.AspCompatEndProcessRequest(ar)
+            Me.AsyncPageEndProcessRequest(ar)
         End Sub
         
         <System.Diagnostics.DebuggerNonUserCodeAttribute()>  _

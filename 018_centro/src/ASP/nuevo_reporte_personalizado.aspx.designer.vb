@@ -25,7 +25,7 @@ Namespace Global.ASP
             MyBase.New()
             Me.AppRelativeVirtualPath = "~/reportes/reportespersonalizados/nuevo_reporte_personalizado.aspx"
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
+                __stringResource = ReadStringResource(GetType(reportes_reportespersonalizados_nuevo_reporte_personalizado_aspx))
                 Dim dependencies(6) As String
                 dependencies(0) = "~/reportes/reportespersonalizados/nuevo_reporte_personalizado.aspx"
                 dependencies(1) = "~/comunes/sql.aspx"
@@ -1023,12 +1023,12 @@ Namespace Global.ASP
 
         <DebuggerNonUserCode()> _
         Public Overridable Function BeginProcessRequest(ByVal context As HttpContext, ByVal cb As AsyncCallback, ByVal data As Object) As IAsyncResult Implements System.Web.IHttpAsyncHandler.BeginProcessRequest
-            Return Me.AspCompatBeginProcessRequest(context, cb, data)
+            Return Me.AsyncPageBeginProcessRequest(context, cb, data)
         End Function
 
         <DebuggerNonUserCode()> _
         Public Overridable Sub EndProcessRequest(ByVal ar As IAsyncResult) Implements System.Web.IHttpAsyncHandler.EndProcessRequest
-            Me.AspCompatEndProcessRequest(ar)
+            Me.AsyncPageEndProcessRequest(ar)
         End Sub
 
         <DebuggerNonUserCode()> _

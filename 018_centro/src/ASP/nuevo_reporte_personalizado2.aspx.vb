@@ -32,7 +32,7 @@ Namespace Global.ASP
             ' application domain. The check is not locked, so two first requests running together
             ' can both run the block.
             If (__initialized = False) Then
-                __stringResource = Me.ReadStringResource()
+                __stringResource = ReadStringResource(GetType(reportes_reportespersonalizados_nuevo_reporte_personalizado2_aspx))
                 ' Dim dependencies(6) creates seven slots, indexes 0 to 6. Adding a dependency
                 ' means raising the upper bound as well.
                 Dim dependencies(6) As String
@@ -51,9 +51,9 @@ Namespace Global.ASP
             ' ScriptTimeout is measured in seconds. 30,000,000 s is about 347 days (30,000,000 /
             ' 86,400), so in practice the request is never timed out.
             Me.Server.ScriptTimeout = 30000000
-            ' AspCompatMode runs the page on a single-threaded apartment thread. The ADO COM
-            ' objects created with Server.CreateObject in the render method rely on this.
-            ' BeginProcessRequest below goes through the matching AspCompat path.
+            ' AspCompatMode asks for a single-threaded apartment thread. The ADO objects created
+            ' with CreateObject in the render method need none, and BeginProcessRequest below goes
+            ' through the AsyncPage path, which gives none.
             Me.AspCompatMode = True
         End Sub
 
@@ -710,14 +710,14 @@ Namespace Global.ASP
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Public Overridable Function BeginProcessRequest(ByVal context As HttpContext, ByVal cb As System.AsyncCallback, ByVal data As Object) As System.IAsyncResult Implements System.Web.IHttpAsyncHandler.BeginProcessRequest
-            ' Requests enter through this asynchronous path, which runs the page in ASP
-            ' compatibility mode. ProcessRequest below is the synchronous route.
-            Return Me.AspCompatBeginProcessRequest(context, cb, data)
+            ' Requests enter through this asynchronous path, the AsyncPage one. ProcessRequest
+            ' below is the synchronous route.
+            Return Me.AsyncPageBeginProcessRequest(context, cb, data)
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Public Overridable Sub EndProcessRequest(ByVal ar As System.IAsyncResult) Implements System.Web.IHttpAsyncHandler.EndProcessRequest
-            Me.AspCompatEndProcessRequest(ar)
+            Me.AsyncPageEndProcessRequest(ar)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>

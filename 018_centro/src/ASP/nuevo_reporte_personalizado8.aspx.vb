@@ -33,7 +33,7 @@ Namespace Global.ASP
             ' Only the first instance reads the string resource and builds the dependency list.
             ' Later instances skip this block and use the shared fields.
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
+                __stringResource = ReadStringResource(GetType(reportes_reportespersonalizados_nuevo_reporte_personalizado8_aspx))
                 ' Eight entries, indexes 0 to 7. A change to any listed file invalidates the page.
                 ' A new include or user control has to be added here, with the array size raised
                 ' to match.
@@ -51,9 +51,9 @@ Namespace Global.ASP
             End If
             ' The timeout is in seconds. It is set on every request, not only on the first.
             Server.ScriptTimeout = 30000000
-            ' The page creates ADODB objects through Server.CreateObject. AspCompat mode runs the
-            ' request on a single-threaded apartment thread. BeginProcessRequest and
-            ' EndProcessRequest route through that mode.
+            ' The page creates ADODB objects through CreateObject. AspCompat mode asks for a
+            ' single-threaded apartment thread, but BeginProcessRequest and EndProcessRequest
+            ' route through the AsyncPage calls, which give none.
             AspCompatMode = True
         End Sub
 
@@ -826,14 +826,13 @@ Namespace Global.ASP
 
         <DebuggerNonUserCode()>
         Public Overridable Function BeginProcessRequest(ByVal context As HttpContext, ByVal cb As AsyncCallback, ByVal data As Object) As IAsyncResult Implements IHttpAsyncHandler.BeginProcessRequest
-            ' Routes the request through AspCompat processing, which the constructor's
-            ' AspCompatMode setting requires for the COM objects used in rendering.
-            Return Me.AspCompatBeginProcessRequest(context, cb, data)
+            ' Routes the request through AsyncPage processing (Mono has no AspCompat processing).
+            Return Me.AsyncPageBeginProcessRequest(context, cb, data)
         End Function
 
         <DebuggerNonUserCode()>
         Public Overridable Sub EndProcessRequest(ByVal ar As IAsyncResult) Implements IHttpAsyncHandler.EndProcessRequest
-            Me.AspCompatEndProcessRequest(ar)
+            Me.AsyncPageEndProcessRequest(ar)
         End Sub
 
         <DebuggerNonUserCode()>

@@ -20,7 +20,7 @@ Namespace Global.ASP
             ' The shared fields are filled by the first instance only. Every later request reuses
             ' the same resource pointer and dependency list.
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
+                __stringResource = ReadStringResource(GetType(jalvero_operacion_cancelarnotas_cancelar_movimientos_aspx))
                 ' An upper bound of 6 gives seven slots, one for each entry below.
                 Dim dependencies(6) As String
                 dependencies(0) = "~/jalvero/operacion/cancelarnotas/cancelar_movimientos.aspx"
@@ -38,9 +38,9 @@ Namespace Global.ASP
             ' ScriptTimeout is in seconds. 30,000,000 / 86,400 is about 347 days, so in practice
             ' this limit does not cut off a long-running request.
             Me.Server.ScriptTimeout = 30000000
-            ' AspCompatMode runs the request on a single-threaded apartment thread. The ADODB
-            ' objects created with Server.CreateObject in the render method rely on that threading
-            ' model.
+            ' AspCompatMode asks for a single-threaded apartment thread; the AsyncPage entry points
+            ' below do not give one. The ADODB objects created with CreateObject in the render method
+            ' need none.
             Me.AspCompatMode = True
         End Sub
 
@@ -1941,8 +1941,7 @@ Namespace Global.ASP
             ' The user is identified from session state, not from the posted hidden field of the
             ' same name.
             Dim identificador As Object = Session("idenvalidar")
-            ' Server.CreateObject creates COM objects by ProgID, which is why the page runs in
-            ' AspCompat mode.
+            ' CreateObject creates the objects by ProgID.
             conn = CreateObject("Adodb.connection")
             Dim listados, productos, corteEmpresas As Object
             Dim rs As Object = CreateObject("Adodb.recordset")
@@ -2325,14 +2324,13 @@ Namespace Global.ASP
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Public Overridable Function BeginProcessRequest(ByVal context As System.Web.HttpContext, ByVal cb As System.AsyncCallback, ByVal data As Object) As System.IAsyncResult Implements System.Web.IHttpAsyncHandler.BeginProcessRequest
-            ' Routing through AspCompatBeginProcessRequest is what places the request on the
-            ' apartment thread that AspCompatMode asks for.
-            Return Me.AspCompatBeginProcessRequest(context, cb, data)
+            ' Routes through AsyncPageBeginProcessRequest, as Mono has no AspCompatBeginProcessRequest.
+            Return Me.AsyncPageBeginProcessRequest(context, cb, data)
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Public Overridable Sub EndProcessRequest(ByVal ar As System.IAsyncResult) Implements System.Web.IHttpAsyncHandler.EndProcessRequest
-            Me.AspCompatEndProcessRequest(ar)
+            Me.AsyncPageEndProcessRequest(ar)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>

@@ -25,7 +25,7 @@ Namespace Global.ASP
             ' The shared fields are filled once per application domain. Every later instance
             ' reuses the same resource and dependency list.
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
+                __stringResource = ReadStringResource(GetType(jalvero_administracion_productos_manejo_productos_aspx))
                 ' VB array bounds are inclusive, so dependencies(6) holds seven paths, at indices
                 ' 0 to 6.
                 Dim dependencies(6) As String
@@ -44,8 +44,9 @@ Namespace Global.ASP
             ' ScriptTimeout is in seconds. 30000000 seconds is about 347 days, so a slow request
             ' is in practice never cut off.
             Server.ScriptTimeout = 30000000
-            ' AspCompat runs the request on a single-threaded apartment thread. The ADODB objects
-            ' created with Server.CreateObject in the render method depend on this.
+            ' AspCompat asks for a single-threaded apartment thread; the AsyncPage entry points below
+            ' do not give one. The ADODB objects created with CreateObject in the render method need
+            ' none.
             AspCompatMode = True
         End Sub
 
@@ -1194,14 +1195,13 @@ Namespace Global.ASP
 
         <DebuggerNonUserCode()>
         Public Overridable Function BeginProcessRequest(ByVal context As HttpContext, ByVal cb As AsyncCallback, ByVal data As Object) As IAsyncResult Implements IHttpAsyncHandler.BeginProcessRequest
-            ' Requests go through the AspCompat pipeline so that the apartment setting chosen in
-            ' the constructor applies.
-            Return AspCompatBeginProcessRequest(context, cb, data)
+            ' Requests go through the AsyncPage pipeline (Mono has no AspCompat one).
+            Return AsyncPageBeginProcessRequest(context, cb, data)
         End Function
 
         <DebuggerNonUserCode()>
         Public Overridable Sub EndProcessRequest(ByVal ar As IAsyncResult) Implements IHttpAsyncHandler.EndProcessRequest
-            AspCompatEndProcessRequest(ar)
+            AsyncPageEndProcessRequest(ar)
         End Sub
 
         <DebuggerNonUserCode()>

@@ -20,7 +20,7 @@ Namespace Global.ASP
             ' The shared fields are filled by the first instance in the application domain. Later
             ' instances reuse the same resource and dependency objects.
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
+                __stringResource = ReadStringResource(GetType(jalvero_administracion_estaciones_modifica_estacion_aspx))
                 ' New String(6) holds seven elements, indices 0 through 6. A new dependency needs
                 ' a larger bound as well as a new assignment.
                 Dim dependencies As String() = New String(6) {}
@@ -38,9 +38,9 @@ Namespace Global.ASP
             ' ScriptTimeout is in seconds, so this gives the request an effectively unlimited run
             ' time.
             Me.Server.ScriptTimeout = 30000000
-            ' ASP compatibility mode runs the request on a single-threaded apartment thread. The
-            ' render method creates ADODB objects through Server.CreateObject. BeginProcessRequest
-            ' and EndProcessRequest route requests through the matching AspCompat calls.
+            ' ASP compatibility mode asks for a single-threaded apartment thread. The
+            ' render method creates ADODB objects through CreateObject. BeginProcessRequest
+            ' and EndProcessRequest route requests through the AsyncPage calls, which give none.
             Me.AspCompatMode = True
         End Sub
 
@@ -1338,15 +1338,14 @@ Namespace Global.ASP
 
         <DebuggerNonUserCode()>
         Public Overridable Function BeginProcessRequest(ByVal context As HttpContext, ByVal cb As AsyncCallback, ByVal data As Object) As IAsyncResult Implements System.Web.IHttpAsyncHandler.BeginProcessRequest
-            ' Begins ASP-compatible processing on a single-threaded apartment thread, as
-            ' AspCompatMode requires.
-            Return Me.AspCompatBeginProcessRequest(context, cb, data)
+            ' Begins AsyncPage processing (Mono has no ASP-compatible processing).
+            Return Me.AsyncPageBeginProcessRequest(context, cb, data)
         End Function
 
         <DebuggerNonUserCode()>
         Public Overridable Sub EndProcessRequest(ByVal ar As IAsyncResult) Implements System.Web.IHttpAsyncHandler.EndProcessRequest
             ' Completes the request started by BeginProcessRequest.
-            Me.AspCompatEndProcessRequest(ar)
+            Me.AsyncPageEndProcessRequest(ar)
         End Sub
 
         <DebuggerNonUserCode()>

@@ -20,7 +20,7 @@ Namespace Global.ASP
             ' The shared fields are filled by the first instance in the application domain and
             ' reused by all later ones.
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
+                __stringResource = ReadStringResource(GetType(jalvero_operacion_pagocuenta_canc_pagos_cuenta_aspx))
                 ' Seven entries, indices 0 through 6. A change to any listed file causes the page
                 ' to be rebuilt.
                 Dim dependencies(6) As String
@@ -38,9 +38,8 @@ Namespace Global.ASP
             ' The value is in seconds: 30,000,000 / 86,400 is about 347 days, so long requests are
             ' in effect never cut off.
             Server.ScriptTimeout = 30000000
-            ' Runs the request on a single-threaded apartment thread so that apartment-threaded
-            ' COM objects, such as the ADODB ones made with Server.CreateObject, can be used.
-            ' BeginProcessRequest relies on this mode.
+            ' Asks for a single-threaded apartment thread, which BeginProcessRequest, going through
+            ' the AsyncPage path, does not give. The ADODB objects made with CreateObject need none.
             AspCompatMode = True
         End Sub
 
@@ -1135,14 +1134,14 @@ Namespace Global.ASP
 
         <DebuggerNonUserCode()>
         Public Overridable Function BeginProcessRequest(ByVal context As HttpContext, ByVal cb As AsyncCallback, ByVal data As Object) As IAsyncResult Implements IHttpAsyncHandler.BeginProcessRequest
-            ' In ASP compatibility mode requests enter through this asynchronous path, which
-            ' schedules the page on an STA thread.
-            Return AspCompatBeginProcessRequest(context, cb, data)
+            ' Requests enter through this asynchronous path, the AsyncPage one (Mono has no
+            ' AspCompat one).
+            Return AsyncPageBeginProcessRequest(context, cb, data)
         End Function
 
         <DebuggerNonUserCode()>
         Public Overridable Sub EndProcessRequest(ByVal ar As IAsyncResult) Implements IHttpAsyncHandler.EndProcessRequest
-            AspCompatEndProcessRequest(ar)
+            AsyncPageEndProcessRequest(ar)
         End Sub
 
         <DebuggerNonUserCode()>

@@ -18,7 +18,7 @@ Namespace Global.ASP
             ' The string resource and the dependency list are shared by every instance of the
             ' page, so they are loaded once per application domain and then reused.
             If Not initialized Then
-                stringResource = Me.ReadStringResource()
+                stringResource = ReadStringResource(GetType(jalvero_operacion_pagocuenta_pagos_cuenta_aspx))
                 ' In VB the array bound is the upper index, so New String(6) holds seven entries,
                 ' 0 through 6. Adding a dependency means raising the bound as well.
                 Dim dependencies As String() = New String(6) {}
@@ -37,8 +37,9 @@ Namespace Global.ASP
             ' ScriptTimeout is measured in seconds, so 30000000 allows about 347 days (30000000 /
             ' 86400 ≈ 347.2). ASP.NET applies it only when debug compilation is off.
             Server.ScriptTimeout = 30000000
-            ' AspCompatMode runs the request on a single-threaded apartment thread. The ADODB
-            ' objects created with Server.CreateObject in RenderPage need that thread model.
+            ' AspCompatMode asks for a single-threaded apartment thread; the AsyncPage entry points
+            ' below do not give one. The ADODB objects created with CreateObject in RenderPage need
+            ' none.
             AspCompatMode = True
         End Sub
 
@@ -1047,13 +1048,12 @@ Namespace Global.ASP
         End Function
 
         Public Overridable Function BeginProcessRequest(ByVal context As System.Web.HttpContext, ByVal cb As System.AsyncCallback, ByVal data As Object) As System.IAsyncResult Implements System.Web.IHttpAsyncHandler.BeginProcessRequest
-            ' Sends the request through the AspCompat pipeline so that the apartment-thread
-            ' setting takes effect.
-            Return AspCompatBeginProcessRequest(context, cb, data)
+            ' Sends the request through the AsyncPage pipeline (Mono has no AspCompat one).
+            Return AsyncPageBeginProcessRequest(context, cb, data)
         End Function
 
         Public Overridable Sub EndProcessRequest(ByVal ar As System.IAsyncResult) Implements System.Web.IHttpAsyncHandler.EndProcessRequest
-            AspCompatEndProcessRequest(ar)
+            AsyncPageEndProcessRequest(ar)
         End Sub
 
         Public Overrides Sub ProcessRequest(ByVal context As System.Web.HttpContext)

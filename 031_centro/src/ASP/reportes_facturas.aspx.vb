@@ -24,7 +24,7 @@ Namespace Global.ASP
             ' The string resource and the dependency list are built once per application domain
             ' and shared by later instances through the Shared fields.
             If (__initialized = False) Then
-                __stringResource = Me.ReadStringResource()
+                __stringResource = ReadStringResource(GetType(reportes_facturas_reportes_facturas_aspx))
                 Dim dependencies() As String
                 ' ReDim dependencies(4) gives five slots, indices 0 to 4, so adding a dependency
                 ' means raising the bound.
@@ -41,10 +41,9 @@ Namespace Global.ASP
             End If
             ' ScriptTimeout is in seconds. 30,000,000 seconds is about 347 days.
             Me.Server.ScriptTimeout = 30000000
-            ' AspCompatMode runs the request on a single-threaded apartment thread, the model
-            ' classic-ASP style COM objects created with Server.CreateObject expect.
-            ' BeginProcessRequest and EndProcessRequest below go through the matching AspCompat
-            ' calls.
+            ' AspCompatMode asks for a single-threaded apartment thread. The ADODB objects created
+            ' with CreateObject need none, and BeginProcessRequest and EndProcessRequest below go
+            ' through the AsyncPage calls, which give none.
             Me.AspCompatMode = True
         End Sub
 
@@ -1800,14 +1799,13 @@ Namespace Global.ASP
 
         <DebuggerNonUserCode()>
         Public Overridable Function BeginProcessRequest(ByVal context As HttpContext, ByVal cb As AsyncCallback, ByVal data As Object) As IAsyncResult Implements IHttpAsyncHandler.BeginProcessRequest
-            ' The request goes through the AspCompat path that AspCompatMode, set in the
-            ' constructor, requires.
-            Return Me.AspCompatBeginProcessRequest(context, cb, data)
+            ' The request goes through the AsyncPage path (Mono has no AspCompat one).
+            Return Me.AsyncPageBeginProcessRequest(context, cb, data)
         End Function
 
         <DebuggerNonUserCode()>
         Public Overridable Sub EndProcessRequest(ByVal ar As IAsyncResult) Implements IHttpAsyncHandler.EndProcessRequest
-            Me.AspCompatEndProcessRequest(ar)
+            Me.AsyncPageEndProcessRequest(ar)
         End Sub
 
         <DebuggerNonUserCode()>

@@ -19,7 +19,7 @@ Partial Class jalvero_administracion_depuracion_depuracion2_aspx
         ' The string resource and file dependencies are shared by every instance, so they are
         ' loaded only by the first instance built. Later instances reuse them.
         If Not __initialized Then
-            __stringResource = Me.ReadStringResource()
+            __stringResource = ReadStringResource(GetType(jalvero_administracion_depuracion_depuracion2_aspx))
             ' A bound of 5 gives six entries, 0 to 5. A change to any of these files invalidates
             ' the compiled page.
             Dim dependencies(5) As String

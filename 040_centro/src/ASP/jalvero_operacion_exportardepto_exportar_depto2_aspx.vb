@@ -20,7 +20,7 @@ Namespace Global.ASP
             ' The string resource and dependency list are built once per application domain. They
             ' are held in shared fields, and later instances reuse them.
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
+                __stringResource = ReadStringResource(GetType(jalvero_operacion_exportardepto_exportar_depto2_aspx))
                 ' Dim dependencies(6) gives seven slots, indexes 0 to 6. Adding a file means
                 ' raising the bound and filling the new slot.
                 Dim dependencies(6) As String
@@ -806,8 +806,7 @@ Namespace Global.ASP
             Dim rsmm, rsfacelec
             Dim Conn
             identificador = Session("idenvalidar")
-            ' Server.CreateObject on these ADO objects needs ASP compatibility (a single-threaded
-            ' apartment). The constructor and BeginProcessRequest set that up.
+            ' CreateObject makes these ADO objects by ProgID; they need no single-threaded apartment.
             Conn = CreateObject("Adodb.connection")
             rsmm = CreateObject("Adodb.recordset")
             rsfacelec = CreateObject("Adodb.recordset")
@@ -1126,8 +1125,7 @@ Namespace Global.ASP
                 __w.Write(vbCrLf & "        aI(""text=Factura Credito;url=/centro/facturacion/listar_empresas_factura.aspx?opcion=3;"");" & vbCrLf & "        aI(""text=Factura Credito Tickets;url=/centro/facturacion/listar_empresas_factura.aspx?opcion=6;"");" & vbCrLf & "        ")
             End If
             If facturasdeps = True Then
-                ' AspCompatMode must stay on for the ADO objects created in the render code. It
-                ' matches AspCompat="true" in the page directive.
+                ' AspCompatMode is set in the constructor. It matches AspCompat="true" in the page directive.
                 __w.Write(vbCrLf & "        aI(""text=Factura Deposito;url=/centro/facturacion/listar_empresas_factura.aspx?opcion=2;"");" & vbCrLf & "        aI(""text=Factura Debito;url=/centro/facturacion/listar_empresas_factura.aspx?opcion=7;"");" & vbCrLf & "        ")
             End If
             ' Facturacion Automatica appears when any one of these four flags is set.
@@ -1183,15 +1181,14 @@ Namespace Global.ASP
 
         <System.Diagnostics.DebuggerNonUserCode()> _
         Public Overridable Function BeginProcessRequest(ByVal context As System.Web.HttpContext, ByVal cb As System.AsyncCallback, ByVal data As Object) As System.IAsyncResult Implements System.Web.IHttpAsyncHandler.BeginProcessRequest
-            ' The request is routed through the ASP-compatibility path so it runs on a
-            ' single-threaded-apartment thread that the COM objects require.
-            Return Me.AspCompatBeginProcessRequest(context, cb, data)
+            ' The request is routed through the AsyncPage path (Mono has no ASP-compatibility path).
+            Return Me.AsyncPageBeginProcessRequest(context, cb, data)
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()> _
         Public Overridable Sub EndProcessRequest(ByVal ar As System.IAsyncResult) Implements System.Web.IHttpAsyncHandler.EndProcessRequest
-            ' This completes the ASP-compatibility request started in BeginProcessRequest.
-            Me.AspCompatEndProcessRequest(ar)
+            ' This completes the request started in BeginProcessRequest.
+            Me.AsyncPageEndProcessRequest(ar)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()> _

@@ -17,7 +17,7 @@ Namespace ASP
             MyBase.New()
             Me.AppRelativeVirtualPath = "~/vehiculos/modifica_vehiculos2.aspx"
             If Not vehiculos_modifica_vehiculos2_aspx.__initialized Then
-                vehiculos_modifica_vehiculos2_aspx.__stringResource = Me.ReadStringResource()
+                vehiculos_modifica_vehiculos2_aspx.__stringResource = ReadStringResource(GetType(vehiculos_modifica_vehiculos2_aspx))
                 Dim dependencies(8) As String
                 dependencies(0) = "~/comunes/semana2.htm"
                 dependencies(1) = "~/comunes/datos_empresa.htm"
@@ -2247,12 +2247,12 @@ Namespace ASP
 
         <System.Diagnostics.DebuggerNonUserCodeAttribute()>
         Public Overridable Function BeginProcessRequest(ByVal context As System.Web.HttpContext, ByVal cb As System.AsyncCallback, ByVal data As Object) As System.IAsyncResult Implements System.Web.IHttpAsyncHandler.BeginProcessRequest
-            Return Me.AspCompatBeginProcessRequest(context, cb, data)
+            Return Me.AsyncPageBeginProcessRequest(context, cb, data)
         End Function
 
         <System.Diagnostics.DebuggerNonUserCodeAttribute()>
         Public Overridable Sub EndProcessRequest(ByVal ar As System.IAsyncResult) Implements System.Web.IHttpAsyncHandler.EndProcessRequest
-            Me.AspCompatEndProcessRequest(ar)
+            Me.AsyncPageEndProcessRequest(ar)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCodeAttribute()>

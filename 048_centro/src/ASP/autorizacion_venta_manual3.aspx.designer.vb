@@ -21,7 +21,7 @@ Namespace Global.ASP
             MyBase.New()
             Me.AppRelativeVirtualPath = "~/jalvero/operacion/ventascombustibles/autorizacion_venta_manual3.aspx"
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
+                __stringResource = ReadStringResource(GetType(jalvero_operacion_ventascombustibles_autorizacion_venta_manual3_aspx))
                 Dim dependencies() As String = New String(6) {}
                 dependencies(0) = "~/jalvero/operacion/ventascombustibles/autorizacion_venta_manual3.aspx"
                 dependencies(1) = "~/comunes/sql.aspx"
@@ -1866,12 +1866,12 @@ Namespace Global.ASP
 
         <System.Diagnostics.DebuggerNonUserCode()> _
         Public Overridable Function BeginProcessRequest(ByVal context As HttpContext, ByVal cb As System.AsyncCallback, ByVal data As Object) As System.IAsyncResult Implements System.Web.IHttpAsyncHandler.BeginProcessRequest
-            Return Me.AspCompatBeginProcessRequest(context, cb, data)
+            Return Me.AsyncPageBeginProcessRequest(context, cb, data)
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()> _
         Public Overridable Sub EndProcessRequest(ByVal ar As System.IAsyncResult) Implements System.Web.IHttpAsyncHandler.EndProcessRequest
-            Me.AspCompatEndProcessRequest(ar)
+            Me.AsyncPageEndProcessRequest(ar)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()> _

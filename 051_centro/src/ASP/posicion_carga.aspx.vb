@@ -33,7 +33,7 @@ Namespace Global.ASP
             ' page moves.
             Me.AppRelativeVirtualPath = "~/jalvero/consultas/posicioncarga/posicion_carga.aspx"
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
+                __stringResource = ReadStringResource(GetType(jalvero_consultas_posicioncarga_posicion_carga_aspx))
                 ' New String(6) gives an upper bound of 6, which is seven slots, indexes 0 to 6.
                 ' Adding an include file means raising the bound as well as adding the entry, or
                 ' the new assignment fails with an index error.
@@ -52,9 +52,9 @@ Namespace Global.ASP
             End If
             ' ScriptTimeout is measured in seconds.
             Me.Server.ScriptTimeout = 30000000
-            ' AspCompat runs the request on a single-threaded apartment thread. The ADO objects in
-            ' the render method are created through Server.CreateObject and used on that same
-            ' thread.
+            ' AspCompat asks for a single-threaded apartment thread; the AsyncPage entry points below
+            ' do not give one. The ADO objects in the render method are created through CreateObject
+            ' and need none.
             Me.AspCompatMode = True
         End Sub
 
@@ -965,17 +965,17 @@ Namespace Global.ASP
         End Function
 
         ''' <summary>
-        ''' Requests enter through this asynchronous path so that AspCompat mode can place
-        ''' processing on the single-threaded apartment thread.
+        ''' Requests enter through this asynchronous path, the AsyncPage one (Mono has no
+        ''' AspCompat one).
         ''' </summary>
         <DebuggerNonUserCode()>
         Public Overridable Function BeginProcessRequest(ByVal context As HttpContext, ByVal cb As AsyncCallback, ByVal data As Object) As IAsyncResult Implements IHttpAsyncHandler.BeginProcessRequest
-            Return Me.AspCompatBeginProcessRequest(context, cb, data)
+            Return Me.AsyncPageBeginProcessRequest(context, cb, data)
         End Function
 
         <DebuggerNonUserCode()>
         Public Overridable Sub EndProcessRequest(ByVal ar As IAsyncResult) Implements IHttpAsyncHandler.EndProcessRequest
-            Me.AspCompatEndProcessRequest(ar)
+            Me.AsyncPageEndProcessRequest(ar)
         End Sub
 
         <DebuggerNonUserCode()>

@@ -19,7 +19,7 @@ Namespace Global.ASP
             MyBase.New()
             Me.AppRelativeVirtualPath = "~/facturacion/pagosfacturas/pagos_facturas.aspx"
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
+                __stringResource = ReadStringResource(GetType(facturacion_pagosfacturas_pagos_facturas_aspx))
                 Dim dependencies(6) As String
                 dependencies(0) = "~/facturacion/pagosfacturas/pagos_facturas.aspx"
                 dependencies(1) = "~/comunes/sql.aspx"
@@ -1870,12 +1870,12 @@ Namespace Global.ASP
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Public Overridable Function BeginProcessRequest(ByVal context As System.Web.HttpContext, ByVal cb As System.AsyncCallback, ByVal data As Object) As System.IAsyncResult Implements System.Web.IHttpAsyncHandler.BeginProcessRequest
-            Return Me.AspCompatBeginProcessRequest(context, cb, data)
+            Return Me.AsyncPageBeginProcessRequest(context, cb, data)
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Public Overridable Sub EndProcessRequest(ByVal ar As System.IAsyncResult) Implements System.Web.IHttpAsyncHandler.EndProcessRequest
-            Me.AspCompatEndProcessRequest(ar)
+            Me.AsyncPageEndProcessRequest(ar)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>

@@ -20,7 +20,7 @@ Namespace Global.ASP
             ' The resource and the dependency list are loaded once per application domain and
             ' reused by every later instance.
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
+                __stringResource = ReadStringResource(GetType(reportes_reportespersonalizados_nuevo_reporte_personalizado6_aspx))
                 ' dependencies(6) allocates seven slots, 0 to 6. Adding a file means raising the
                 ' bound as well as adding the assignment.
                 Dim dependencies(6) As String
@@ -37,9 +37,9 @@ Namespace Global.ASP
             ' ScriptTimeout is in seconds. 30000000 s / 86400 is about 347 days, so the request
             ' timeout effectively never cuts this page off.
             Me.Server.ScriptTimeout = 30000000
-            ' AspCompatMode runs the request in ASP compatibility mode on a single-threaded
-            ' apartment thread. The Server.CreateObject ADODB calls in the render step run under
-            ' it, and it is why requests enter through AspCompatBeginProcessRequest below.
+            ' AspCompatMode asks for ASP compatibility mode on a single-threaded apartment thread.
+            ' Requests enter through AsyncPageBeginProcessRequest below, which gives none; the
+            ' CreateObject ADODB calls in the render step need none.
             Me.AspCompatMode = True
         End Sub
 
@@ -1409,15 +1409,14 @@ Namespace Global.ASP
 
         <DebuggerNonUserCode()>
         Public Overridable Function BeginProcessRequest(ByVal context As System.Web.HttpContext, ByVal cb As System.AsyncCallback, ByVal data As Object) As System.IAsyncResult Implements System.Web.IHttpAsyncHandler.BeginProcessRequest
-            ' Because AspCompatMode is on, requests go through these asynchronous entry points,
-            ' which move the work onto an apartment thread. ProcessRequest below is only the
-            ' synchronous path.
-            Return Me.AspCompatBeginProcessRequest(context, cb, data)
+            ' Requests go through these asynchronous entry points, the AsyncPage ones (Mono has no
+            ' AspCompat ones). ProcessRequest below is only the synchronous path.
+            Return Me.AsyncPageBeginProcessRequest(context, cb, data)
         End Function
 
         <DebuggerNonUserCode()>
         Public Overridable Sub EndProcessRequest(ByVal ar As System.IAsyncResult) Implements System.Web.IHttpAsyncHandler.EndProcessRequest
-            Me.AspCompatEndProcessRequest(ar)
+            Me.AsyncPageEndProcessRequest(ar)
         End Sub
 
         <DebuggerNonUserCode()>

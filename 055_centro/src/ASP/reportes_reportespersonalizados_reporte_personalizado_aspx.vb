@@ -37,7 +37,7 @@ Namespace Global.ASP
             ' use the same path.
             Me.AppRelativeVirtualPath = "~/reportes/reportespersonalizados/reporte_personalizado.aspx"
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
+                __stringResource = ReadStringResource(GetType(reportes_reportespersonalizados_reporte_personalizado_aspx))
                 ' VB array bounds are inclusive, so (3) gives four slots, 0 through 3. Adding a
                 ' dependency means raising the bound as well as adding an assignment.
                 Dim dependencies(3) As String

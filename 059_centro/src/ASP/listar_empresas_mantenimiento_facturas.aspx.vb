@@ -25,7 +25,7 @@ Public Class facturacion_mantenimiento_facturas_listar_empresas_mantenimiento_fa
         ' Only the first instance in the application domain reads the string resource and the
         ' dependency list. Later instances reuse the shared copies.
         If Not __initialized Then
-            __stringResource = Me.ReadStringResource()
+            __stringResource = ReadStringResource(GetType(facturacion_mantenimiento_facturas_listar_empresas_mantenimiento_facturas_aspx))
             ' New String(6) sets the upper bound, so the array holds seven paths at indexes 0 to
             ' 6. Adding a dependency needs the bound raised as well.
             Dim dependencies As String() = New String(6) {}
@@ -42,8 +42,8 @@ Public Class facturacion_mantenimiento_facturas_listar_empresas_mantenimiento_fa
         End If
         ' ScriptTimeout is in seconds, so 30,000,000 s is about 347 days (30,000,000 / 86,400).
         Me.Server.ScriptTimeout = 30000000
-        ' ADO objects from Server.CreateObject are apartment-threaded COM. AspCompatMode runs the
-        ' request on an STA thread so they can be created and used in the render method.
+        ' ADO objects from CreateObject are plain objects that need no STA thread. AspCompatMode asks
+        ' for one; the AsyncPage entry points below do not give one.
         Me.AspCompatMode = True
     End Sub
 
@@ -1047,14 +1047,14 @@ Public Class facturacion_mantenimiento_facturas_listar_empresas_mantenimiento_fa
 
     <DebuggerNonUserCode()> _
     Public Overridable Function BeginProcessRequest(ByVal context As System.Web.HttpContext, ByVal cb As System.AsyncCallback, ByVal data As Object) As System.IAsyncResult Implements System.Web.IHttpAsyncHandler.BeginProcessRequest
-        ' AspCompatBeginProcessRequest puts the request on the STA thread that AspCompatMode
-        ' requires. Handling the request through the plain synchronous path would skip it.
-        Return Me.AspCompatBeginProcessRequest(context, cb, data)
+        ' AsyncPageBeginProcessRequest stands in for AspCompatBeginProcessRequest, which Mono
+        ' does not have.
+        Return Me.AsyncPageBeginProcessRequest(context, cb, data)
     End Function
 
     <DebuggerNonUserCode()> _
     Public Overridable Sub EndProcessRequest(ByVal ar As System.IAsyncResult) Implements System.Web.IHttpAsyncHandler.EndProcessRequest
-        Me.AspCompatEndProcessRequest(ar)
+        Me.AsyncPageEndProcessRequest(ar)
     End Sub
 
     <DebuggerNonUserCode()> _

@@ -7,8 +7,8 @@ Imports System.Web.UI.HtmlControls
 Namespace Global.ASP
     ''' <summary>
     ''' Page class for recording a payment against an invoice. It builds the payment form as a
-    ''' control tree and renders the page shell and the per-user menu script around it. It runs in
-    ''' ASP compatibility mode because the menu permissions are read through COM ADO objects.
+    ''' control tree and renders the page shell and the per-user menu script around it. The menu
+    ''' permissions are read through ADO objects.
     ''' </summary>
     <System.Runtime.CompilerServices.CompilerGlobalScope()>
     Public Class facturacion_mantenimiento_facturas_pago_facturas_aspx
@@ -33,7 +33,7 @@ Namespace Global.ASP
             ' instances reuse them. FrameworkInitialize depends on __stringResource being set here
             ' before any literal segment is sliced from it.
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
+                __stringResource = ReadStringResource(GetType(facturacion_mantenimiento_facturas_pago_facturas_aspx))
                 ' An edit to any of these seven files invalidates the page, so a new include must
                 ' be added here and the array bound raised to match.
                 Dim dependencies(6) As String
@@ -50,9 +50,8 @@ Namespace Global.ASP
             ' ScriptTimeout is in seconds, so 30,000,000 s is about 347 days. In practice the
             ' request is not cut off by the script timeout.
             Me.Server.ScriptTimeout = 30000000
-            ' COM components such as ADODB created through Server.CreateObject need the
-            ' single-threaded apartment that this mode provides. BeginProcessRequest routes
-            ' through the AspCompat path for the same reason.
+            ' ADODB objects created through CreateObject need no single-threaded apartment.
+            ' BeginProcessRequest routes through the AsyncPage path, which gives none.
             Me.AspCompatMode = True
         End Sub
 
@@ -1037,14 +1036,13 @@ Namespace Global.ASP
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Public Overridable Function BeginProcessRequest(ByVal context As HttpContext, ByVal cb As AsyncCallback, ByVal data As Object) As IAsyncResult Implements IHttpAsyncHandler.BeginProcessRequest
-            ' The AspCompat path runs the request on a single-threaded apartment thread, which
-            ' Server.CreateObject for the ADO objects needs.
-            Return Me.AspCompatBeginProcessRequest(context, cb, data)
+            ' The AsyncPage path stands in for the AspCompat path, which Mono does not have.
+            Return Me.AsyncPageBeginProcessRequest(context, cb, data)
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Public Overridable Sub EndProcessRequest(ByVal ar As IAsyncResult) Implements IHttpAsyncHandler.EndProcessRequest
-            Me.AspCompatEndProcessRequest(ar)
+            Me.AsyncPageEndProcessRequest(ar)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>

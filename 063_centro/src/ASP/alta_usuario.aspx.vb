@@ -20,7 +20,7 @@ Partial Public Class usuarios_alta_usuario_aspx
         ' The string resource and the dependency list are built once and shared by every instance
         ' of this page type.
         If Not __initialized Then
-            __stringResource = Me.ReadStringResource()
+            __stringResource = ReadStringResource(GetType(usuarios_alta_usuario_aspx))
             ' New String(6) creates seven slots, indexes 0 through 6. Adding a dependency means
             ' enlarging the array.
             Dim dependencies As String() = New String(6) {}
@@ -38,9 +38,9 @@ Partial Public Class usuarios_alta_usuario_aspx
         ' long-running requests are effectively never cut off. It applies only when debugging is
         ' off.
         Me.Server.ScriptTimeout = 30000000
-        ' ASP compatibility mode runs the request on an STA thread. The ADO objects created with
-        ' Server.CreateObject in the render method depend on this. BeginProcessRequest routes
-        ' through the same mode.
+        ' ASP compatibility mode asks for an STA thread. The ADO objects created with
+        ' CreateObject in the render method need none. BeginProcessRequest routes
+        ' through the AsyncPage path, which gives none.
         Me.AspCompatMode = True
     End Sub
 
@@ -974,14 +974,13 @@ Partial Public Class usuarios_alta_usuario_aspx
 
     <DebuggerNonUserCode()>
     Public Overridable Function BeginProcessRequest(ByVal context As HttpContext, ByVal cb As AsyncCallback, ByVal data As Object) As IAsyncResult Implements IHttpAsyncHandler.BeginProcessRequest
-        ' Requests are handled through the ASP compatibility path so that the STA threading set in
-        ' the constructor applies.
-        Return Me.AspCompatBeginProcessRequest(context, cb, data)
+        ' Requests are handled through the AsyncPage path (Mono has no ASP compatibility path).
+        Return Me.AsyncPageBeginProcessRequest(context, cb, data)
     End Function
 
     <DebuggerNonUserCode()>
     Public Overridable Sub EndProcessRequest(ByVal ar As IAsyncResult) Implements IHttpAsyncHandler.EndProcessRequest
-        Me.AspCompatEndProcessRequest(ar)
+        Me.AsyncPageEndProcessRequest(ar)
     End Sub
 
     <DebuggerNonUserCode()>

@@ -26,7 +26,7 @@ Namespace Global.ASP
             ' Runs only while __initialized is False, which is on the first construction in the
             ' application domain.
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
+                __stringResource = ReadStringResource(GetType(usuarios_modifica_usuario_aspx))
                 ' The upper bound 6 gives seven slots, 0 to 6. Adding a dependency means raising
                 ' the bound.
                 Dim dependencies(6) As String
@@ -42,8 +42,8 @@ Namespace Global.ASP
             End If
             ' ScriptTimeout is in seconds. 30000000 s is about 347 days (30000000 / 86400).
             Me.Server.ScriptTimeout = 30000000
-            ' AspCompat runs the page on a single-threaded apartment thread, so apartment-threaded
-            ' COM objects such as the ADO objects made with Server.CreateObject can be used.
+            ' AspCompat asks for a single-threaded apartment thread; the AsyncPage entry points below
+            ' do not give one. The ADO objects made with CreateObject need none.
             Me.AspCompatMode = True
         End Sub
 
@@ -1006,14 +1006,14 @@ Namespace Global.ASP
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Public Overridable Function BeginProcessRequest(ByVal context As System.Web.HttpContext, ByVal cb As System.AsyncCallback, ByVal data As Object) As System.IAsyncResult Implements System.Web.IHttpAsyncHandler.BeginProcessRequest
-            ' Requests go through the AspCompat begin and end pair, which is what gives
-            ' AspCompatMode its effect.
-            Return Me.AspCompatBeginProcessRequest(context, cb, data)
+            ' Requests go through the AsyncPage begin and end pair (Mono has no AspCompat pair),
+            ' so AspCompatMode has no effect.
+            Return Me.AsyncPageBeginProcessRequest(context, cb, data)
         End Function
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Public Overridable Sub EndProcessRequest(ByVal ar As System.IAsyncResult) Implements System.Web.IHttpAsyncHandler.EndProcessRequest
-            Me.AspCompatEndProcessRequest(ar)
+            Me.AsyncPageEndProcessRequest(ar)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>

@@ -26,7 +26,7 @@ Namespace Global.ASP
             ' same application domain reuses them without rereading the resource or rebuilding the
             ' dependency list.
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
+                __stringResource = ReadStringResource(GetType(remoto_conductoresremoto_modifica_conductor_remoto_aspx))
                 ' In Visual Basic the number in parentheses is the last index, so (10) gives 11
                 ' slots, 0 through 10. Adding a dependency means raising this bound too, or the
                 ' extra assignment fails with an index error.
@@ -48,9 +48,9 @@ Namespace Global.ASP
             ' ScriptTimeout is measured in seconds. 30,000,000 s is about 347 days (30,000,000 /
             ' 86,400 ≈ 347.2).
             Server.ScriptTimeout = 30000000
-            ' AspCompatMode makes the page run on a single-threaded apartment thread.
-            ' BeginProcessRequest and EndProcessRequest below go through the AspCompat entry
-            ' points, which rely on this flag being set.
+            ' AspCompatMode asks for a single-threaded apartment thread.
+            ' BeginProcessRequest and EndProcessRequest below go through the AsyncPage entry
+            ' points, which do not give one.
             AspCompatMode = True
         End Sub
 
@@ -2291,14 +2291,13 @@ Namespace Global.ASP
         <DebuggerNonUserCode()>
         Public Overridable Function BeginProcessRequest(ByVal context As HttpContext, ByVal cb As AsyncCallback, ByVal data As Object) As IAsyncResult Implements IHttpAsyncHandler.BeginProcessRequest
             ' The class implements IHttpAsyncHandler, so ASP.NET calls this pair instead of
-            ' ProcessRequest. Both calls go through the AspCompat wrappers, so the page runs under
-            ' the mode set in the constructor.
-            Return AspCompatBeginProcessRequest(context, cb, data)
+            ' ProcessRequest. Both calls go through the AsyncPage wrappers (Mono has no AspCompat ones).
+            Return AsyncPageBeginProcessRequest(context, cb, data)
         End Function
 
         <DebuggerNonUserCode()>
         Public Overridable Sub EndProcessRequest(ByVal ar As IAsyncResult) Implements IHttpAsyncHandler.EndProcessRequest
-            AspCompatEndProcessRequest(ar)
+            AsyncPageEndProcessRequest(ar)
         End Sub
 
         <DebuggerNonUserCode()>

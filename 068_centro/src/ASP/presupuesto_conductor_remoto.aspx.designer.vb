@@ -18,7 +18,7 @@ Public Class remoto_conductoresremoto_presupuesto_conductor_remoto_aspx
     Public Sub New()
         Me.AppRelativeVirtualPath = "~/remoto/conductoresremoto/presupuesto_conductor_remoto.aspx"
         If Not __initialized Then
-            __stringResource = Me.ReadStringResource()
+            __stringResource = ReadStringResource(GetType(remoto_conductoresremoto_presupuesto_conductor_remoto_aspx))
             Dim dependencies(5) As String
             dependencies(0) = "~/remoto/conductoresremoto/presupuesto_conductor_remoto.aspx"
             dependencies(1) = "~/remoto/conductoresremoto/presupuesto_conductor_remoto.aspx.vb"
@@ -460,12 +460,12 @@ Public Class remoto_conductoresremoto_presupuesto_conductor_remoto_aspx
 
     <System.Diagnostics.DebuggerNonUserCode()>
     Public Overridable Function BeginProcessRequest(ByVal context As HttpContext, ByVal cb As AsyncCallback, ByVal data As Object) As IAsyncResult Implements IHttpAsyncHandler.BeginProcessRequest
-        Return AspCompatBeginProcessRequest(context, cb, data)
+        Return AsyncPageBeginProcessRequest(context, cb, data)
     End Function
 
     <System.Diagnostics.DebuggerNonUserCode()>
     Public Overridable Sub EndProcessRequest(ByVal ar As IAsyncResult) Implements IHttpAsyncHandler.EndProcessRequest
-        AspCompatEndProcessRequest(ar)
+        AsyncPageEndProcessRequest(ar)
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()>

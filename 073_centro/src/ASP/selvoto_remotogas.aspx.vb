@@ -21,7 +21,7 @@ Public Class remotogas_selvoto_remotogas_aspx
         ' only by the first instance in the application domain; later instances reuse them.
         Me.AppRelativeVirtualPath = "~/remotogas/selvoto_remotogas.aspx"
         If Not __initialized Then
-            __stringResource = Me.ReadStringResource()
+            __stringResource = ReadStringResource(GetType(remotogas_selvoto_remotogas_aspx))
             ' New String(12) gives thirteen slots, indexes 0 to 12. Adding a dependency means
             ' enlarging this bound.
             Dim dependencies As String() = New String(12) {}
@@ -43,9 +43,9 @@ Public Class remotogas_selvoto_remotogas_aspx
         End If
         ' The value is in seconds: 30,000,000 / 86,400 is about 347 days for this request.
         Server.ScriptTimeout = 30000000
-        ' Runs the request in a single-threaded apartment so the ADODB objects made through
-        ' Server.CreateObject in the render code can be used. BeginProcessRequest and
-        ' EndProcessRequest go through the AspCompat calls to honour this.
+        ' Asks for a single-threaded apartment, which the ADODB objects made through
+        ' CreateObject in the render code do not need. BeginProcessRequest and
+        ' EndProcessRequest go through the AsyncPage calls, which do not give one.
         AspCompatMode = True
     End Sub
 
@@ -504,14 +504,13 @@ Public Class remotogas_selvoto_remotogas_aspx
 
     <DebuggerNonUserCode()>
     Public Overridable Function BeginProcessRequest(ByVal context As HttpContext, ByVal cb As AsyncCallback, ByVal data As Object) As IAsyncResult Implements IHttpAsyncHandler.BeginProcessRequest
-        ' The asynchronous entry point goes through AspCompat so the request runs under the
-        ' apartment model set in the constructor.
-        Return Me.AspCompatBeginProcessRequest(context, cb, data)
+        ' The asynchronous entry point goes through AsyncPage (Mono has no AspCompat one).
+        Return Me.AsyncPageBeginProcessRequest(context, cb, data)
     End Function
 
     <DebuggerNonUserCode()>
     Public Overridable Sub EndProcessRequest(ByVal ar As IAsyncResult) Implements IHttpAsyncHandler.EndProcessRequest
-        Me.AspCompatEndProcessRequest(ar)
+        Me.AsyncPageEndProcessRequest(ar)
     End Sub
 
     <DebuggerNonUserCode()>
