@@ -12,6 +12,7 @@ run=$(cd "$run" && pwd)
 db=${CENTRO_DB:-$run/centro.db}
 
 CENTRO_RUN=$run "$repo/scripts/stop.sh" >/dev/null
+rm -f "$run"/*.log "$run"/*.out
 
 # wait_for PORT SECONDS PIDFILE: until PORT is listening (/proc/net), or its process ends.
 wait_for() {
@@ -37,15 +38,17 @@ else
   echo "start: warning: $sql is not built, no database" >&2
 fi
 
-# The settings 074's Global reads from HKLM\SOFTWARE\VELLARO\VELLARO (Mono keeps that key in this file).
-reg=/etc/mono/registry/LocalMachine/software/vellaro/vellaro
+# The settings 074's Global reads from HKLM\SOFTWARE\VELLARO\VELLARO. Mono keeps that key in
+# <registry>/LocalMachine/software/vellaro/vellaro/values.xml; <registry> is /etc/mono/registry unless
+# MONO_REGISTRY_PATH says otherwise: here $run/registry, so each run has its own SQL port.
+reg=$run/registry/LocalMachine/software/vellaro/vellaro
 mkdir -p "$reg"
 sed "s/@SQLPORT@/$sql_port/" "$repo/config/vellaro.values.xml" >"$reg/values.xml"
 mkdir -p "$repo/site/temporales"
 
 # The site under Mono; vbnc (stubs/) compiles the VB markup.
 mkdir -p "$run/tmp"
-TMPDIR=$run/tmp PATH=$repo/stubs:$PATH MONO_IOMAP=all setsid fastcgi-mono-server4 /applications=/centro:"$repo/site/" \
+MONO_REGISTRY_PATH=$run/registry TMPDIR=$run/tmp PATH=$repo/stubs:$PATH MONO_IOMAP=all setsid fastcgi-mono-server4 /applications=/centro:"$repo/site/" \
   /socket=tcp:127.0.0.1:"$fcgi_port" /logfile="$run/fastcgi.log" /loglevels=Standard \
   >"$run/fastcgi.out" 2>&1 </dev/null &
 echo $! >"$run/fastcgi.pid"
@@ -83,10 +86,10 @@ nginx -p "$run/nginx" -e "$run/nginx-error.log" -c "$run/nginx.conf"
 for i in $(seq 50); do [ -s "$run/nginx.pid" ] && break; sleep 0.1; done
 wait_for "$http_port" 10 "$run/nginx.pid"
 
-# The first request starts the application (Mono compiles Global.asax), so it may take a while.
-for ((i = 0; i < 180; i++)); do
-  timeout 60 bash -c 'exec 3<>/dev/tcp/127.0.0.1/$0 && printf "GET /centro/ HTTP/1.0\r\n\r\n" >&3 && head -c 5 <&3 | grep -q HTTP' "$http_port" 2>/dev/null && break
+# The first request starts the application and compiles the folder's markup, so it may take a while.
+end=$((SECONDS + 300))
+until timeout $((end - SECONDS)) bash -c 'exec 3<>/dev/tcp/127.0.0.1/$0 && printf "GET /centro/ HTTP/1.0\r\n\r\n" >&3 && head -c 5 <&3 | grep -q HTTP' "$http_port" 2>/dev/null; do
+  ((SECONDS < end)) || { echo "start: http://127.0.0.1:$http_port/centro/ does not answer" >&2; exit 1; }
   sleep 1
 done
-[ $i -lt 180 ] || { echo "start: http://127.0.0.1:$http_port/centro/ does not answer" >&2; exit 1; }
 echo "http://127.0.0.1:$http_port/centro/index.aspx"

@@ -115,7 +115,7 @@ Public Class ServiciosWebTests
         Dim b = New Navegador(S).Entrar(S.NuevoId("81"), S.NuevoUsuario(91, 13))
         b.Abrir("jalvero/operacion/importarmovimientos/importar_ventas_selvoto.aspx")
         Assert.Contains(">E931<", b.Html)
-        b.Publicar(New Dictionary(Of String, String) From {{"ddEstacion", "931"}, {"CFechaInicial", Now.ToString("MM/dd/yyyy")}, {"CHoraInicial", "0800"}}, "btnBuscar")
+        b.Publicar(New Dictionary(Of String, String) From {{"ddEstacion", "931"}, {"CFechaInicial", Now.ToString("dd/MM/yyyy")}, {"CHoraInicial", "0800"}}, "btnBuscar")
         Assert.Null(b.Redireccion)
         Assert.Matches("<option selected=""selected"" value=""931""", b.Html)
     End Sub
