@@ -9,9 +9,9 @@ Public Class Sitio
 
     Public Shared ReadOnly Raiz As String = BuscarRaiz()
     Public ReadOnly PuertoHttp As Integer = PuertoLibre()
-    ' SQL Server's own port: the web services reach the database through Variables.ServidorSQL, which
-    ' holds the registry value only after a browser session has started.
-    Public ReadOnly PuertoSql As Integer = 1433
+    ' SQL Server's own port unless CENTRO_SQL_PORT says otherwise: the web services reach the database
+    ' through Variables.ServidorSQL, which holds the registry value only after a browser session has started.
+    Public ReadOnly PuertoSql As Integer = CInt(If(Environment.GetEnvironmentVariable("CENTRO_SQL_PORT"), "1433"))
     Public ReadOnly Carpeta As String = Path.Combine(Path.GetTempPath(), "centro-pruebas-" & Guid.NewGuid().ToString("N").Substring(0, 8))
 
     Public Sub New()
