@@ -166,7 +166,7 @@ Public Class abono_cargo_empresa
                 Tabla = 107
                 Titulo = "Se Completo la Transaccion de Abono a la Empresa: " & Trim(CRazonSocial.Text)
             Case 1  'Cargo a la Empresa
-                Movimiento = "Exec CargoEmpresa 0, @NumEmpresa, @NumUsuario, @Monto, @Descripcion"
+                Movimiento = "Exec CargoEmpresa 0, @NumEmpresa, @NumUsuario, @Fecha, @Monto, @Descripcion"
                 Tabla = 108
                 Titulo = "Se Completo la Transaccion de Cargo a la Empresa: " & Trim(CRazonSocial.Text)
         End Select
@@ -174,6 +174,7 @@ Public Class abono_cargo_empresa
         Command.Parameters.AddWithValue("@NumUsuario", CStr(Selvoto.NumUsuario))
         Command.Parameters.AddWithValue("@Monto", CMonto.Text)
         Command.Parameters.AddWithValue("@Descripcion", CDescripcion.Text)
+        Command.Parameters.AddWithValue("@Fecha", Now)
         Try
             Command.CommandText = Movimiento
             Command.ExecuteNonQuery()
