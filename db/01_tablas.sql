@@ -122,7 +122,7 @@ GO
 CREATE TABLE dbo.TProductos (
  Producto smallint IDENTITY(1,1) NOT NULL PRIMARY KEY, Codigo varchar(10) NULL, Descripcion varchar(50) NULL,
  Precio money NULL DEFAULT 0, PrecioFact money NULL DEFAULT 0, Tipo int NULL DEFAULT 0,
- Disponibles int NULL DEFAULT 0, FolioVales int NULL DEFAULT 0, ClavePemex varchar(20) NULL)
+ Disponibles int NULL DEFAULT 0, FolioVales int NULL DEFAULT 0, ClavePemex varchar(20) NULL DEFAULT '')
 GO
 CREATE TABLE dbo.TProductosAut (TipoRegistro char(1) NOT NULL, NumRegistro int NOT NULL, Producto smallint NOT NULL)
 GO

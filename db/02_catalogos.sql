@@ -57,6 +57,9 @@ GO
 INSERT INTO dbo.TConfiguracionFE (Variable, Valor) VALUES ('MANTENIMIENTOFACTURASCREDITO','1'),('DESGLOSEIEPS','0'),
  ('RUTAXML','/tmp'),('RUTAPDF','/tmp')
 GO
+-- The fuels are products 1, 2 and 3 (manejo_productos keeps them, other pages read product 1's price).
+INSERT INTO dbo.TProductos (Codigo, Descripcion, Tipo) VALUES ('1','MAGNA',1),('2','PREMIUM',1),('3','DIESEL',1)
+GO
 -- The service centre (index.aspx reads it; its IVA is what dbo.DameIVA answers).
 INSERT INTO dbo.TCentrosSelvoto (NumCentro, Siglas, RazonSocial, Direccion, Colonia, Ciudad, Estado, CodigoPostal, Telefono, Fax, RFC, Puerto, IVA, FolioBitacora)
  VALUES (1,'CENTRO','CENTRO','DOMICILIO','CENTRO','CIUDAD',9,'00000','0','0','XAXX010101000','80',16,1)

@@ -1,5 +1,4 @@
-<%@ Page Language="vb" AutoEventWireup="false" ASPCompat="true" Debug="true" Inherits="centro.alta_producto" CodeFile="alta_producto.aspx.vb"%>
-<%@ Reference Page="~/comunes/sql.aspx" %>
+<%@ Page Language="vb" AutoEventWireup="false" ASPCompat="true" Debug="true" Inherits="centro.alta_producto" CodeBehind="alta_producto.aspx.vb"%>
 <HTML>
 	<HEAD>
 		<TITLE>Centro Computarizado de Servicios</TITLE>
@@ -155,7 +154,6 @@ End While
 		if (window != window.top)
 					top.location.href = location.href;
 
-        <!--
         }
 		
 		with(milonic=new menuname("empresas")){
@@ -407,7 +405,6 @@ End While
 		</script>
 	</HEAD>
 	<body>
-		<!-- #include file="../../../comunes/arriba.asp" -->
 		<br>
 		<br>
 		<form id="forma" name="forma" onsubmit="subm();" runat="server">
