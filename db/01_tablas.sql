@@ -130,7 +130,7 @@ CREATE TABLE dbo.TEstaciones (
  NumEs int NOT NULL PRIMARY KEY, Siglas varchar(20) NULL, RazonSocial varchar(100) NULL, Direccion varchar(100) NULL,
  Colonia varchar(50) NULL, Ciudad varchar(50) NULL, Estado int NULL DEFAULT 0, CodigoPostal varchar(10) NULL,
  Telefono varchar(30) NULL, Fax varchar(30) NULL, RFC varchar(20) NULL, DireccionIP varchar(50) NULL,
- Puerto varchar(10) NULL, DirIPConexion varchar(50) NULL, FechaConexion datetime NULL,
+ Puerto varchar(10) NULL, DirIPConexion varchar(50) NULL, FechaConexion datetime NULL DEFAULT GETDATE(),
  Opciones varchar(10) NULL DEFAULT '0000000000', ClavePemex varchar(20) NULL)
 GO
 CREATE TABLE dbo.TPosCarga (

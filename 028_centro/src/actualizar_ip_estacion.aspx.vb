@@ -162,7 +162,7 @@ Public Class actualizar_ip_estacion
 
     Private Sub BtnBuscarEnVellaro_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnBuscarEnVellaro.Click
         Dim resultado As String
-        resultado = Codificar.StringGetWebPage("http://www.proveedor-estaciones.example/selvoto/dame_ip_estacion.aspx?NumEs=" & LNumEs.Text, 5000)
+        resultado = Codificar.StringGetWebPage(System.Configuration.ConfigurationManager.AppSettings("SitioVellaro") & "dame_ip_estacion.aspx?NumEs=" & LNumEs.Text, 5000)
         Dim partes As Array = Split(resultado, ":")
         If partes(0) = "Direccion" Then
             CDirIPConexion.Text = partes(1)

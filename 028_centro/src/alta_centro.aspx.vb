@@ -85,7 +85,7 @@ Partial Public Class alta_centro
     End Sub
 #End Region
 #Region "No Aceptar"
-    Private Sub BtnCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCancelar.Click
         Response.Redirect("/centro/selvoto.asp")
     End Sub
 #End Region

@@ -1,13 +1,12 @@
-<%@ Page Language="VB" AutoEventWireup="false" AspCompat="true" Inherits="centro.actualizar_ip_estacion" CodeFile="actualizar_ip_estacion.aspx.vb" CodeBehind="actualizar_ip_estacion.aspx.vb" %>
+<%@ Page Language="VB" AutoEventWireup="false" AspCompat="true" Inherits="centro.actualizar_ip_estacion" CodeBehind="actualizar_ip_estacion.aspx.vb" %>
 <%@ import Namespace="System.Collections" %>
 <%@ import Namespace="System.Configuration"%>
+<%@ import Namespace="Microsoft.VisualBasic"%>
 
 <html>
 	<head>
 		<LINK rel="stylesheet" type="text/css" href="/estilos.css">
         <link href="/centro/mask/jquery.mask.css" rel="stylesheet" type="text/css" />
-		<!--#include virtual="/comunes/menu_arriba.asp"-->					
-		<!--#include virtual="/comunes/sql.aspx"-->	
         <script type="text/javascript" src="/jquery.min.js"></script>
         <script type="text/javascript" src="/centro/mask/jquery.mask.js"></script>
 					
@@ -159,7 +158,7 @@
 				PuedeProductosBaja=true
 		end select
 		RecuperaOpciones.movenext
-	wend
+	End While
 	RecuperaOpciones.close
 	
 	'Obtenemos la configuracion FE de la empresa
@@ -181,7 +180,7 @@
             Session("MetodoFacturacionE") = ""
         End If            
 		RecuperaFE.movenext
-	Wend
+	End While
 	RecuperaFE.close
 
 	DIM PuedeModificarManual
@@ -490,7 +489,7 @@ aI("showmenu=centro;text=Centro;");
 		</script>
 	</HEAD>
 	<body id="Cuerpo" runat="server">
-		<!--#include virtual="/comunes/arriba.asp"--><br>
+		<br>
 		<br>
 		<form id="forma" name="forma" onsubmit='subm();' runat="server">
 			<input type="hidden" id="idenvalidar" name="idenvalidar" runat="server">
