@@ -211,7 +211,7 @@ Public Class comunes_error_aspx
                 vbTab & vbTab & vbTab & "</tr>" & vbCrLf &
                 vbTab & vbTab & vbTab & "<tr>" & vbCrLf &
                 vbTab & vbTab & vbTab & vbTab & "<td><font color=""red"">" & vbCrLf &
-                vbTab & vbTab & vbTab & vbTab & vbTab & vbTab)
+                vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "<input onclick=""")
         ' A "back" value of "0" goes to the start page instead of moving through the history.
         If Request("back") = "0" Then
             Response.Write("location='/centro/selvoto.aspx';")

@@ -1,5 +1,4 @@
-<%@ Register TagPrefix="uc1" TagName="sql" Src="sql.aspx" %>
-<%@ Page Language="vb" AutoEventWireup="false" CodeFile="comprobante_presupuesto.aspx.vb" Inherits="centro.comprobante_presupuesto"%>
+<%@ Page Language="vb" AutoEventWireup="false" CodeBehind="comprobante_presupuesto.aspx.vb" Inherits="centro.comprobante_presupuesto"%>
 <%@ Import Namespace="System.Data.SqlClient" %>
 <!DOCTYPE HTML PUBLIC "-//W3C//DTD HTML 4.0 Transitional//EN">
 <HTML>
