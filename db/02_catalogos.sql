@@ -36,9 +36,9 @@ INSERT INTO dbo.TTipoVenta (TipoVenta, Descripcion) VALUES (0,'CONTADO'),(1,'CRE
 GO
 -- Fields of the conventional invoice layout (Facturas.ImprimirFacturaConvencional: Select <Seleccionar> as <Igual> From <Tabla>).
 INSERT INTO dbo.TElementosFact (NumElementoFact, Descripcion, Tipo, Seleccionar, Tabla, Igual) VALUES
- (1,'Razon Social',0,'RazonSocial','TEmpresas','RazonSocial'),(2,'RFC',0,'RFC','TEmpresas','RFC'),
- (3,'Direccion',0,'Direccion','TEmpresas','Direccion'),(4,'Colonia',0,'Colonia','TEmpresas','Colonia'),
- (5,'Ciudad',0,'Ciudad','TEmpresas','Ciudad'),(6,'Codigo Postal',0,'CodigoPostal','TEmpresas','CodigoPostal'),
+ (1,'Razon Social',1,'RazonSocial','TEmpresas','RazonSocial'),(2,'RFC',1,'RFC','TEmpresas','RFC'),
+ (3,'Direccion',1,'Direccion','TEmpresas','Direccion'),(4,'Colonia',1,'Colonia','TEmpresas','Colonia'),
+ (5,'Ciudad',1,'Ciudad','TEmpresas','Ciudad'),(6,'Codigo Postal',1,'CodigoPostal','TEmpresas','CodigoPostal'),
  (7,'Fecha',1,'',NULL,NULL),(8,'Articulos',1,'',NULL,NULL),(9,'Subtotal',1,'',NULL,NULL),(10,'IVA',1,'',NULL,NULL),
  (11,'Total',1,'',NULL,NULL),(12,'Importe con Letra',1,'',NULL,NULL)
 GO

@@ -494,7 +494,7 @@ Partial Public Class formato_factura
 
         ' The preview is built only after the commit and the connection close, so a printing
         ' failure never undoes the saved layout.
-        If IsNumeric(numfact) And IsNumeric(numserie) Then
+        If numfact > 0 And numserie > 0 Then
             strSalida = Facturas.ImprimirFactura(conex, numfact.ToString, numserie.ToString, CIVA.Text, Now, False, Application("BD_FEC"), False, False)
             Try
                 ' ImprimirFactura returns "0" or "1" to signal failure; any other string is the

@@ -146,7 +146,7 @@ Public Class formatos
             ' and its backslashes are turned into forward slashes for the query string.
             If Request("MostrarFactura") = "1" Then
                 Response.Write("<script>" _
-                & "window.open('/centro/radecexe/wfm.dll/Archivo?archivo=" & Replace(Server.MapPath("\centro\temporales\FacturaPrevia.txt"), "\", "/") & "','FacturaPrevia','resizable=no,width=1024,height=700,left=0,top=0');" _
+                & "window.open('/centro/radecexe/wfm.dll/Archivo?archivo=" & Replace(Server.MapPath(Application("FolderFacturas") & "FacturaPrevia.txt"), "\", "/") & "','FacturaPrevia','resizable=no,width=1024,height=700,left=0,top=0');" _
                 & "</script>")
             End If
         End If
