@@ -20,6 +20,7 @@ class Session : IDisposable
     public long RowCount;
     public int LastError, TranCount;
     long tranId;
+    bool beginPending; // BEGIN IMMEDIATE waits for the first write: reads in a transaction lock nothing, as under READ COMMITTED
     int tryDepth;
     public Dictionary<string, FuncDef> Functions = new(StringComparer.OrdinalIgnoreCase);
     readonly Dictionary<string, TableInfo> schema = new(StringComparer.OrdinalIgnoreCase);
@@ -45,7 +46,7 @@ class Session : IDisposable
     public void Reset()
     {
         Dmy = false; NoCount = false;
-        if (TranCount > 0) { Sql("ROLLBACK"); TranCount = 0; }
+        if (TranCount > 0) { if (!beginPending) Sql("ROLLBACK"); TranCount = 0; beginPending = false; }
         var temps = new List<string>();
         using (var c = new SqliteCommand("SELECT name FROM sqlite_temp_master WHERE type = 'table'", Db))
         using (var r = c.ExecuteReader()) while (r.Read()) temps.Add(r.GetString(0));
@@ -187,17 +188,17 @@ class Session : IDisposable
     // ---------- transactions ----------
     public void BeginTran()
     {
-        if (TranCount++ == 0) { Sql("BEGIN IMMEDIATE"); Out.TranEnv(8, ++tranId); }
+        if (TranCount++ == 0) { beginPending = true; Out.TranEnv(8, ++tranId); }
     }
     public void CommitTran(bool all = false)
     {
         if (TranCount == 0) throw new SqlError(3902, "The COMMIT TRANSACTION request has no corresponding BEGIN TRANSACTION.", false);
-        if (--TranCount == 0 || all) { TranCount = 0; Sql("COMMIT"); Out.TranEnv(9, tranId); }
+        if (--TranCount == 0 || all) { TranCount = 0; if (!beginPending) Sql("COMMIT"); beginPending = false; Out.TranEnv(9, tranId); }
     }
     public void RollbackTran()
     {
         if (TranCount == 0) throw new SqlError(3903, "The ROLLBACK TRANSACTION request has no corresponding BEGIN TRANSACTION.", false);
-        TranCount = 0; Sql("ROLLBACK"); Out.TranEnv(10, tranId);
+        TranCount = 0; if (!beginPending) Sql("ROLLBACK"); beginPending = false; Out.TranEnv(10, tranId);
     }
 
     // ---------- statements ----------
@@ -221,6 +222,8 @@ class Session : IDisposable
 
     Flow Exec(TSqlStatement st, Ctx c)
     {
+        if (beginPending && st is not (SelectStatement { Into: null } or DeclareVariableStatement or SetVariableStatement or IfStatement or WhileStatement or BeginEndBlockStatement
+            or TryCatchStatement or ReturnStatement or ExecuteStatement or PrintStatement or PredicateSetStatement or SetCommandStatement or TransactionStatement)) { beginPending = false; Sql("BEGIN IMMEDIATE"); }
         switch (st)
         {
             case SelectStatement ss: Select(ss, c); break;
