@@ -15,7 +15,7 @@ GO
 CREATE TABLE dbo.TUsuarios (
  NumUsuario int IDENTITY(1,1) NOT NULL PRIMARY KEY, Identificador varchar(16) NULL, Nombre varchar(60) NULL,
  SobreNombre varchar(20) NULL, EstadoOper int NULL DEFAULT 1, FechaCadMovs datetime NULL,
- OpcionesRemoto varchar(10) NULL DEFAULT '0000000000', Clave varchar(20) NULL)
+ OpcionesRemoto varchar(10) NULL DEFAULT '0000000000', Clave varchar(30) NULL)
 GO
 CREATE TABLE dbo.TOpciones (Opcion int NOT NULL PRIMARY KEY, Descripcion varchar(60) NULL, Nivel int NULL DEFAULT 0)
 GO

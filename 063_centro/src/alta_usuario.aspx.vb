@@ -157,9 +157,9 @@ Public Class alta_usuario
         Dim ArregloOpc As Array
         Dim I As Integer
 
-        Dim FechaArrojada As String = DateAdd(DateInterval.Day, CDias.Text, CDate("28-01-1979"))
-        FechaArrojada = DateAdd(DateInterval.Hour, Left(CHoras.Text, 2), CDate(FechaArrojada))
-        FechaArrojada = DateAdd(DateInterval.Minute, Right(CHoras.Text, 2), CDate(FechaArrojada))
+        Dim FechaArrojada As String = DateAdd(DateInterval.Day, CDbl(CDias.Text), CDate("28-01-1979"))
+        FechaArrojada = DateAdd(DateInterval.Hour, CDbl(Left(CHoras.Text, 2)), CDate(FechaArrojada))
+        FechaArrojada = DateAdd(DateInterval.Minute, CDbl(Right(CHoras.Text, 2)), CDate(FechaArrojada))
         FechaArrojada = Fechas.FechaHora(FechaArrojada)
 
         Dim DRSelect As SqlClient.SqlDataReader
@@ -242,6 +242,7 @@ Public Class alta_usuario
 
         '-- Se insertan las Opciones Autorizadas
         ArregloOpc = Split(Request.Item("OpcionesAut"), ",")
+        If Request.Item("OpcionesAut") = "" Then ArregloOpc = New String() {}
         For I = 0 To ArregloOpc.Length - 1
             Try
                 Comando.CommandText = "Insert Into TOpcionesAut Values (" & NumUsuAux.ToString & ",@Opcion)"

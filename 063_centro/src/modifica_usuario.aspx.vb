@@ -236,9 +236,9 @@ Partial Class modifica_usuario
 
         Dim Cadena As String 'cadena de inicializacion
         Cadena = Application("Conexion")
-        Fechas1 = DateAdd(DateInterval.Day, CDias.Text, CDate("28-01-1979"))
-        Fechas1 = DateAdd(DateInterval.Hour, Left(CHoras.Text, 2), CDate(Fechas1))
-        Fechas1 = DateAdd(DateInterval.Minute, Right(CHoras.Text, 2), CDate(Fechas1))
+        Fechas1 = DateAdd(DateInterval.Day, CDbl(CDias.Text), CDate("28-01-1979"))
+        Fechas1 = DateAdd(DateInterval.Hour, CDbl(Left(CHoras.Text, 2)), CDate(Fechas1))
+        Fechas1 = DateAdd(DateInterval.Minute, CDbl(Right(CHoras.Text, 2)), CDate(Fechas1))
         Fechas1 = FechaHora(Fechas1)
 
         Dim Transaccion As SqlClient.SqlTransaction

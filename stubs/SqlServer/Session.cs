@@ -45,7 +45,7 @@ class Session : IDisposable
     public void Reset()
     {
         Dmy = false; NoCount = false;
-        if (TranCount > 0) { Sql("ROLLBACK"); TranCount = 0; }
+        if (TranCount > 0) { End("ROLLBACK"); TranCount = 0; }
         var temps = new List<string>();
         using (var c = new SqliteCommand("SELECT name FROM sqlite_temp_master WHERE type = 'table'", Db))
         using (var r = c.ExecuteReader()) while (r.Read()) temps.Add(r.GetString(0));
@@ -185,19 +185,24 @@ class Session : IDisposable
     }
 
     // ---------- transactions ----------
+    // SQLite's write lock is taken at the transaction's first write, not at BEGIN: as on SQL Server
+    // (read committed), a transaction that has only read holds nothing, even if it is never ended.
+    bool begun;
+    void Write() { if (TranCount > 0 && !begun) { Sql("BEGIN IMMEDIATE"); begun = true; } }
+    void End(string sql) { if (begun) Sql(sql); begun = false; }
     public void BeginTran()
     {
-        if (TranCount++ == 0) { Sql("BEGIN IMMEDIATE"); Out.TranEnv(8, ++tranId); }
+        if (TranCount++ == 0) Out.TranEnv(8, ++tranId);
     }
     public void CommitTran(bool all = false)
     {
         if (TranCount == 0) throw new SqlError(3902, "The COMMIT TRANSACTION request has no corresponding BEGIN TRANSACTION.", false);
-        if (--TranCount == 0 || all) { TranCount = 0; Sql("COMMIT"); Out.TranEnv(9, tranId); }
+        if (--TranCount == 0 || all) { TranCount = 0; End("COMMIT"); Out.TranEnv(9, tranId); }
     }
     public void RollbackTran()
     {
         if (TranCount == 0) throw new SqlError(3903, "The ROLLBACK TRANSACTION request has no corresponding BEGIN TRANSACTION.", false);
-        TranCount = 0; Sql("ROLLBACK"); Out.TranEnv(10, tranId);
+        TranCount = 0; End("ROLLBACK"); Out.TranEnv(10, tranId);
     }
 
     // ---------- statements ----------
@@ -221,6 +226,7 @@ class Session : IDisposable
 
     Flow Exec(TSqlStatement st, Ctx c)
     {
+        if (st is InsertStatement or UpdateStatement or DeleteStatement or CreateTableStatement or DropTableStatement or SelectStatement { Into: not null }) Write();
         switch (st)
         {
             case SelectStatement ss: Select(ss, c); break;
