@@ -333,7 +333,7 @@ Public Class listar_conductores
             Command.CommandText = Sql
             Command.ExecuteNonQuery()
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-2&err=374&ref2=" + CLocalizacion.Value + "&error==" + Err.Description + "&sql=" + Sql)
+            Response.Redirect(Application("PaginaError") + "?back=-2&err=374&ref2=" + CLocalizacion.Value + "&error=" + Err.Description + "&sql=" + Sql)
         End Try
 
         'Grabar sobre la bitacora
