@@ -72,3 +72,9 @@ INSERT INTO dbo.TOpcionesAut (NumUsuario, Opcion) SELECT 1, Opcion FROM dbo.TOpc
 GO
 INSERT INTO dbo.TIdentificadores (Identificador, TipoIden, TLocalizacionId, NumProp, Firma) VALUES ('0000000000A1',0,7,1,0)
 GO
+-- Series 0, shared by every centre (NumCentro 0): a workstation's "no series" (TEstacionesTrabajo.NumSerie1/2
+-- default 0; the workstation pages offer it and read its description, selecciona_impresora leaves it out).
+SET IDENTITY_INSERT dbo.TSeriesFact ON
+INSERT INTO dbo.TSeriesFact (NumSerie, NumCentro, Descripcion, NumFacturaSerie) VALUES (0, 0, 'NINGUNA', 0)
+SET IDENTITY_INSERT dbo.TSeriesFact OFF
+GO

@@ -226,7 +226,7 @@ Public Class alta_estacion_trabajo
       Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=59" & "&error=" & Err.Description & "&sql=" & cadenasql)
     End Try
   End Sub
-  Private Sub CSerie2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CSerie1.SelectedIndexChanged
+  Private Sub CSerie2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CSerie2.SelectedIndexChanged
     Dim adaptador As SqlClient.SqlDataAdapter
     Dim Serie As Integer
     Dim conexion As SqlClient.SqlConnection
