@@ -64,6 +64,11 @@ GO
 INSERT INTO dbo.TCentrosSelvoto (NumCentro, Siglas, RazonSocial, Direccion, Colonia, Ciudad, Estado, CodigoPostal, Telefono, Fax, RFC, Puerto, IVA, FolioBitacora)
  VALUES (1,'CENTRO','CENTRO','DOMICILIO','CENTRO','CIUDAD',9,'00000','0','0','XAXX010101000','80',16,1)
 GO
+-- The placeholder driver and vehicle that movements point to once theirs have left (transfiere_depto).
+INSERT INTO dbo.TConductores (NumEmpresa, NumDepto, Nombre, SobreNombre) VALUES (0,0,'BORRADO.','borrado.')
+GO
+INSERT INTO dbo.TVehiculos (NumEmpresa, NumDepto, Descripcion, Placas) VALUES (0,0,'BORRADO.','borrado.')
+GO
 -- First administrator: Identificador 0000000000A1, active, every option; FechaCadMovs = 1979-01-28 + 30 days (movements up to 30 days back).
 INSERT INTO dbo.TUsuarios (Identificador, Nombre, SobreNombre, EstadoOper, FechaCadMovs, OpcionesRemoto, Clave)
  VALUES ('0000000000A1','ADMINISTRADOR','ADMIN',1,'19790227','1111111111','')
