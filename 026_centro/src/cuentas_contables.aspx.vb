@@ -217,7 +217,7 @@ Public Class cuentas_contables : Inherits System.Web.UI.Page
             ComandoCenRad.Parameters.AddWithValue("@Descripcion", CType(e.Item.FindControl("CDescripcion"), TextBox).Text)
             ComandoCenRad.ExecuteNonQuery()
         Catch
-            Response.Redirect(Application("PaginaError") & "?back=-1&err=118&ref=Actualizacion de Serie: " & CType(e.Item.FindControl("CDescripcion"), TextBox).Text & "&error=" & Err.Description & "&sql=" & XConsultaSQL)
+            Response.Redirect(Application("PaginaError") & "?back=-1&err=118&ref=Actualizacion de Serie: " & CType(e.Item.FindControl("CDescripcion"), TextBox).Text & CType(e.Item.FindControl("CNumFacturaSerie"), TextBox).Text & "&error=" & Err.Description & "&sql=" & XConsultaSQL)
         End Try
         ' Edit mode is left only after both the update and the log entry succeed.
         DatosCuentas.EditItemIndex = -1
