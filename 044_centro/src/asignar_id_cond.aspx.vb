@@ -151,7 +151,6 @@ Partial Class asignar_id_cond
             IdentificadorBD = Lector("Identificador")
         Catch
             Lector.Close()
-            Transacción.Rollback()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=161&ref=" & CNumConductor.Text & "&ref2=Probablemente haya sido Borrado" & "&error=" & Err.Description & "&sql=" & SQL)
         End Try
         Lector.Close()
@@ -167,8 +166,6 @@ Partial Class asignar_id_cond
                 SQL = Lector("Identificador")
                 Lector.Close()
             Catch
-                Lector.Close()
-                Transacción.Rollback()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=359&ref=" & CIdentificador.Text & "&error=" & Err.Description & "&sql=" & SQL)
             End Try
 

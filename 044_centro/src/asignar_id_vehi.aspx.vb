@@ -118,7 +118,6 @@ Partial Class asignar_id_vehi
             Identificador = dr("Identificador")
         Catch
             If dr IsNot Nothing Then dr.Close()
-            trans.Rollback()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=162&ref=" + CNumVehiculo.Text + "&ref2=Probablemente haya sido Borrado&error=" + Err.Description + "&sql=" + Sql)
         End Try
         dr.Close()
@@ -133,8 +132,6 @@ Partial Class asignar_id_vehi
                 Sql = dr("Identificador")
                 dr.Close()
             Catch
-                If dr IsNot Nothing Then dr.Close()
-                trans.Rollback()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=359&ref=" + CIdentificador.Text + "&error=" + Err.Description + "&sql=" + Sql)
             End Try
             Try
