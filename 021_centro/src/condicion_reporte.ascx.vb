@@ -54,9 +54,9 @@ Partial Class condicion_reporte
                             FechaFinal = Fechas(1)
 
                             Me.CFechaInicial.Value = FormatDateTime(FechaInicial, DateFormat.ShortDate)
-                            Me.CHoraInicial.Text = FormatDateTime(FechaInicial, DateFormat.ShortTime)
+                            Me.CHoraInicial.Text = Hora4(FormatDateTime(FechaInicial, DateFormat.ShortTime))
                             Me.CFechaFinal.Value = FormatDateTime(FechaFinal, DateFormat.ShortDate)
-                            Me.CHoraFinal.Text = FormatDateTime(FechaFinal, DateFormat.ShortTime)
+                            Me.CHoraFinal.Text = Hora4(FormatDateTime(FechaFinal, DateFormat.ShortTime))
                         End If
 
                     Case "<", ">", "<=", "=<", ">=", "=>"
@@ -66,7 +66,7 @@ Partial Class condicion_reporte
                         CHora.Text = Hora4(FormatDateTime(Fecha1, DateFormat.ShortTime))
                         If ValorCondicion <> "" Then
                             CFecha.Value = FormatDateTime(CDate(ValorCondicion), DateFormat.ShortDate)
-                            CHora.Text = FormatDateTime(CDate(ValorCondicion), DateFormat.ShortTime)
+                            CHora.Text = Hora4(FormatDateTime(CDate(ValorCondicion), DateFormat.ShortTime))
                         End If
 
                 End Select
