@@ -1,6 +1,4 @@
-<%@ Page Language="vb" AutoEventWireup="false" AspCompat="true" CodeFile="movimientos_estaciones.aspx.vb" Inherits="centro.movimientos_estaciones" %>
-<!--#include file="/comunes/sql.aspx"-->
-<!--#include file="/comunes/idents.asp"-->
+<%@ Page Language="vb" AutoEventWireup="false" AspCompat="true" CodeBehind="movimientos_estaciones.aspx.vb" Inherits="centro.movimientos_estaciones" %>
 <HTML>
 	<HEAD>
 		<LINK href="/centro/css/Estilo1.css" rel="stylesheet"></LINK>
