@@ -107,7 +107,7 @@ Partial Class alta_empresa_facturacion
         If cn.State = ConnectionState.Open Then cn.Close()
     End Sub
 
-    Private Sub BtnCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCancelar.Click
         Response.Redirect("/centro/selvoto.asp")
     End Sub
 

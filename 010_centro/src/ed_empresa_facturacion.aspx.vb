@@ -102,7 +102,7 @@ Public Class ed_empresa_facturacion
                 CColonia.Text = Trim(DataReader.Item("Colonia"))
                 CCodigoPostal.Text = Trim(DataReader.Item("CodigoPostal"))
                 CRFC.Text = Left(DataReader.Item("RFC"), 13).Trim
-                CRFC2.Text = Right(DataReader.Item("RFC"), 5).Trim
+                CRFC2.Text = Mid(DataReader.Item("RFC"), 14, 5).Trim
                 CEmail.Text = Trim(DataReader.Item("Email"))
                 Try
                     CCURP.Text = Trim(DataReader.Item("CURP"))

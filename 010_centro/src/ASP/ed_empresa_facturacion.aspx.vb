@@ -8,6 +8,7 @@ Namespace Global.ASP
 
 <System.Runtime.CompilerServices.CompilerGlobalScope()>
 Partial Public Class facturacion_ed_empresa_facturacion_aspx
+    Inherits centro.ed_empresa_facturacion
     Implements System.Web.IHttpAsyncHandler
 
     Private Shared __initialized As Boolean
