@@ -5,9 +5,4 @@ Partial Public Class modifica_empresa
         MyBase.New()
     End Sub
 
-    '''<summary>
-    '''Control EstacionesDisp.
-    '''</summary>
-    Protected EstacionesDisp As New Global.System.Web.UI.HtmlControls.HtmlSelect()
-
 End Class
