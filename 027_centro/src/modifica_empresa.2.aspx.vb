@@ -63,32 +63,25 @@ Partial Public Class modifica_empresa
             If IsNumeric(Rs("RazonSocial")) Then
                 strCadena = Rs("Razonsocial")
                 Rs.Close()
-                TransAct.Rollback()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=1&ref=" & strCadena & _
                             "&error=" & Codificar.QuitarCambioDeLinea(Err.Description, strSql))
             End If
             If IsNumeric(Rs("Siglas")) Then
                 strCadena = Rs("Siglas")
                 Rs.Close()
-                TransAct.Rollback()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=2&ref=" & strCadena & _
                             "&error=" & Codificar.QuitarCambioDeLinea(Err.Description, strSql))
             End If
             If IsNumeric(Rs("RFC")) Then
                 strCadena = Rs("RFC")
                 Rs.Close()
-                TransAct.Rollback()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=3&ref=" & strCadena & _
                             "&error=" & Codificar.QuitarCambioDeLinea(Err.Description, strSql))
             End If
             If (CDbl(CTipoEmpresa.SelectedItem.Value) = 0 Or CDbl(CTipoEmpresa.SelectedItem.Value) = 3) And Math.Round(Double.Parse(CCreditoMaximo.Text)) <> 0 Then
-                Rs.Close()
-                TransAct.Rollback()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=No se puede Dar de alta la Empresa de Efectivo o Esporadica si el Credito Maximo es diferente de CERO")
             End If
             If Rs("TipoEmpresa") <> CTipoEmpresa.SelectedItem.Value And Math.Abs(Rs("Saldo")) > 1 Then
-                Rs.Close()
-                TransAct.Rollback()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=No se puede Cambiar el Tipo de Empresa si el Saldo no es CERO")
             End If
             Rs.Close()
