@@ -49,6 +49,30 @@ Public Class Navegador
         Return Enviar(req)
     End Function
 
+    ' Posts the current page back as multipart/form-data with one uploaded file (<input type="file" name=campo>).
+    Public Function Subir(campo As String, nombre As String, contenido As String, boton As String, Optional campos As Dictionary(Of String, String) = Nothing) As String
+        Dim forma = Campos_(Html)
+        forma("__EVENTTARGET") = ""
+        forma("__EVENTARGUMENT") = ""
+        If campos IsNot Nothing Then
+            For Each c In campos
+                forma(c.Key) = c.Value
+            Next
+        End If
+        Dim m = Regex.Match(Html, "<input[^>]*name=""" & Regex.Escape(boton) & """[^>]*>", RegexOptions.IgnoreCase)
+        forma(boton) = If(m.Success, Atributo(m.Value, "value"), "")
+        Dim datos As New MultipartFormDataContent()
+        For Each c In forma
+            Dim parte As New StringContent(c.Value)
+            parte.Headers.ContentType = Nothing
+            datos.Add(parte, c.Key)
+        Next
+        datos.Add(New ByteArrayContent(Text.Encoding.UTF8.GetBytes(contenido)), campo, nombre)
+        Dim accion = Regex.Match(Html, "<form[^>]*action=""([^""]*)""", RegexOptions.IgnoreCase)
+        Dim destino As New Uri(New Uri(Direccion), WebUtility.HtmlDecode(If(accion.Success, accion.Groups(1).Value, Direccion)))
+        Return Enviar(New HttpRequestMessage(HttpMethod.Post, destino) With {.Content = datos})
+    End Function
+
     Private Function Enviar(req As HttpRequestMessage) As String
         Dim resp = Cliente.SendAsync(req).Result
         Direccion = req.RequestUri.ToString()
