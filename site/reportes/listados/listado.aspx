@@ -1,5 +1,5 @@
-<%@ Page Language="vb" Debug="true" AutoEventWireup="false" CodeFile="listado.aspx.vb" Inherits="reportes_listados_listado" %>
-<%@ Register Assembly="CrystalDecisions.Web, Version=11.0.3300.0, Culture=neutral, PublicKeyToken=692FBEA5521E1304"
+<%@ Page Language="vb" Debug="true" AutoEventWireup="false" CodeBehind="listado.aspx.vb" Inherits="centro.reportes_listados_listado" %>
+<%@ Register Assembly="CrystalDecisions.Web"
     Namespace="CrystalDecisions.Web" TagPrefix="CR" %>
 <!DOCTYPE html PUBLIC "-//W3C//DTD XHTML 1.0 Transitional//EN" "http://www.w3.org/TR/xhtml1/DTD/xhtml1-transitional.dtd">
 
