@@ -1066,7 +1066,7 @@ Public Class reportes_gasolinera
             dr.Read()
             NOMBREARCHIVO = dr("Nombrearchivo")
 
-            rutaSalida = "\centro\temporales\" & NOMBREARCHIVO
+            rutaSalida = "/centro/temporales/" & NOMBREARCHIVO
 
             dr.Close()
 
@@ -1154,7 +1154,7 @@ Public Class reportes_gasolinera
         Dim Fichero As String
         Dim NombreFichero As String
 
-        Fichero = Server.MapPath("\centro\temporales\" & NOMBREARCHIVO)
+        Fichero = Server.MapPath("/centro/temporales/" & NOMBREARCHIVO)
         NombreFichero = NOMBREARCHIVO
 
         ' The physical path and download name are kept in labels. The download button's postback

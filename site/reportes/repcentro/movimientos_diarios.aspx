@@ -1,6 +1,5 @@
-<%@ Page language="vb" AutoEventWireup="false" Explicit="True" Strict="True" debug="true" Inherits="centro.movimientos_diarios" src="../../reportes/repcentro/movimientos_diarios.aspx.vb" %>
+<%@ Page language="vb" AutoEventWireup="false" Explicit="True" Strict="True" debug="true" Inherits="centro.movimientos_diarios" %>
 <%@ Register TagPrefix="uc1" TagName="movimientosdiarios_empresa" Src="~/controles/movimientos_diarios_empresa.ascx" %>
-<!--#include file="../../comunes/arriba_reporte.asp" -->
 <HTML>
 	<HEAD>
 		<LINK href="/centro/css/Estilo1.css" rel="stylesheet"></LINK>

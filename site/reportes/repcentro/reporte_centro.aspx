@@ -1,5 +1,5 @@
-<%@ Page Language="vb" AutoEventWireup="false" Inherits="centro.reporte_centro" CodeFile="reporte_centro.aspx.vb" %>
-<%@ Register assembly="CrystalDecisions.Web, Version=13.0.4000.0, Culture=neutral, PublicKeyToken=692fbea5521e1304" namespace="CrystalDecisions.Web" tagprefix="CR" %>
+<%@ Page Language="vb" AutoEventWireup="false" Inherits="centro.reporte_centro" CodeBehind="reporte_centro.aspx.vb" %>
+<%@ Register assembly="CrystalDecisions.Web" namespace="CrystalDecisions.Web" tagprefix="CR" %>
 <!DOCTYPE HTML PUBLIC "-//W3C//DTD HTML 4.0 Transitional//EN">
 <HTML>
 	<HEAD>
