@@ -30,13 +30,14 @@ Public Class Navegador
 
     ' Posts the current page back. campos: name/value pairs; boton: the name of the clicked button,
     ' or a control name for __EVENTTARGET when evento is True (AutoPostBack, LinkButton, DataGrid command).
+    ' A field given Nothing is left out, as a browser leaves out an unchecked box.
     Public Function Publicar(campos As Dictionary(Of String, String), Optional boton As String = Nothing, Optional evento As Boolean = False, Optional argumento As String = "") As String
         Dim forma = Campos_(Html)
         forma("__EVENTTARGET") = If(evento, boton, "")
         forma("__EVENTARGUMENT") = If(evento, argumento, "")
         If campos IsNot Nothing Then
             For Each c In campos
-                forma(c.Key) = c.Value
+                If c.Value Is Nothing Then forma.Remove(c.Key) Else forma(c.Key) = c.Value
             Next
         End If
         If boton IsNot Nothing AndAlso Not evento Then
