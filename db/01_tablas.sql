@@ -28,7 +28,7 @@ CREATE TABLE dbo.TUsuariosRemoto (
 GO
 CREATE TABLE dbo.TBitacora (
  Folio int IDENTITY(1,1) NOT NULL PRIMARY KEY, Fecha datetime NULL DEFAULT GETDATE(), NumUsuario int NULL,
- NumEstacionTrabajo int NULL, NumEmpresa int NULL, NumDepto int NULL, NumConductor int NULL, NumVehiculo int NULL,
+ NumEstacionTrabajo int NULL, NumEmpresa int NULL, NumDepto int NULL, NumConductor int NULL DEFAULT 0, NumVehiculo int NULL DEFAULT 0,
  NumEs int NULL, NumPosCarga int NULL, NumUsuarioRemoto int NULL, NumUsu int NULL, NumFactura int NULL,
  NumSerie int NULL, NumFormatoFactura int NULL, NumFormato int NULL, NumProducto int NULL, Descripcion varchar(255) NULL)
 GO

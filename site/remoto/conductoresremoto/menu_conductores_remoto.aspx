@@ -1,8 +1,6 @@
-<%@ Page Language="VB" AutoEventWireup="false" CodeFile="menu_conductores_remoto.aspx.vb" Inherits="remoto_conductoresremoto_menu_conductores_remoto" %>
+<%@ Page Language="VB" AutoEventWireup="false" CodeBehind="menu_conductores_remoto.aspx.vb" Inherits="centro.remoto_conductoresremoto_menu_conductores_remoto" %>
 <HTML>
-	<HEAD><!-- #include virtual="/remoto/comunesremoto/menu_arriba.asp" -->
-		<!-- #include virtual="/remoto/comunesremoto/arriba.asp" -->
-		<!-- #include virtual="/remoto/comunesremoto/cuadro_mensaje.asp" -->
+	<HEAD>
 		
 	</HEAD>
 	<body>
@@ -51,4 +49,3 @@
 	<% End If %>
 	</body>
 </HTML>
-<!-- #include virtual="/remoto/comunesremoto/session_remoto.asp" -->
