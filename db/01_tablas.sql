@@ -160,7 +160,7 @@ CREATE TABLE dbo.TVentasPendientes (
  CodAut varchar(20) NULL, CodAut2 varchar(20) NULL)
 GO
 CREATE TABLE dbo.TComentarios (
- NumComentario int NOT NULL PRIMARY KEY, Comentario varchar(255) NULL, Cancelado tinyint NULL DEFAULT 0,
+ NumComentario int NOT NULL PRIMARY KEY, Comentario varchar(255) NULL, Cancelado bit NULL DEFAULT 0,
  Dirigido varchar(50) NULL, NumEs int NULL DEFAULT 0, NumCentro int NULL DEFAULT 0)
 GO
 CREATE TABLE dbo.TCuentasContables (
