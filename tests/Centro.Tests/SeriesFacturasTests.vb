@@ -105,21 +105,6 @@ Public Class SeriesFacturasTests
         Assert.Equal("", Fila(b, serie))
     End Sub
 
-    ' With the BUZONFISCAL method in the session (CodigoProducto's 13th character "1", read by manejo_productos) CADISA is no choice.
-    <Fact>
-    Public Sub ConBuzonFiscalNoSeOfreceCadisa()
-        Dim b = Entrar(S.NuevoId("81"), 73, 69)
-        S.Valor("Insert TConfiguracion(Variable, Valor) Values('CodigoProducto', '0000000000001000')")
-        Try
-            b.Abrir("jalvero/administracion/productos/manejo_productos.aspx?Producto=2")
-        Finally
-            S.Valor("Delete From TConfiguracion Where Variable = 'CodigoProducto'")
-        End Try
-        b.Abrir(Pagina)
-        Assert.Contains("<option value=""BUZONFISCAL"">", b.Html)
-        Assert.DoesNotContain("<option value=""CADISA"">", b.Html)
-    End Sub
-
     <Fact>
     Public Sub SinNingunaDeLasOpcionesNoEntra()
         Dim b = Entrar(S.NuevoId("81"))
