@@ -147,7 +147,7 @@ Partial Class listar_solo_facturas1
             If Request("FacturaInicial") <> "" Then
                 Session("FacturaInicial") = Request("FacturaInicial")
                 Session("FacturaFinal") = Request("FacturaFinal")
-                Session("NumSerie") = Request("NumSerie")
+                If Request("NumSerie") <> "" Then Session("NumSerie") = Request("NumSerie")
             End If
 
             CommandText = "Select 	NumFactura, NumSerie, Fecha_Emision, NumUsuario, NumEmpresa, Monto, Cancelada,  " & _

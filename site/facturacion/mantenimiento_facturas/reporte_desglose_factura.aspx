@@ -1,4 +1,4 @@
-<%@ Page Language="VB" AutoEventWireup="false" CodeFile="reporte_desglose_factura.aspx.vb" Inherits="facturacion_mantenimiento_facturas_reporte_desglose_factura" %>
+<%@ Page Language="VB" AutoEventWireup="false" CodeBehind="reporte_desglose_factura.aspx.vb" Inherits="centro.facturacion_mantenimiento_facturas_reporte_desglose_factura" %>
 
 <%@ Register Assembly="CrystalDecisions.Web" Namespace="CrystalDecisions.Web" TagPrefix="CR" %>
 

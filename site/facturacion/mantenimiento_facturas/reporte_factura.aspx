@@ -1,5 +1,5 @@
-<%@ Page Language="vb" CodeFile="reporte_factura.aspx.vb" AutoEventWireup="false" Inherits="facturacion_mantenimiento_facturas_reporte_factura" Debug="true" %>
-<%@ Register Assembly="CrystalDecisions.Web, Version=13.0.2000.0, Culture=neutral, PublicKeyToken=692fbea5521e1304" Namespace="CrystalDecisions.Web" TagPrefix="CR" %>
+<%@ Page Language="vb" CodeBehind="reporte_factura.aspx.vb" AutoEventWireup="false" Inherits="centro.facturacion_mantenimiento_facturas_reporte_factura" Debug="true" %>
+<%@ Register Assembly="CrystalDecisions.Web" Namespace="CrystalDecisions.Web" TagPrefix="CR" %>
 
 <!DOCTYPE html PUBLIC "-//W3C//DTD XHTML 1.0 Transitional//EN" "http://www.w3.org/TR/xhtml1/DTD/xhtml1-transitional.dtd">
 

@@ -1,0 +1,1 @@
+<%@ Page Language="VB" AutoEventWireup="false" Inherits="ASP.facturacion_mantenimiento_facturas_listar_empresas_mantenimiento_facturas_aspx" ClassName="listar_empresas_mantenimiento_facturas_pagina" %>
