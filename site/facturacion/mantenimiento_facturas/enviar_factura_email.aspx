@@ -1,4 +1,4 @@
-<%@ Page Language="VB" AutoEventWireup="false" CodeFile="enviar_factura_email.aspx.vb" Inherits="facturacion_mantenimiento_facturas_enviar_factura_email" %>
+<%@ Page Language="VB" AutoEventWireup="false" CodeBehind="enviar_factura_email.aspx.vb" Inherits="centro.facturacion_mantenimiento_facturas_enviar_factura_email" %>
 
 <!DOCTYPE html PUBLIC "-//W3C//DTD XHTML 1.0 Transitional//EN" "http://www.w3.org/TR/xhtml1/DTD/xhtml1-transitional.dtd">
 

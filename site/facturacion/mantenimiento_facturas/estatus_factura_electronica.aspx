@@ -1,9 +1,8 @@
-<%@ Page Language="VB" AspCompat="true" AutoEventWireup="false" Explicit="false" CodeFile="estatus_factura_electronica.aspx.vb" Inherits="facturacion_mantenimiento_facturas_estatus_factura_electronica" %>
+<%@ Page Language="VB" AspCompat="true" AutoEventWireup="false" Explicit="false" CodeBehind="estatus_factura_electronica.aspx.vb" Inherits="centro.facturacion_mantenimiento_facturas_estatus_factura_electronica" %>
 
 <html xmlns="http://www.w3.org/1999/xhtml">
 <head id="Head1" runat="server">
     <link href="/centro/css/Estilo1.css" rel="stylesheet" />
-    <!-- #include file="../../comunes/menu_arriba.asp"-->
     <title>.:CENTRO SELVOTO:.</title>
 		<script>
 		    function subm() {
