@@ -2,42 +2,7 @@
 <%@ Register TagPrefix="msg" Namespace="BunnyBear" Assembly="msgBox" %>
 <html>
 <head><title>Facturas</title>
-<script type="text/javascript">
-var raiz = '/centro/facturacion/mantenimiento_facturas/';
-// Movements report of an invoice (option 86 and the RM link).
-function VerReporteFactura(centro, serie, factura, empresa) {
-  window.open(raiz + 'reporte_factura.aspx?NumCentro=' + centro + '&NumSerie=' + serie + '&NumFactura=' + factura + '&NumEmpresa=' + empresa, 'Reporte');
-}
-// The electronic invoice's PDF, in its month's folder.
-function VerFactura(archivo, carpeta) {
-  window.open('/FE-PDF/' + carpeta + '/' + archivo + '.pdf', 'FacturaElectronica');
-}
-// The action chosen in a row's list opens the page of that option with the invoice and the search.
-function combo(lista, factura, serie, tipofactura, tipobusqueda, folio, empresa, pagina, centro) {
-  var op = lista.value, f = document.forms[0];
-  lista.selectedIndex = 0;
-  var q = 'NumFactura=' + factura + '&NumSerie=' + serie + '&NumEmpresa=' + empresa + '&tipobusqueda=' + tipobusqueda +
-    '&tipofactura=' + tipofactura + '&pagina=' + pagina + '&serie_factura=' + encodeURIComponent(folio) +
-    '&FacturaInicial=' + f.CFacturaInicial.value + '&FacturaFinal=' + f.CFacturaFinal.value;
-  switch (op) {
-    case '81': case '90':
-      var motivo = prompt('Motivo de la cancelacion de ' + folio, '');
-      if (motivo == null) return;
-      var otras = op == '90' ? prompt('Facturas sustitutas (separadas por comas)', '') : '';
-      if (otras == null) return;
-      location.href = raiz + 'Cancelar_Factura.aspx?' + q + '&desmarcar=' + (op == '90' ? '1' : '0') +
-        '&DescripcionCancelacion=' + encodeURIComponent(motivo) + '&otrafactura=' + encodeURIComponent(otras);
-      break;
-    case '83': location.href = raiz + 'reimpresion_factura.aspx?' + q; break;
-    case '85': location.href = raiz + 'cancelar_pago_facturas.aspx?' + q; break;
-    case '87': location.href = raiz + 'pago_facturas.aspx?' + q; break;
-    case '89': location.href = raiz + 'factura.aspx?' + q; break;
-    case '86': VerReporteFactura(centro, serie, factura, empresa); break;
-    case '88': window.open(raiz + 'reporte_desglose_factura.aspx?NumCentro=' + centro + '&NumSerie=' + serie + '&NumFactura=' + factura, 'Reporte'); break;
-    case '91': location.href = raiz + 'enviar_factura_email.aspx?' + q; break;
-  }
-}
-</script>
+<script type="text/javascript" src="/centro/facturacion/mantenimiento_facturas/facturas.js"></script>
 </head>
 <body>
 <form id="forma" method="post" runat="server">
