@@ -69,11 +69,13 @@ Public Class ExportarDeptoTests
         S.Valor("Insert TConductores(NumEmpresa, NumDepto, Identificador, Nombre) Values(@p0, @p1, @p2, 'SIN ID')", sinIds, otro, Ceros)
         Dim b = Entrar(91, 95)
         b.Abrir(Carpeta & "exportar_depto.aspx")
-        Assert.Contains("<option value=""" & empresa & """>EXPORTA " & clave & "</option>", b.Html)
-        Assert.DoesNotContain("<option value=""" & sinIds & """>", b.Html)
+        Dim empresas = Regex.Match(b.Html, "<select name=""EmpresaOrigen"".*?</select>", RegexOptions.Singleline).Value
+        Assert.Contains("<option value=""" & empresa & """>EXPORTA " & clave & "</option>", empresas)
+        Assert.DoesNotContain("<option value=""" & sinIds & """>", empresas)
         Elegir(b, "EmpresaOrigen", empresa)
-        Assert.Contains("<option value=""" & reparto & """>REPARTO</option>", b.Html)
-        Assert.DoesNotContain("<option value=""" & vacio & """>", b.Html)
+        Dim deptos = Regex.Match(b.Html, "<select name=""DeptoOrigen"".*?</select>", RegexOptions.Singleline).Value
+        Assert.Contains("<option value=""" & reparto & """>REPARTO</option>", deptos)
+        Assert.DoesNotContain("<option value=""" & vacio & """>", deptos)
         Assert.DoesNotContain("id=""DatosConductores""", b.Html)
         Elegir(b, "DeptoOrigen", reparto)
         Assert.Matches("<td>JUAN PEREZ</td><td>JUANITO</td>", b.Html)

@@ -12,6 +12,7 @@ Public Class SeriesFacturasTests
         Return New Navegador(S).Entrar(adaptador, S.NuevoUsuario({91}.Concat(opciones).ToArray()))
     End Function
 
+    ' Descriptions begin with 0 so that the test's series sort first in the centre's paged grid.
     Private Function NuevaSerie(adaptador As String, descripcion As String, numero As Integer, electronica As Integer, serieBF As String, metodo As String) As Integer
         Return CInt(S.Valor("Insert TSeriesFact(NumCentro, Descripcion, NumFacturaSerie, NumFormatoFactura, SerieElectronica, SerieBF, MetodoFacturacionE) " &
                             "Values((Select NumCentro From TEstacionesTrabajo Where Identificador = @p0), @p1, @p2, 0, @p3, @p4, @p5) Select @@IDENTITY",
@@ -35,8 +36,8 @@ Public Class SeriesFacturasTests
     Public Sub AbrirMuestraLasSeriesDelCentro()
         Dim adaptador = S.NuevoId("81")
         Dim b = Entrar(adaptador, 73)
-        Dim electronica = NuevaSerie(adaptador, "E" & S.NuevoId().Substring(4, 6), 7, 1, "AB", "CADISA")
-        Dim impresa = NuevaSerie(adaptador, "I" & S.NuevoId().Substring(4, 6), 5, 0, Nothing, Nothing)
+        Dim electronica = NuevaSerie(adaptador, "0E" & S.NuevoId().Substring(4, 6), 7, 1, "AB", "CADISA")
+        Dim impresa = NuevaSerie(adaptador, "0I" & S.NuevoId().Substring(4, 6), 5, 0, Nothing, Nothing)
         S.Valor("Insert TFacturas(NumFactura, NumSerie) Values(1, @p0)", impresa)
         b.Abrir(Pagina)
         Assert.Equal("CENTRO", b.Texto("LRazonSocialCentro"))
@@ -48,7 +49,7 @@ Public Class SeriesFacturasTests
     ' The new series is electronic with format 0, and the log names it with its first number.
     <Fact>
     Public Sub AltaGuardaLaSerieYLaBitacora()
-        Dim descripcion = "A" & S.NuevoId().Substring(4, 6)
+        Dim descripcion = "0A" & S.NuevoId().Substring(4, 6)
         Dim b = Entrar(S.NuevoId("81"), 75)
         b.Abrir(Pagina)
         b.Publicar(New Dictionary(Of String, String) From {
@@ -63,8 +64,8 @@ Public Class SeriesFacturasTests
     Public Sub EditarYActualizarGuardaLaSerieYLaBitacora()
         Dim adaptador = S.NuevoId("81")
         Dim b = Entrar(adaptador, 77)
-        Dim serie = NuevaSerie(adaptador, "U" & S.NuevoId().Substring(4, 6), 10, 1, "UB", "CADISA")
-        Dim descripcion = "N" & S.NuevoId().Substring(4, 6)
+        Dim serie = NuevaSerie(adaptador, "0U" & S.NuevoId().Substring(4, 6), 10, 1, "UB", "CADISA")
+        Dim descripcion = "0N" & S.NuevoId().Substring(4, 6)
         b.Abrir(Pagina)
         b.Publicar(Nothing, Comando(b, serie, "Editar"), evento:=True)
         b.Publicar(New Dictionary(Of String, String) From {{Campo(b, "CDescripcion"), descripcion & " "}, {Campo(b, "CNumFacturaSerie"), "20"}},
@@ -79,7 +80,7 @@ Public Class SeriesFacturasTests
     Public Sub CancelarSaleDeLaEdicionSinGuardar()
         Dim adaptador = S.NuevoId("81")
         Dim b = Entrar(adaptador, 73)
-        Dim descripcion = "C" & S.NuevoId().Substring(4, 6)
+        Dim descripcion = "0C" & S.NuevoId().Substring(4, 6)
         Dim serie = NuevaSerie(adaptador, descripcion, 3, 1, "CB", "CADISA")
         b.Abrir(Pagina)
         b.Publicar(Nothing, Comando(b, serie, "Editar"), evento:=True)
@@ -93,7 +94,7 @@ Public Class SeriesFacturasTests
     Public Sub EliminarPreguntaYBorraLaSerie()
         Dim adaptador = S.NuevoId("81")
         Dim b = Entrar(adaptador, 79)
-        Dim descripcion = "D" & S.NuevoId().Substring(4, 6)
+        Dim descripcion = "0D" & S.NuevoId().Substring(4, 6)
         Dim serie = NuevaSerie(adaptador, descripcion, 8, 1, "DB", "CADISA")
         b.Abrir(Pagina)
         b.Publicar(Nothing, Comando(b, serie, "Eliminar"), evento:=True)
