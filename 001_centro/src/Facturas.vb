@@ -1509,8 +1509,14 @@ SaltoAPU:
         End If
 
     End Function
+    ''' <summary>
+    ''' Writes the printed invoice (CadenaFactura) to NombreArchivo, the series' F&lt;serie&gt;.txt,
+    ''' replacing the previous invoice of that series. Errors go to the caller.
+    ''' </summary>
     Sub GenerarArchivoFactura(ByVal NombreArchivo As String, ByVal DescripcionSerie As String, ByVal CadenaFactura As String, ByVal IPComputadoraConImpresora As String)
-
+        Dim sw As System.IO.StreamWriter = System.IO.File.CreateText(NombreArchivo)
+        sw.WriteLine(CadenaFactura)
+        sw.Close()
     End Sub
 
     ''' <summary>

@@ -165,7 +165,7 @@ Partial Class factura_deposito
                 reader = command.ExecuteReader
                 reader.Read()
                 fecha = reader("FechaCadMovs")
-                minutos = DateDiff(DateInterval.Minute, "28-01-1979", fecha)
+                minutos = DateDiff(DateInterval.Minute, CDate("28-01-1979"), fecha)
                 REFechaEmision.ValueToCompare = Fechas.Fecha(DateAdd(DateInterval.Minute, -minutos, Now))
                 REFechaEmision2.ValueToCompare = FormatDateTime(Now, DateFormat.ShortDate)
             Catch
