@@ -414,7 +414,7 @@ Salir:
         Dim TipoFacturaElectronica As Integer
 
         If Session("Esperame") = "1" Then
-            Response.Redirect("/centro/facturacion/listar_empresas_factura.aspx?opcion=3&idenvalidar=" & CStr(idenvalidar.Value) & "&adaptador=" & adaptador.Value)
+            Response.Redirect("/centro/facturacion/listar_empresas_factura.aspx?opcion=7&idenvalidar=" & CStr(idenvalidar.Value) & "&adaptador=" & adaptador.Value)
         End If
         Session("Esperame") = "1"
 
@@ -671,7 +671,7 @@ Salir:
         Session("NumSerie1") = ""
         Session("NumSerie2") = ""
 
-        Session("Regresar") = "/centro/facturacion/factura_deposito/factura_debito.aspx?NumEmpresa=" & CStr(Request.Item("NumEmpresa"))
+        Session("Regresar") = "/centro/facturacion/factura_deposito/factura_debito.aspx?opcion=7&NumEmpresa=" & CStr(Request.Item("NumEmpresa"))
         Response.Redirect("/centro/facturacion/selecciona_serie.aspx")
     End Sub
 
