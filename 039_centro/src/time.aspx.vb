@@ -66,6 +66,7 @@ Public Class time
             Response.Redirect("/centro/selvoto.asp?mensaje=1")
          Case 1
             'Usuario OK
+            mintNumUsuario = myPermiso.NumUsuario
          Case 2
             Session("mensaje1") = "Usuario Suspendido"
             Session("mensaje2") = "Pongase en Contacto con"

@@ -6,7 +6,7 @@ Imports System.Web.UI.WebControls
 
 Namespace Global.ASP
 <System.Runtime.CompilerServices.CompilerGlobalScope()>
-Partial Class jalvero_administracion_depuracion_depuracion2_aspx
+Partial Public Class jalvero_administracion_depuracion_depuracion2_aspx
     Inherits centro.time
 
     Private Shared __initialized As Boolean
