@@ -146,7 +146,7 @@ CREATE TABLE dbo.TMovs (
  Saldo money NULL DEFAULT 0, NumEmpresa int NULL DEFAULT 0, NumDepto int NULL DEFAULT 0, NumConductor int NULL DEFAULT 0,
  NumVehiculo int NULL DEFAULT 0, NumUsuario int NULL DEFAULT 0, NumDespachador int NULL DEFAULT 0,
  SecDespacho int NULL DEFAULT 0, Kilometraje int NULL, Totalizador float NULL, NumFactura int NULL DEFAULT 0,
- NumSerie int NULL DEFAULT 0, CodAut varchar(20) NULL, FolioCR int NULL, Cancelado tinyint NULL DEFAULT 0)
+ NumSerie int NULL DEFAULT 0, CodAut varchar(20) NULL DEFAULT '0', FolioCR int NULL, Cancelado tinyint NULL DEFAULT 0)
 GO
 CREATE TABLE dbo.TVentasPorAutorizar (
  NumVentaPorAutorizar int IDENTITY(1,1) NOT NULL PRIMARY KEY, NumEs int NULL, RazonSocial varchar(100) NULL,
