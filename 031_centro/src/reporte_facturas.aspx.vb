@@ -215,6 +215,7 @@ Partial Class reportes_facturas
 		PanelConsumio.Visible = False
         PanelFacturas.Visible = False
         PanelIntervalo.Visible = False
+        RadioOrden.Visible = True
 
         Select Case TipoReporte.SelectedItem.Value
 			' Detallado

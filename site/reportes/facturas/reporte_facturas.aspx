@@ -1,5 +1,5 @@
-<%@ Page Language="VB" AutoEventWireup="false" CodeFile="reporte_facturas.aspx.vb" Inherits="reportes_facturas_reporte_facturas" %>
-<%@ Register Assembly="CrystalDecisions.Web, Version=13.0.2000.0, Culture=neutral, PublicKeyToken=692fbea5521e1304" Namespace="CrystalDecisions.Web" TagPrefix="CR" %>
+<%@ Page Language="VB" AutoEventWireup="false" CodeBehind="reporte_facturas.2.aspx.vb" Inherits="centro.reportes_facturas_reporte_facturas" %>
+<%@ Register Assembly="CrystalDecisions.Web" Namespace="CrystalDecisions.Web" TagPrefix="CR" %>
 
 <!DOCTYPE HTML PUBLIC "-//W3C//DTD HTML 4.0 Transitional//EN">
 <html>
