@@ -157,7 +157,7 @@ CREATE TABLE dbo.TVentasPendientes (
  NumPosCarga int NULL, FechaMov datetime NULL DEFAULT GETDATE(), Producto smallint NULL, Volumen float NULL DEFAULT 0,
  Precio money NULL DEFAULT 0, Monto money NULL DEFAULT 0, MontoAut money NULL DEFAULT 0, SecDespacho int NULL,
  RazonSocial varchar(100) NULL, NumEmpresa int NULL, NumConductor int NULL, NumVehiculo int NULL,
- CodAut varchar(20) NULL, CodAut2 varchar(20) NULL)
+ CodAut varchar(20) NULL, CodAut2 varchar(100) NULL)
 GO
 CREATE TABLE dbo.TComentarios (
  NumComentario int NOT NULL PRIMARY KEY, Comentario varchar(255) NULL, Cancelado bit NULL DEFAULT 0,
