@@ -14,7 +14,6 @@ function submitbuscar(boton) {
 <form id="forma" method="post" runat="server">
 <msg:msgBox id="Mensaje" runat="server" />
 <h3><asp:Label id="Titulo" runat="server">Finalizar Venta Manual</asp:Label></h3>
-<% If Request("mensaje") = "1" Then %><p><%= Server.HtmlEncode(Session("mensaje1") & " " & Session("mensaje2") & " " & Session("mensaje3")) %></p><% End If %>
 <asp:TextBox id="CNumUsuario" runat="server" Visible="false" />
 <asp:TextBox id="CNumVentaPendiente" runat="server" Visible="false" />
 <asp:TextBox id="CNumEmpresa" runat="server" Visible="false" />
