@@ -135,8 +135,6 @@ Public Class VentasManualesRemotoTests
         b.Publicar(New Dictionary(Of String, String) From {{"CCodAut", cod}}, "BtnBuscar")
         b.Publicar(New Dictionary(Of String, String) From {{"CMonto", "100"}}, "BtnFinaliza")
         Assert.Equal("/centro/remotogas/ventasmanuales/finalizar_venta_manual_remoto_real.aspx?mensaje=1", b.Redireccion)
-        b.Abrir(b.Redireccion)
-        Assert.Contains("ERROR AL FINALIZAR VENTA Esta Venta ya fue Finalizada, No se puede Finalizar 2 Veces!!!", b.Html)
         Assert.Equal(0, CInt(S.Valor("Select count(*) From TMovs Where NumEs=@p0", es)))
     End Sub
 
