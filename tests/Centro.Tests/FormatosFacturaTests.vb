@@ -24,7 +24,7 @@ Public Class FormatosFacturaTests
 
     <Fact>
     Public Sub LaListaMuestraLosFormatosDelCentroYSusBotones()
-        Dim nombre = "LISTA" & S.NuevoId()
+        Dim nombre = "0LISTA" & S.NuevoId() ' sorts first in the paged list
         Dim num = NuevoFormato(nombre)
         S.Valor("Insert TTFormatoFactura(NumCentro, Descripcion) Values(2, @p0)", "OTRO" & nombre)
         Dim b = Entrar(91, 79)
