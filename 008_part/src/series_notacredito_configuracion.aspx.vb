@@ -282,7 +282,7 @@ Partial Class facturacion_series_notacredito_series_notacredito_configuracion
             Cmm.CommandText = Sql
             Cmm.ExecuteNonQuery()
         Catch
-            Response.Redirect(Application("PaginaError") & "?back=-1&err=118&ref=" & "Actualizacion de Serie: " & CType(e.Item.FindControl("CDescripcion"), System.Web.UI.WebControls.TextBox).Text & CType(e.Item.FindControl("CNumFacturaSerie"), System.Web.UI.WebControls.TextBox).Text & "&error=" & centro.Codificar.QuitarCambioDeLinea(Err.Description, Sql))
+            Response.Redirect(Application("PaginaError") & "?back=-1&err=118&ref=" & "Actualizacion de Serie: " & CType(e.Item.FindControl("CSerieBF"), System.Web.UI.WebControls.TextBox).Text & CType(e.Item.FindControl("CNumNCSerie"), System.Web.UI.WebControls.TextBox).Text & "&error=" & centro.Codificar.QuitarCambioDeLinea(Err.Description, Sql))
         Finally
             Con.Close()
             Con = Nothing
@@ -297,7 +297,7 @@ Partial Class facturacion_series_notacredito_series_notacredito_configuracion
     Private Sub DatosSeries_DeleteCommand(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles DatosSeriesNC.DeleteCommand
         ' These text boxes keep the row's label and key across the confirm round trip, because
         ' EliminarSerie runs in a later request.
-        CSerie.Text = CType(e.Item.FindControl("LDescripcion"), System.Web.UI.WebControls.Label).Text & " " & CType(e.Item.FindControl("LNumFacturaSerie"), System.Web.UI.WebControls.Label).Text
+        CSerie.Text = CType(e.Item.FindControl("LSerieBF"), System.Web.UI.WebControls.Label).Text & " " & CType(e.Item.FindControl("LNumNCSerie"), System.Web.UI.WebControls.Label).Text
         CNumSerie.Text = e.Item.Cells(0).Text
         ' Nothing is deleted here. Deletion waits for the confirm answer posted back through
         ' hid_f.

@@ -399,10 +399,13 @@ Partial Public Class facturacion_marcar_desmarcar_corte_empresas_aspx
         control.ID = "Range"
         ' This validator is tied by ID to txtSaldoDeseadoFacturado, not to the movements box it
         ' sits beside. Renaming that box breaks the link. It requires a Double of at least 0.
+        ' A RangeValidator with no MaximumValue throws while the page renders: it gets a bound no
+        ' amount reaches.
         control.ControlToValidate = "txtSaldoDeseadoFacturado"
         control.ErrorMessage = "*"
         control.Type = ValidationDataType.Double
         control.MinimumValue = "0"
+        control.MaximumValue = "999999999999"
         Return control
     End Function
 

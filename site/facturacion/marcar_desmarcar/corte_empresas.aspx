@@ -1,0 +1,1 @@
+<%@ Page Language="VB" AutoEventWireUp="false" AspCompat="true" CodeBehind="corte_empresas.aspx.vb" Inherits="ASP.facturacion_marcar_desmarcar_corte_empresas_aspx" ClassName="corte_empresas_pagina" %>
