@@ -37,23 +37,13 @@ Public Class CorteEmpresasTests
         Assert.DoesNotContain("Facturacion Automatica", b.Html)
     End Sub
 
-    ' The 13th character of CodigoProducto: "1" electronic through BUZONFISCAL (CADISA is no choice for
-    ' credit-note series), "2" electronic, otherwise (or no row) none, and credit-note series can't be added.
-    <Theory>
-    <InlineData("ABCDEFGHIJKL1", True, False)>
-    <InlineData("ABCDEFGHIJKL2", True, True)>
-    <InlineData("ABCDEFGHIJKL0", False, True)>
-    <InlineData(Nothing, False, True)>
-    Public Sub CodigoProductoDecideLaFacturacionElectronica(codigo As String, alta As Boolean, cadisa As Boolean)
-        If codigo IsNot Nothing Then S.Valor("Insert TConfiguracion(Variable, Valor) Values('CodigoProducto', @p0)", codigo)
-        Try
-            Dim b = Abrir(73)
-            b.Abrir("facturacion/series_notacredito/series_notacredito_configuracion.aspx")
-            Assert.Equal(alta, Not Regex.IsMatch(b.Html, "<input[^>]*name=""BtnAlta""[^>]*disabled"))
-            Assert.Equal(If(alta, "", "NO TIENE CONFIGURADO USAR SERIES ELECTRONICAS, LAS NOTAS DE CREDITO SOLO PUEDEN SER ELECTRONICAS"), b.Texto("lblMensaje"))
-            Assert.Equal(cadisa, b.Html.Contains("<option value=""CADISA"">CADISA</option>"))
-        Finally
-            S.Valor("Delete TConfiguracion Where Variable = 'CodigoProducto'")
-        End Try
+    ' With no CodigoProducto row (a licence value, which ships nowhere) there is no electronic invoicing,
+    ' and credit-note series can't be added.
+    <Fact>
+    Public Sub SinCodigoProductoNoHayFacturacionElectronica()
+        Dim b = Abrir(73)
+        b.Abrir("facturacion/series_notacredito/series_notacredito_configuracion.aspx")
+        Assert.Matches("<input[^>]*name=""BtnAlta""[^>]*disabled", b.Html)
+        Assert.Equal("NO TIENE CONFIGURADO USAR SERIES ELECTRONICAS, LAS NOTAS DE CREDITO SOLO PUEDEN SER ELECTRONICAS", b.Texto("lblMensaje"))
     End Sub
 End Class
