@@ -96,7 +96,7 @@ Partial Public Class reporte_rapido_factura
             DatosFactura.DataSource = RS
             DatosFactura.DataBind()
             For i = 0 To DatosFactura.Items.Count - 1
-                If CInt(DatosFactura.Items(i).Cells(2).Text) > 0 And DatosFactura.Items(i).Cells(3).Text = "0" And DatosFactura.Items(i).Cells(4).Text = "3" And CInt(DatosFactura.Items(i).Cells(5).Text) = 0 Then
+                If Val(DatosFactura.Items(i).Cells(2).Text) > 0 And DatosFactura.Items(i).Cells(3).Text = "0" And DatosFactura.Items(i).Cells(4).Text = "3" And CInt(DatosFactura.Items(i).Cells(5).Text) = 0 Then
                     DatosFactura.Items(i).Cells(0).Text = DatosFactura.Items(i).Cells(2).Text
                 End If
             Next
