@@ -199,8 +199,8 @@ CREATE TABLE dbo.TFacturas (
  Fecha_Cancelacion datetime NULL, Concepto varchar(255) NULL, InfoAdicional varchar(255) NULL,
  Monto money NULL DEFAULT 0, MontoPagado money NULL DEFAULT 0, IVA int NULL, TipoPago int NULL DEFAULT 0,
  NumCtaPago varchar(30) NULL, TipoFactura int NULL DEFAULT 0, Cancelada tinyint NULL DEFAULT 0,
- NumFacturaSustituta int NULL DEFAULT 0, NumFacturaIVA int NULL, NumSerieIVA int NULL, FolioInicial int NULL,
- FolioFinal int NULL, SerieElectronica tinyint NULL DEFAULT 0, VerificadaCFD tinyint NULL DEFAULT 0,
+ NumFacturaSustituta int NULL DEFAULT 0, NumFacturaIVA int NULL, NumSerieIVA int NULL, FolioInicial int NULL DEFAULT 0,
+ FolioFinal int NULL DEFAULT 0, SerieElectronica tinyint NULL DEFAULT 0, VerificadaCFD tinyint NULL DEFAULT 0,
  NumFacturaE int NULL, SerieE varchar(20) NULL, PRIMARY KEY (NumFactura, NumSerie))
 GO
 CREATE TABLE dbo.TArticulosFactura (

@@ -228,7 +228,7 @@ Public Class reimpresion_factura
 
             Try
                 sqlstringBD = "Select * From TFacturas " & _
-                              "Where Numfactura = " & NumFactura.ToString & " and NumSerie = " & NumSerie.ToString
+                              "Where Numfactura = " & NumFacturaOriginal.ToString & " and NumSerie = " & NumSerieOriginal.ToString
 
                 sqlestaciones.CommandText = sqlstringBD
                 readerestaciones = sqlestaciones.ExecuteReader()
@@ -308,8 +308,8 @@ Public Class reimpresion_factura
                 sqlstringBD = "Update TFacturas " & _
                             "Set NumFacturaIVA = " & NumFactura.ToString() & _
                             ", NumSerieIVA = " & NumSerie.ToString() & _
-                            " Where 	NumFactura = (Select Top 1 NumFactura From TFacturas Where NumFacturaIVA = " & NumFactura.ToString() & " and NumSerie = " & NumSerie.ToString() & ") and " & _
-                                    "NumSerie =  (Select Top 1 NumSerie From TFacturas Where NumFacturaIVA = " & NumFactura.ToString() & " and NumSerie = " & NumSerie.ToString() & ") "
+                            " Where 	NumFactura = (Select Top 1 NumFactura From TFacturas Where NumFacturaIVA = " & NumFacturaOriginal.ToString() & " and NumSerie = " & NumSerieOriginal.ToString() & ") and " & _
+                                    "NumSerie =  (Select Top 1 NumSerie From TFacturas Where NumFacturaIVA = " & NumFacturaOriginal.ToString() & " and NumSerie = " & NumSerieOriginal.ToString() & ") "
 
                 sqlestaciones.CommandText = sqlstringBD
                 sqlestaciones.ExecuteNonQuery()
@@ -401,7 +401,7 @@ Public Class reimpresion_factura
                     Else
                         sqlstringBD = sqlstringBD & "Exec PagoFactura " & NumUsuario.ToString & ", " & NumSerie.ToString() & ", " & NumFactura.ToString() & ", " & montofact.ToString() & ", " & NombreParametro & ", '" & FechaFact.ToString("dd-MM-yyyy HH:mm") & "' " & _
                                                     "Select @NumMovPago = @@IDENTITY " & _
-                                                    "Exec CancelacionPagoFactura @NumMovPago, " & NumUsuario.ToString
+                                                    "Exec CancelacionPagoFactura @NumMovPago, " & NumUsuario.ToString & " "
                     End If
                     sqlestaciones.Parameters.AddWithValue(NombreParametro, descr)
                 End While
