@@ -526,6 +526,7 @@ Public Class reimpresion_facturas
             ' Each new invoice is printed from its own number in the current series.
             ' ImprimirFactura receives the connection string, not the closed connection.
             Salida = Facturas.ImprimirFactura(BD, CInt(Array_Facturas(I).ToString()), CInt(CNumSerie.Text), CDbl(CIVA.Text), CDate(Fecha_Capturada), True, Application("BD_FEC"), False, False)
+            SalidaP &= Salida
 
             If I < DatosFacturas.Items.Count Then
                 SalidaP &= vbCrLf & vbCrLf

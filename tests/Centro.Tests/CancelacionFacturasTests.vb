@@ -13,13 +13,13 @@ Public Class CancelacionFacturasTests
         Return CInt(S.Valor("Insert TEmpresas(RazonSocial, Siglas, RFC) Values('EMPRESA ' + @p0, 'CF', 'CFA010101AAA') Select @@IDENTITY", S.NuevoId()))
     End Function
 
-    ' A series of centre 1 with its own description (the print file is F<description>.txt), whose
-    ' layout prints the company's name, and whose next invoice is 20.
-    Private Function NuevaSerie(Optional electronica As Integer = 0) As Integer
-        Dim formato = S.Valor("Insert TTFormatoFactura(NumCentro, Descripcion, NumArtFact, TamañoFact, Inicio, RenglonesTickets) Values(1, 'CF', 2, 1, 27, 0) Select @@IDENTITY")
+    ' A series (of no workstation's centre) with its own description (the print file is
+    ' F<description>.txt), whose layout prints the company's name, and whose next invoice is 20.
+    Private Function NuevaSerie() As Integer
+        Dim formato = S.Valor("Insert TTFormatoFactura(NumCentro, Descripcion, NumArtFact, TamañoFact, Inicio, RenglonesTickets) Values(0, 'CF', 2, 1, 27, 0) Select @@IDENTITY")
         S.Valor("Insert TPosFactura(NumFormatoFactura, NumElementoFact, Renglon, Columna, Tamaño, Alineacion) Values(@p0, 1, 1, 0, 30, 2)", formato)
-        Return CInt(S.Valor("Insert TSeriesFact(NumCentro, Descripcion, NumFacturaSerie, NumFormatoFactura, SerieElectronica) Values(1, 'C' + @p0, 20, @p1, @p2) Select @@IDENTITY",
-                            Right(S.NuevoId(), 7), formato, electronica))
+        Return CInt(S.Valor("Insert TSeriesFact(NumCentro, Descripcion, NumFacturaSerie, NumFormatoFactura) Values(0, 'C' + @p0, 20, @p1) Select @@IDENTITY",
+                            Right(S.NuevoId(), 7), formato))
     End Function
 
     Private Sub Factura(serie As Integer, numero As Integer, empresa As Integer, Optional tipo As Integer = 2, Optional electronica As Integer = 0, Optional cancelada As Integer = 0)
@@ -84,7 +84,7 @@ Public Class CancelacionFacturasTests
     ' An electronic invoice also asks the electronic-invoice service to cancel its document.
     <Fact>
     Public Sub CancelarFacturaElectronicaPideLaCancelacionDelDocumento()
-        Dim serie = NuevaSerie(electronica:=1), empresa = NuevaEmpresa()
+        Dim serie = NuevaSerie(), empresa = NuevaEmpresa()
         Factura(serie, 10, empresa, tipo:=0, electronica:=1)
         Dim fe = Servicio("CancelaCFD", serie, 10)
         Dim b = Entrar(81)
@@ -179,7 +179,7 @@ Public Class CancelacionFacturasTests
     ' An electronic invoice under a new number: the service is asked to cancel the old document.
     <Fact>
     Public Sub ReimprimirElectronicaConNuevoFolioCancelaElDocumento()
-        Dim serie = NuevaSerie(electronica:=1), empresa = NuevaEmpresa()
+        Dim serie = NuevaSerie(), empresa = NuevaEmpresa()
         Factura(serie, 10, empresa, tipo:=0, electronica:=1)
         Dim cancela = Servicio("CancelaCFD", serie, 10)
         Dim b = Reimprimir(serie, Consulta(serie, 10, empresa, 0) & "&NuevoFolio=1")

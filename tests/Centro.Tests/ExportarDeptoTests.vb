@@ -73,7 +73,7 @@ Public Class ExportarDeptoTests
         Assert.DoesNotContain("<option value=""" & sinIds & """>", b.Html)
         Elegir(b, "EmpresaOrigen", empresa)
         Assert.Contains("<option value=""" & reparto & """>REPARTO</option>", b.Html)
-        Assert.DoesNotContain("<option value=""" & vacio & """>", b.Html)
+        Assert.DoesNotContain("<option value=""" & vacio & """>", Regex.Match(b.Html, "<select[^>]*DeptoOrigen.*?</select>", RegexOptions.Singleline).Value)
         Assert.DoesNotContain("id=""DatosConductores""", b.Html)
         Elegir(b, "DeptoOrigen", reparto)
         Assert.Matches("<td>JUAN PEREZ</td><td>JUANITO</td>", b.Html)

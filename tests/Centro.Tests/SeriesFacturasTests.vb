@@ -63,8 +63,8 @@ Public Class SeriesFacturasTests
     Public Sub EditarYActualizarGuardaLaSerieYLaBitacora()
         Dim adaptador = S.NuevoId("81")
         Dim b = Entrar(adaptador, 77)
-        Dim serie = NuevaSerie(adaptador, "U" & S.NuevoId().Substring(4, 6), 10, 1, "UB", "CADISA")
-        Dim descripcion = "N" & S.NuevoId().Substring(4, 6)
+        Dim serie = NuevaSerie(adaptador, "0" & S.NuevoId().Substring(4, 6), 10, 1, "UB", "CADISA")
+        Dim descripcion = "1" & S.NuevoId().Substring(4, 6)
         b.Abrir(Pagina)
         b.Publicar(Nothing, Comando(b, serie, "Editar"), evento:=True)
         b.Publicar(New Dictionary(Of String, String) From {{Campo(b, "CDescripcion"), descripcion & " "}, {Campo(b, "CNumFacturaSerie"), "20"}},
