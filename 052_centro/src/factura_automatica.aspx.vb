@@ -301,7 +301,7 @@ Partial Public Class factura_automatica
                         lcConstancia &= "<script>window.open('/centro/comunes/mensajes.asp?mensaje1=Mensaje Facturacion Electronica&Mensaje2=" & _
                                         lcMensajeFE & "','Mensaje','scrollbars=yes,resizable=no,width=350,height=290,left=150,top=150;');</script>"
                     Else
-                        lcConstancia = lcConstancia + "<script>window.open('/FE-PDF/" + lcFecha + "/" + lcMensajeFE.Trim + _
+                        lcConstancia = lcConstancia + "<script>window.open('/FE-PDF/" + lcFecha + "/" + lcMensajeFE.Trim.Replace("&EC=", "?EC=") + _
                          "','FacturaElectronica" + liRow.ToString + "','" + Session("VentanaFE") + "');</script>"
                     End If
                 End If
