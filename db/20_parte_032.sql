@@ -1,4 +1,4 @@
--- Procedures 032_centro calls (factura_credito, factura_credito_tickets); 052 and 076 call it too.
+-- Procedures 032_centro calls (factura_credito, factura_credito_tickets); 052 (factura_automatica) and 076 call it too.
 -- A credit invoice of the movements the page has just marked with its number: the invoice
 -- (TipoFactura 2) of @Total, of which @Monto (the page's optional amount, 0 from the other callers)
 -- is paid on issuing (dated paid once nothing is owed), at the IVA of its date and electronic when its
