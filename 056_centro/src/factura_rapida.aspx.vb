@@ -578,6 +578,7 @@ Public Class factura_rapida
                 Comando.Parameters.AddWithValue("@NumSerie", CNumSerie.Text)
                 Comando.ExecuteNonQuery()
             Catch
+                Transaccion.Rollback()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=917&error=" & QuitarCambioDeLinea(Err.Description, Consulta))
             End Try
         Next
@@ -755,7 +756,7 @@ Public Class factura_rapida
                     CVales.Text = "0,1"
                 End If
             Else
-                CTotal.Text = CDbl(CTotal.Text) - (CDbl(CType(DatosFactura.Items(Icontrol).FindControl("LImporte"), Label).Text) * (1 + (CDbl(CIVA.Text) / 100)))
+                CTotal.Text = CDbl(CTotal.Text) - CDbl(DatosFactura.Items(Icontrol).Cells(7).Text)
                 CMonto.Text = CTotal.Text
                 NotIn.Text = Replace(NotIn.Text, "'" & CType(DatosFactura.Items(Icontrol).FindControl("LProducto"), Label).Text & "',", "")
                 NotIn.Text = Replace(NotIn.Text, ",'" & CType(DatosFactura.Items(Icontrol).FindControl("LProducto"), Label).Text & "'", "")
@@ -884,7 +885,7 @@ RenglonSiguiente:
         End Try
         Try
             Consulta = "Select Disponibles From TProductos " & _
-            "Where Tipo = 0 and Producto = " & CType(DatosFactura.Items(DatosFactura.Items.Count - 1).FindControl("CProducto"), DropDownList).SelectedItem.Value.ToString
+            "Where Tipo = 0 and Producto = " & ProductoAux.ToString
             Comando.CommandText = Consulta
             Lector = Comando.ExecuteReader
             Lector.Read()
@@ -893,6 +894,7 @@ RenglonSiguiente:
             End If
         Catch
         Finally
+            If Lector IsNot Nothing Then Lector.Close()
         End Try
         DatosFactura.DataSource = CreateDataSource(False)
         If Agrego.Text = "1" Then

@@ -95,7 +95,7 @@ static class Types
         if (b == "" || b == "sql_variant") return v is DateTime d0 ? FmtDt(d0) : v is decimal m0 ? (double)m0 : v is bool bo ? (bo ? 1L : 0L) : v is int i0 ? (long)i0 : v;
         if (IsDate(type)) return FmtDt(ParseDt(v, dmy).Value);
         if (b == "bit") return v is string s0 ? (s0.Trim().ToLower() == "true" || (double.TryParse(s0, out var q) && q != 0) ? 1L : 0L) : Num(v) != 0 ? 1L : 0L;
-        if (IsInt(type)) return v is string s1 ? (long)Math.Truncate(Num(s1)) : v is long l ? l : (long)Math.Truncate(Num(v));
+        if (IsInt(type)) return v is string s1 ? (s1.Trim() == "" ? 0L : (long)Math.Truncate(Num(s1))) : v is long l ? l : (long)Math.Truncate(Num(v));
         if (IsNum(type))
         {
             double d = Num(v);
