@@ -61,8 +61,8 @@ GO
 INSERT INTO dbo.TProductos (Codigo, Descripcion, Tipo) VALUES ('1','MAGNA',1),('2','PREMIUM',1),('3','DIESEL',1)
 GO
 -- The service centre (index.aspx reads it; its IVA is what dbo.DameIVA answers).
-INSERT INTO dbo.TCentrosSelvoto (NumCentro, Siglas, RazonSocial, Direccion, Colonia, Ciudad, Estado, CodigoPostal, Telefono, Fax, RFC, Puerto, IVA, FolioBitacora)
- VALUES (1,'CENTRO','CENTRO','DOMICILIO','CENTRO','CIUDAD',9,'00000','0','0','XAXX010101000','80',16,1)
+INSERT INTO dbo.TCentrosSelvoto (NumCentro, Siglas, RazonSocial, Direccion, Colonia, Ciudad, Estado, CodigoPostal, Telefono, Fax, RFC, Puerto, IVA, HoraActPresupuestos, FolioBitacora)
+ VALUES (1,'CENTRO','CENTRO','DOMICILIO','CENTRO','CIUDAD',9,'00000','0','0','XAXX010101000','80',16,'19000101 02:00',1)
 GO
 -- The placeholder driver and vehicle that movements point to once theirs have left (transfiere_depto).
 INSERT INTO dbo.TConductores (NumEmpresa, NumDepto, Nombre, SobreNombre) VALUES (0,0,'BORRADO.','borrado.')

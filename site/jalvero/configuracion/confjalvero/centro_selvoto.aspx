@@ -1,6 +1,4 @@
-<%@ Page Language="VB" AutoEventWireup="false" CodeFile="centro_selvoto.aspx.vb" Inherits="centro.estacionservicio" AspCompat="true" ScriptTimeout="30000000" %>
-<%@ Reference Page="~/comunes/sql.aspx" %>
-<!--#include file="../../../comunes/arriba.asp"-->
+<%@ Page Language="VB" AutoEventWireup="false" CodeBehind="estacion_servicio.aspx.vb" Inherits="centro.estacionservicio" AspCompat="true" %>
 <%
     Dim idenvalidar = Session("idenvalidar")
     Dim bd, Consulta
@@ -426,7 +424,6 @@
 		</script>
 	</HEAD>
 	<body>
-		<!--#include file="../../../comunes/menu_arriba.asp"-->
 		<br>
 		<br>
 		<form id="forma" name="forma" onsubmit="subm();" runat="server">
