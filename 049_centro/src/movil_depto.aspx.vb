@@ -1,4 +1,4 @@
-Partial Class movil_depto
+Partial Public Class movil_depto
     Inherits System.Web.UI.Page
 
 #Region " Código generado por el Diseñador de Web Forms "

@@ -24,7 +24,6 @@
 		</script>
 	</HEAD>
 	<body topMargin="0" leftMargin="0">
-		<!-- #include virtual="/centro/remoto/comunesremoto/menu_arriba.asp" -->
 		<form id="forma" name="forma" method="post" runat="server">
 			<br>
 			<br>

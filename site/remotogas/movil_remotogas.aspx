@@ -1,4 +1,4 @@
-<%@ Page EnableSessionState="true" Language="vb" AutoEventWireup="false" CodeFile="movil_remotogas.aspx.vb"
+<%@ Page EnableSessionState="true" Language="vb" AutoEventWireup="false" CodeBehind="movil_remotogas.aspx.vb"
     Inherits="centro.movil_remotogas" %>
 
 <!DOCTYPE HTML PUBLIC "-//W3C//DTD HTML 4.0 Transitional//EN">

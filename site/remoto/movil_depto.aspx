@@ -1,6 +1,4 @@
-<%@ Page language="vb" autoeventwireup="false" inherits="centro.movil_depto" CodeFile="movil_depto.aspx.vb" %>
-<!--#include virtual="/centro/remoto/comunesremoto/menu_arriba.asp" -->
-<!--#include virtual="/centro/remoto/comunesremoto/arriba.asp" -->
+<%@ Page language="vb" autoeventwireup="false" inherits="centro.movil_depto" CodeBehind="movil_depto.aspx.vb" %>
 <HTML>
 	<HEAD>
 		<title>Sistema Selvoto REMOTO</title>
