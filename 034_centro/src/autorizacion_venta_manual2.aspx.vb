@@ -90,6 +90,7 @@ Public Class autorizacion_venta_manual2
                 "Where Producto = TVentasPorAutorizar.Producto)" & _
                 "From TVentasPorAutorizar " & _
                 "Order By NumEs, RazonSocial"
+            Session("Sql") = SQL
             DoDataBind(SQL)
 
             ' Attributes are kept in view state, so adding the handler on the first load is enough
@@ -143,7 +144,13 @@ Public Class autorizacion_venta_manual2
         DatosVentasPorAutorizar.CurrentPageIndex = e.NewPageIndex
 
         Sql = Session("Sql")
-        DoDataBind(Sql)
+        Dim Parametros As New System.Collections.Generic.List(Of SqlParameter)
+        Dim Busqueda As Object = ViewState("Busqueda")
+        If Busqueda IsNot Nothing Then
+            Parametros.Add(New SqlParameter("@Busqueda", CStr(Busqueda)))
+            If IsNumeric(CStr(Busqueda)) Then Parametros.Add(New SqlParameter("@NumEs", CDbl(CStr(Busqueda))))
+        End If
+        DoDataBind(Sql, Parametros.ToArray())
 
     End Sub
 
@@ -172,6 +179,8 @@ Public Class autorizacion_venta_manual2
         ' Start at the first page because the filtered result may have fewer pages than the page
         ' currently shown.
         DatosVentasPorAutorizar.CurrentPageIndex = 0
+        Session("Sql") = Sql
+        ViewState("Busqueda") = CBusqueda.Text
         DoDataBind(Sql, Parametros.ToArray())
 
     End Sub
