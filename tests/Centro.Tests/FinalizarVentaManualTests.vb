@@ -33,7 +33,7 @@ Public Class FinalizarVentaManualTests
         Assert.Matches("<td>" & num & "</td><td>4</td><td>" & razon & "</td><td>2</td><td>PEDRITO</td><td>XYZ-9</td>", b.Html)
         Assert.DoesNotMatch("<tr>\s*<td>" & sinAutorizar & "</td>", b.Html)
         Assert.DoesNotMatch("<tr>\s*<td>" & hecha & "</td>", b.Html)
-        b.Publicar(Nothing, Regex.Match(b.Html, "<td>" & num & "</td>.*?__doPostBack\(&#39;([^&]*)&#39;", RegexOptions.Singleline).Groups(1).Value, evento:=True)
+        b.Publicar(Nothing, Regex.Match(b.Html, "<tr>\s*<td>" & num & "</td>.*?__doPostBack\(&#39;([^&]*)&#39;", RegexOptions.Singleline).Groups(1).Value, evento:=True)
         Assert.Equal("/centro/jalvero/operacion/ventascombustibles/finalizar_venta_manual2.aspx?NumVentaPendiente=" & num, b.Redireccion)
     End Sub
 

@@ -28,7 +28,7 @@ Public Class VentasCombustiblesTests
 
     ' The row's command link (__doPostBack target) of the row whose first cell is num.
     Private Shared Function Fila(b As Navegador, num As Integer) As String
-        Return Regex.Match(b.Html, "<td>" & num & "</td>.*?__doPostBack\(&#39;([^&]*)&#39;", RegexOptions.Singleline).Groups(1).Value
+        Return Regex.Match(b.Html, "<tr>\s*<td>" & num & "</td>.*?__doPostBack\(&#39;([^&]*)&#39;", RegexOptions.Singleline).Groups(1).Value
     End Function
 
     <Fact>
