@@ -164,6 +164,7 @@ namespace centro
                     }
                     catch (Exception ErrorVerificarIdentificador)
                     {
+                        MyDataReader.Close();
                         Respuesta = "6 ERROR AL VERIFICAR DISPONIBILIDAD DEL IDENTIFICADOR";
                         break;
                     }
