@@ -46,9 +46,9 @@ mkdir -p "$reg"
 sed "s/@SQLPORT@/$sql_port/" "$repo/config/vellaro.values.xml" >"$reg/values.xml"
 mkdir -p "$repo/site/temporales"
 
-# The site under Mono; vbnc (stubs/) compiles the VB markup.
+# The site under Mono; vbnc (stubs/) compiles the VB markup; ODBC drivers from config/odbcinst.ini.
 mkdir -p "$run/tmp"
-MONO_REGISTRY_PATH=$run/registry TMPDIR=$run/tmp PATH=$repo/stubs:$PATH MONO_IOMAP=all setsid fastcgi-mono-server4 /applications=/centro:"$repo/site/" \
+MONO_REGISTRY_PATH=$run/registry ODBCSYSINI=$repo/config TMPDIR=$run/tmp PATH=$repo/stubs:$PATH MONO_IOMAP=all setsid fastcgi-mono-server4 /applications=/centro:"$repo/site/" \
   /socket=tcp:127.0.0.1:"$fcgi_port" /logfile="$run/fastcgi.log" /loglevels=Standard \
   >"$run/fastcgi.out" 2>&1 </dev/null &
 echo $! >"$run/fastcgi.pid"

@@ -1,4 +1,4 @@
 Imports Msgbox
-Partial Class remoto_vehiculosremoto_menu_vehiculos_remoto
+Partial Public Class remoto_vehiculosremoto_menu_vehiculos_remoto
 	Inherits System.Web.UI.Page 
 End Class

@@ -233,4 +233,7 @@ Partial Public Class presupuesto_vehiculo_remoto
     '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
     '''</remarks>
     Protected WithEvents forma As Global.System.Web.UI.HtmlControls.HtmlForm
+
+    'CCodAccesoRem: the code behind sets it; the page has only a plain hidden input of that name.
+    Protected CCodAccesoRem As New Global.System.Web.UI.WebControls.TextBox
 End Class

@@ -2,7 +2,7 @@ Imports System.Data        'libreria basica de datos
 Imports System.Data.Odbc
 Partial Class presupuesto_vehiculo_remoto
     Inherits System.Web.UI.Page
-	Public Cn1 As New Odbc.OdbcConnection(System.Web.HttpContext.Current.Application ("ConexionSql"))
+	Public Cn1 As New Odbc.OdbcConnection(System.Web.HttpContext.Current.Application ("ConexionAsp"))
 	Public Uti As New Utilerias.funciones()
 	Public rs,rs2 As Odbc.OdbcDataReader
 	Public Cms As Odbc.OdbcCommand
@@ -14,7 +14,7 @@ Partial Class presupuesto_vehiculo_remoto
 		If Not IsPostBack = True Then
 			LUsuario.Text = Session ("Nombre") & " Depto. " & Server.HtmlEncode(Request.Form ("CDepto"))
 			LIdentificador.Text = Server.HtmlEncode(Request.Form ("CClave"))
-            LDescripcion.Text = Uti.CargaDescripcion(Application("ConexionSql"), Response, "CodVehiculos", "Clave", "Nombre", Request.Form("CClave"))
+            LDescripcion.Text = Uti.CargaDescripcion(Application("ConexionAsp"), Response, "CodVehiculos", "Clave", "Nombre", Request.Form("CClave"))
 
             Login.Length = 0
             Login.Append("SELECT CodVehiculos.Depto,CodVehiculos.Placas,GrupoVehiculos.Nombre as Grupo,RemSesiones.TipoSaldo AS Tipo,Vehiculos.NumVehiculo, ")
@@ -62,7 +62,7 @@ Partial Class presupuesto_vehiculo_remoto
                 PresupuestoDis = LCreditoMax.Text
             End If
 
-            Response.Redirect("/centro/remoto/exec_transexec.aspx?CNumEmpresa=" & Session("Empresa_Remoto") & "&CNumVehiculo=" & CNumVehiculo.Text & "&PresMaximo=" & PresupuestoDis & "&TSaldo=" & Request.Form("CTipoSaldo") & "&CRFC=" & Request.Form("CRFC") & "&CCodAcceso=" & Request.Form("CCodAccesoRem") & "&CBandera=" & Request.Form("ChkImprimir") & "&CNumDepto=" & Request.Form("CNumDepto") & "&Folder=remoto")
+            Response.Redirect("/centro/remoto/exec_transexec.aspx?CNumEmpresa=" & Session("Empresa_Remoto") & "&CNumVehiculo=" & CNumVehiculo.Text & "&PresMaximo=" & PresupuestoDis & "&TSaldo=" & CTipoSaldo.Text & "&CRFC=" & Request.Form("CRFC") & "&CCodAcceso=" & Request.Form("CCodAccesoRem") & "&CBandera=" & Request.Form("ChkImprimir") & "&CNumDepto=" & Request.Form("CDepto") & "&Folder=remoto")
 
 		end if
 	End Sub

@@ -148,11 +148,15 @@ class Session : IDisposable
             var ctx = new Ctx { InProc = true };
             var decl = ps.Count > 1 ? ps[1].Value as string ?? "" : "";
             var outs = new List<(int, string, string)>();
+            int k = 2;
             foreach (var d in SplitDecl(decl))
             {
                 var m = System.Text.RegularExpressions.Regex.Match(d.Trim(), @"^(@\w+)\s+(.+?)(\s+(out|output))?$", System.Text.RegularExpressions.RegexOptions.IgnoreCase);
                 if (!m.Success) continue;
-                var p = ps.Skip(2).FirstOrDefault(x => x.Name.Equals(m.Groups[1].Value, StringComparison.OrdinalIgnoreCase));
+                // Values come by name (SqlClient) or, unnamed, in the order of the declarations (FreeTDS ODBC).
+                var p = ps.Skip(2).FirstOrDefault(x => x.Name.Equals(m.Groups[1].Value, StringComparison.OrdinalIgnoreCase))
+                    ?? (k < ps.Count && ps[k].Name == "" ? ps[k] : null);
+                k++;
                 var type = m.Groups[2].Value.Trim().ToLowerInvariant();
                 ctx.Vars[m.Groups[1].Value] = new Var { Type = type, Value = Types.Coerce(type, p?.Value, Dmy) };
                 if (p != null && p.Output) outs.Add((ps.IndexOf(p), p.Name, type));

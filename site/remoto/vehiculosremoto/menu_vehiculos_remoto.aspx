@@ -1,12 +1,8 @@
-<%@ Page Language="VB" AutoEventWireup="false" CodeFile="menu_vehiculos_remoto.aspx.vb" Inherits="remoto_vehiculosremoto_menu_vehiculos_remoto" %>
-<!-- #include file = "../comunesremoto/session_remoto.asp" -->
+<%@ Page Language="VB" AutoEventWireup="false" CodeBehind="menu_vehiculos_remoto.aspx.vb" Inherits="centro.remoto_vehiculosremoto_menu_vehiculos_remoto" %>
 
 <HTML>
 	<HEAD>
-		<!-- #include file = "../comunesremoto/menu_arriba.asp" -->
-		<!-- #include file = "../comunesremoto/arriba.asp" -->
 		
-		<!-- #include file = "../comunesremoto/cuadro_mensaje.asp" -->
 		
 	</HEAD>
 	<body>
