@@ -232,7 +232,7 @@ GO
 -- Reports
 CREATE TABLE dbo.TFormatosReportes (
  NumFormatoReporte int IDENTITY(1,1) NOT NULL PRIMARY KEY, Descripcion varchar(60) NULL, Detallado tinyint NULL DEFAULT 0,
- TipoReporte varchar(20) NULL, Procedimiento varchar(60) NULL DEFAULT 'SP', RPT varchar(100) NULL,
+ TipoReporte varchar(20) NULL, Procedimiento varchar(60) NULL DEFAULT 'SP', RPT varchar(100) NULL DEFAULT '',
  SQL1 varchar(4000) NULL, SQL2 varchar(4000) NULL)
 GO
 CREATE TABLE dbo.TFormatosReportesColumnas (

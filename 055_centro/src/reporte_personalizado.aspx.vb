@@ -169,6 +169,7 @@ Partial Public Class reporte_personalizado
 
 
         If TipoReporte = "SQL" Then
+            If Session("ParametrosSQL") Is Nothing Then Session("ParametrosSQL") = ""
 
             Try
                 strSQL = "if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[TMovsReportes]') and OBJECTPROPERTY(id, N'IsUserTable') = 1) " & _
@@ -361,7 +362,7 @@ Partial Public Class reporte_personalizado
     End Sub
 
     Private Sub LinkTexto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkTexto.Click
-        Dim Archivo As String = "\centro\temporales\MovimientosGasolinera.txt"
+        Dim Archivo As String = "/centro/temporales/MovimientosGasolinera.txt"
         Dim oFso, oFile
         Dim Renglon, Columna As Integer
         oFso = CreateObject("Scripting.FileSystemObject")

@@ -1,0 +1,172 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Http
+
+' 055: running a saved custom report (reportes/reportespersonalizados/reporte_personalizado.aspx, no
+' sign-in) and the wizard step "Tipos de Condiciones" (nuevo_reporte_personalizado6.aspx, option 63).
+<Collection("sitio")>
+Public Class ReportePersonalizadoTests
+    Private ReadOnly S As Sitio
+    Private Const Carpeta As String = "reportes/reportespersonalizados/"
+
+    Public Sub New(sitio As Sitio)
+        S = sitio
+    End Sub
+
+    Private Function Formato(tipo As String, Optional procedimiento As String = "SP", Optional rpt As String = "") As Object
+        Return S.Valor("Insert TFormatosReportes(Descripcion, TipoReporte, Procedimiento, RPT, Detallado) Values(@p0, @p1, @p2, @p3, 0) Select @@IDENTITY", "REP " & S.NuevoId(), tipo, procedimiento, rpt)
+    End Function
+
+    Private Function Columna(fmt As Object, tabla As String, col As String, tipo As String, orden As Integer, Optional formatoFecha As String = "", Optional tipoCond As String = "", Optional valor As String = Nothing) As Object
+        Return S.Valor("Insert TFormatosReportesColumnas(NumFormatoReporte, Tabla, Columna, TipoDato, Reporteada, OrdenColumna, FormatoDateTime, Condicion, TipoCondicion, CondicionFija, ValorCondicion) Values(@p0, @p1, @p2, @p3, 1 - @p6, @p4, @p5, @p6, @p7, @p6, @p8) Select @@IDENTITY",
+                       fmt, tabla, col, tipo, orden, formatoFecha, If(valor Is Nothing, 0, 1), tipoCond, If(valor, DBNull.Value))
+    End Function
+
+    ' A procedure of the kind an "SQL" format names: it fills the work tables from its parameter.
+    Private Function Procedimiento() As String
+        Dim nombre = "RepPrueba" & S.NuevoId()
+        S.Valor("CREATE PROCEDURE dbo." & nombre & " @NumEmpresa int AS BEGIN " &
+                "SELECT Empresa = RazonSocial INTO dbo.TMovsReportes FROM TEmpresas WHERE NumEmpresa = @NumEmpresa " &
+                "SELECT Total = COUNT(*) INTO dbo.TMovsReportesSuma FROM TEmpresas WHERE NumEmpresa = @NumEmpresa END")
+        Return nombre
+    End Function
+
+    <Fact>
+    Public Sub ReporteDeMovimientosConSuCondicionFijaYSusTotales()
+        Dim emp = S.Valor("Insert TEmpresas(RazonSocial, Siglas) Values(@p0, 'RP') Select @@IDENTITY", "EMP " & S.NuevoId())
+        S.Valor("Insert TMovs(NumEmpresa, Fecha, Monto) Values(@p0, '2026-03-05 14:45', 250)", emp)
+        S.Valor("Insert TMovs(NumEmpresa, Fecha, Monto) Values(@p0, '2026-03-06 09:00', 40)", emp)
+        Dim fmt = Formato("TMovs")
+        Columna(fmt, "TMovs", "Fecha", "Datetime", 1, "yyyy-MM-dd HH:mm")
+        Columna(fmt, "TMovs", "Monto", "Float", 2)
+        Columna(fmt, "TMovs", "NumEmpresa", "Float", 3, "", "=", emp.ToString())
+        Columna(fmt, "TMovs", "Monto", "Float", 4, "", ">", "100")
+        Dim b = New Navegador(S)
+        b.Abrir(Carpeta & "reporte_personalizado.aspx?NumCentro=1&TipoReporte=" & fmt)
+        Assert.Null(b.Redireccion)
+        Assert.StartsWith("REP ", b.Texto("Titulo"))
+        Assert.Contains("<td>2026-03-05 14:45</td><td>250.0000</td>", b.Html)
+        Assert.DoesNotContain("2026-03-06", b.Html)
+        Assert.Matches("id=""Totales""[\s\S]*<td>250.0000</td>\s*</tr>", b.Html)
+    End Sub
+
+    <Fact>
+    Public Sub ReporteDeFacturas()
+        Dim emp = S.Valor("Insert TEmpresas(RazonSocial, Siglas) Values(@p0, 'RF') Select @@IDENTITY", "FAC " & S.NuevoId())
+        Dim num = S.Valor("Select isnull(max(NumFactura), 0) + 1 From TFacturas")
+        S.Valor("Insert TFacturas(NumFactura, NumSerie, NumEmpresa, Concepto, Monto) Values(@p0, 1, @p1, 'CONCEPTO 055', 99)", num, emp)
+        Dim fmt = Formato("TFacturas")
+        Columna(fmt, "TEmpresas", "RazonSocial", "Char", 1)
+        Columna(fmt, "TFacturas", "NumFactura", "Float", 2, "", "=", num.ToString())
+        Columna(fmt, "TFacturas", "Concepto", "Char", 3)
+        Dim b = New Navegador(S)
+        b.Abrir(Carpeta & "reporte_personalizado.aspx?NumCentro=1&TipoReporte=" & fmt)
+        Assert.Contains("<td>FAC ", b.Html)
+        Assert.Contains("<td>CONCEPTO 055</td>", b.Html)
+    End Sub
+
+    <Fact>
+    Public Sub ReporteSQLEjecutaSuProcedimientoConLaEmpresa()
+        Dim emp = S.Valor("Insert TEmpresas(RazonSocial, Siglas) Values(@p0, 'RS') Select @@IDENTITY", "SQL " & S.NuevoId())
+        Dim fmt = Formato("SQL", Procedimiento(), "no_se_usa.rpt")
+        Dim b = New Navegador(S)
+        b.Abrir(Carpeta & "reporte_personalizado.aspx?NumCentro=1&DirectoPDF=0&TipoReporte=" & fmt & "&NumEmpresa=" & emp)
+        Assert.Null(b.Redireccion)
+        Assert.Matches("<td>SQL \w+</td>", b.Html)
+        Assert.Matches("id=""Totales""[\s\S]*<td>1</td>", b.Html)
+    End Sub
+
+    <Fact>
+    Public Sub ReporteSQLConRPTSeExportaEnPDF()
+        Dim rpt = "rep" & S.NuevoId() & ".rpt"
+        Dim carpetaRpt = Path.Combine(Sitio.Raiz, "site", "reportespersonalizados")
+        Directory.CreateDirectory(carpetaRpt)
+        File.WriteAllText(Path.Combine(carpetaRpt, rpt), "NumEmpresa" & vbLf)
+        Try
+            Dim fmt = Formato("SQL", "SP", rpt)
+            Dim b = New Navegador(S)
+            b.Abrir(Carpeta & "reporte_personalizado.aspx?NumCentro=1&TipoReporte=" & fmt & "&NumEmpresa=4321")
+            Assert.Contains("<script>location='/centro/temporales/ReportePersonalizado.pdf';</script>", b.Html)
+            Dim pdf = File.ReadAllText(Path.Combine(Sitio.Raiz, "site", "temporales", "ReportePersonalizado.pdf"))
+            Assert.Contains("(" & rpt & ")", pdf)
+            Assert.Contains("(NumEmpresa: 4321)", pdf)
+        Finally
+            File.Delete(Path.Combine(carpetaRpt, rpt))
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UnRPTQueNoExisteSeMuestraEnRojo()
+        Dim fmt = Formato("SQL", "SP", "falta" & S.NuevoId() & ".rpt")
+        Dim b = New Navegador(S)
+        b.Abrir(Carpeta & "reporte_personalizado.aspx?NumCentro=1&TipoReporte=" & fmt)
+        Assert.Contains("Load report failed", b.Texto("lblEjecutar"))
+    End Sub
+
+    <Fact>
+    Public Sub UnFormatoQueNoExisteLlevaAlError()
+        Dim b = New Navegador(S)
+        b.Abrir(Carpeta & "reporte_personalizado.aspx?NumCentro=1&TipoReporte=999999")
+        Assert.Contains("comunes/error.aspx?back=-2&err=-2", b.Redireccion)
+    End Sub
+
+    <Fact>
+    Public Sub TextoEscribeLaTablaEnUnArchivo()
+        Dim emp = S.Valor("Insert TEmpresas(RazonSocial, Siglas) Values(@p0, 'RT') Select @@IDENTITY", "TXT " & S.NuevoId())
+        Dim fmt = Formato("SQL", Procedimiento())
+        Dim b = New Navegador(S)
+        b.Abrir(Carpeta & "reporte_personalizado.aspx?NumCentro=1&TipoReporte=" & fmt & "&NumEmpresa=" & emp)
+        b.Publicar(Nothing, "LinkTexto", evento:=True)
+        Assert.Contains("window.open('/centro/radecexe/wfm.dll/Archivo?archivo=", b.Html)
+        Dim texto = File.ReadAllText(Path.Combine(Sitio.Raiz, "site", "temporales", "MovimientosGasolinera.txt"))
+        Assert.Contains(CStr(S.Valor("Select RazonSocial From TEmpresas Where NumEmpresa = @p0", emp)), texto)
+    End Sub
+
+    <Fact>
+    Public Sub ExcelDevuelveLaPaginaComoHojaDeCalculo()
+        Dim fmt = Formato("SQL", Procedimiento())
+        Using c As New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer()})
+            Dim url = S.Url & Carpeta & "reporte_personalizado.aspx?NumCentro=1&TipoReporte=" & fmt & "&NumEmpresa=1"
+            Dim html = c.GetStringAsync(url).Result
+            Dim campos As New Dictionary(Of String, String) From {{"__EVENTTARGET", "LinkExcel"}, {"__EVENTARGUMENT", ""}}
+            For Each m As Match In Regex.Matches(html, "<input type=""hidden"" name=""(__\w+)"" id=""\w+"" value=""([^""]*)""")
+                If Not campos.ContainsKey(m.Groups(1).Value) Then campos(m.Groups(1).Value) = WebUtility.HtmlDecode(m.Groups(2).Value)
+            Next
+            Dim resp = c.PostAsync(url, New FormUrlEncodedContent(campos)).Result
+            Assert.Equal("application/vnd.ms-excel", CStr(resp.Content.Headers.ContentType.MediaType))
+            Assert.Contains("id=""Datos""", resp.Content.ReadAsStringAsync().Result)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TiposDeCondicionSeMuestranYSeGuardan()
+        Dim fmt = Formato("TMovs")
+        Dim colChar = Columna(fmt, "TEmpresas", "RazonSocial", "Char", 1, "", "IN", "'X'")
+        Dim colFecha = Columna(fmt, "TMovs", "Fecha", "Datetime", 2, "", "Between", "'01/01/2026' and '02/01/2026'")
+        Dim b = New Navegador(S).Entrar(S.NuevoId("81"), S.NuevoUsuario(91, 63))
+        b.Abrir(Carpeta & "nuevo_reporte_personalizado6.aspx?NumFormatoReporte=" & fmt)
+        Assert.Null(b.Redireccion)
+        Assert.Contains("TEmpresas.RazonSocial", b.Html)
+        Assert.Matches("<option selected=""selected"" value=""IN"">", b.Html)
+        Assert.Matches("<option selected=""selected"" value=""Between"">", b.Html)
+        Dim campos As New Dictionary(Of String, String)
+        For Each m As Match In Regex.Matches(b.Html, "name=""(DatosColumnasChar\$[^""]*CTipoCondicion)""")
+            campos(m.Groups(1).Value) = "Like"
+        Next
+        For Each m As Match In Regex.Matches(b.Html, "name=""(DatosColumnasDateTime\$[^""]*chkFija)""")
+            campos(m.Groups(1).Value) = Nothing
+        Next
+        b.Publicar(campos, "BtnAceptar")
+        Assert.EndsWith("/centro/reportes/reportespersonalizados/nuevo_reporte_personalizado8.aspx?NumFormatoReporte=" & fmt, b.Redireccion)
+        Assert.Equal("Like", CStr(S.Valor("Select TipoCondicion From TFormatosReportesColumnas Where NumColumnaReporte = @p0", colChar)))
+        Assert.Equal(1, CInt(S.Valor("Select CondicionFija From TFormatosReportesColumnas Where NumColumnaReporte = @p0", colChar)))
+        Assert.Equal(0, CInt(S.Valor("Select CondicionFija From TFormatosReportesColumnas Where NumColumnaReporte = @p0", colFecha)))
+    End Sub
+
+    <Fact>
+    Public Sub TiposDeCondicionSinLaOpcion63NoEntra()
+        Dim b = New Navegador(S).Entrar(S.NuevoId("81"), S.NuevoUsuario(91))
+        b.Abrir(Carpeta & "nuevo_reporte_personalizado6.aspx?NumFormatoReporte=1")
+        Assert.EndsWith("/centro/selvoto.aspx?mensaje=1", b.Redireccion)
+    End Sub
+End Class
