@@ -1,6 +1,4 @@
-<%@ Page Language="vb" AutoEventWireup="false" AspCompat="true" Debug="true" CodeFile="nuevo_reporte_personalizado4.aspx.vb" Inherits="centro.nuevo_reporte_personalizado4" %>
-<!-- #include file="../../comunes/sql.aspx" -->
-<!-- #include file="../../comunes/menu_arriba.asp" -->
+<%@ Page Language="vb" AutoEventWireup="false" AspCompat="true" Debug="true" CodeBehind="nuevo_reporte_personalizado4.aspx.vb" Inherits="centro.nuevo_reporte_personalizado4" %>
 <HTML>
 <TITLE>Opciones SelvotoGmp</TITLE>
 <head>
@@ -19,7 +17,7 @@
 	<br>
 		<br>
 		<form id="forma" onsubmit="subm();" name="forma" runat="server">
-			<!-- #include file="../../comunes/idents.asp" -->
+			<input type="hidden" id="idenvalidar" runat="server" /><input type="hidden" id="idenvalidar2" runat="server" /><input type="hidden" id="ad" runat="server" /><input type="hidden" id="na" runat="server" /><input type="hidden" id="ur" runat="server" /><input type="hidden" id="adaptador" runat="server" /><input type="hidden" id="opcion" runat="server" />
 			<table class="TablaPrincipal" align="center">
 				<tr>
 					<td align="middle"><asp:Label ID="Titulo" Runat="server"> Reporte Personalizado -> Paso 5<br>Formato para las Columnas</asp:Label></td>
@@ -59,7 +57,7 @@
 															<HeaderStyle Width="40%"></HeaderStyle>
 															<ItemStyle HorizontalAlign="Center"></ItemStyle>
 														</asp:BoundColumn>
-														<asp:BoundColumn Visible="False" DataField="Tamaño" HeaderText="Tamaño"></asp:BoundColumn>
+														<asp:BoundColumn Visible="False" DataField="Tamano" HeaderText="Tamaño"></asp:BoundColumn>
 														<asp:BoundColumn Visible="False" DataField="PosicionInicial" HeaderText="PosicionInicial"></asp:BoundColumn>
 														<asp:TemplateColumn HeaderText="Tamaño">
 															<HeaderStyle Width="15%"></HeaderStyle>
@@ -93,7 +91,7 @@
 															<HeaderStyle Width="40%"></HeaderStyle>
 															<ItemStyle HorizontalAlign="Center"></ItemStyle>
 														</asp:BoundColumn>
-														<asp:BoundColumn Visible="False" DataField="Tamaño" HeaderText="Tamaño"></asp:BoundColumn>
+														<asp:BoundColumn Visible="False" DataField="Tamano" HeaderText="Tamaño"></asp:BoundColumn>
 														<asp:BoundColumn Visible="False" DataField="Decimales" HeaderText="Decimales"></asp:BoundColumn>
 														<asp:TemplateColumn HeaderText="Tamaño">
 															<HeaderStyle Width="15%"></HeaderStyle>

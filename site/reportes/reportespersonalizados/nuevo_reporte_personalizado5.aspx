@@ -1,6 +1,4 @@
-<%@ Page Language="VB" AspCompat="true" AutoEventWireup="false" CodeFile="nuevo_reporte_personalizado5.aspx.vb" Inherits="centro.nuevo_reporte_personalizado5" %>
-<!-- #include file="../../comunes/sql.aspx" -->
-<!-- #include file="../../comunes/sql.aspx.vb" -->
+<%@ Page Language="VB" AspCompat="true" AutoEventWireup="false" Explicit="false" CodeBehind="nuevo_reporte_personalizado5.aspx.vb" Inherits="centro.nuevo_reporte_personalizado5" %>
 <%
 identificador = Session("idenvalidar")
 Conn = CreateObject("Adodb.connection")
@@ -130,13 +128,11 @@ Conn.Open
     Conn.close
 %>
 
-<!-- #include file="../../comunes/menu_arriba.asp" -->
 <style type="text/css">
     #Form1 { height: 352px; }
     #forma { height: 373px; }
 </style>
 
-        <!-- #include file="../../comunes/arriba.asp" -->
         <script type="text/javascript">
 <% if memp_mod = true then %>
         aI("text=Alta;url=/centro/empresas/alta_empresa.aspx;");
@@ -400,7 +396,6 @@ if mrad_factnuevo = true or mrad_factdepo = true or mrad_factcred = true or mrad
 <% 'aqui Cpersonalizados %>
 <html>
 	<head>
-		<!-- #include file="../../comunes/idents.asp" -->
 		<script type="text/javascript" src="/codigo/comunes/scripts/milonic_src.js"></script>
 		<script type="text/javascript" src="/codigo/comunes/scripts/simplemenu.js"></script>
 		<script type="text/javascript" src="/codigo/comunes/scripts/ajax.js"></script>

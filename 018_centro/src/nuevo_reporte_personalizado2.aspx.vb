@@ -1,0 +1,21 @@
+' centro.nuevo_reporte_personalizado2, the base class of ASP/nuevo_reporte_personalizado2.aspx.vb, which no part holds: the control
+' fields its page class sets, the only members it calls (the page's own behaviour is not in the parts).
+Public Class nuevo_reporte_personalizado2
+    Inherits System.Web.UI.Page
+    Protected WithEvents BtnAceptar As Global.System.Web.UI.WebControls.Button
+    Protected WithEvents CDescripcion As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents CNumFormatoReporte As Global.System.Web.UI.WebControls.TextBox
+    Protected WithEvents CNumUsuario As Global.System.Web.UI.WebControls.TextBox
+    Protected WithEvents ChkDetallado As Global.System.Web.UI.WebControls.CheckBox
+    Protected WithEvents ColumnasAut As Global.System.Web.UI.HtmlControls.HtmlSelect
+    Protected WithEvents LUsuario As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents Titulo As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents ad As Global.System.Web.UI.HtmlControls.HtmlInputHidden
+    Protected WithEvents adaptador As Global.System.Web.UI.HtmlControls.HtmlInputHidden
+    Protected WithEvents forma As Global.System.Web.UI.HtmlControls.HtmlForm
+    Protected WithEvents idenvalidar As Global.System.Web.UI.HtmlControls.HtmlInputHidden
+    Protected WithEvents idenvalidar2 As Global.System.Web.UI.HtmlControls.HtmlInputHidden
+    Protected WithEvents na As Global.System.Web.UI.HtmlControls.HtmlInputHidden
+    Protected WithEvents opcion As Global.System.Web.UI.HtmlControls.HtmlInputHidden
+    Protected WithEvents ur As Global.System.Web.UI.HtmlControls.HtmlInputHidden
+End Class
