@@ -1,6 +1,6 @@
 Imports system.IO
-Partial Class finalizar_ventas_basadas_en_tickets
-	Inherits System.Web.UI.Page
+Partial Public Class finalizar_ventas_basadas_en_tickets
+	Inherits finalizar_ventas_basadas_en_tickets2
 	Dim claseSeguridad As New centro.seguridad
 	''' <summary>
 	''' Connection, adapter, reader and query text live only per request.

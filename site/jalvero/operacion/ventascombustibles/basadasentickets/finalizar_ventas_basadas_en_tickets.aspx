@@ -1,0 +1,1 @@
+<%@ Page Language="VB" AutoEventWireup="false" Inherits="ASP.jalvero_operacion_ventascombustibles_basadasentickets_finalizar_ventas_basadas_en_tickets_aspx" ClassName="jalvero_operacion_ventascombustibles_basadasentickets_finalizar_ventas_basadas_en_tickets_aspx_pagina" %>
