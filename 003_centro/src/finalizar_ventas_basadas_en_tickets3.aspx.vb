@@ -677,7 +677,7 @@ Public Class finalizar_ventas_basadas_en_tickets3
         Else
             Dim DirIP As String
             Dim DirIPArray() As String
-            DirIP = Codificar.StringGetWebPage("http://www.vellaro.example/selvoto/dame_ip_estacion.aspx?NumEs=" & Session("NumEs").ToString, 5000)
+            DirIP = Codificar.StringGetWebPage(System.Configuration.ConfigurationManager.AppSettings("SitioVellaro") & "dame_ip_estacion.aspx?NumEs=" & Session("NumEs").ToString, 5000)
             DirIPArray = Split(DirIP, ":")
             If DirIPArray(0) = "Direccion" Then
                 CDirIPConexion.Text = DirIPArray(1)
