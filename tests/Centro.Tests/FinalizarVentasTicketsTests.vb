@@ -11,9 +11,10 @@ Public Class FinalizarVentasTicketsTests
     End Sub
 
     ' A station with no connection options, and one pending ticket sale of it: gives back its folio.
+    ' Its name sorts last, past the first page of 028's station list.
     Friend Shared Function NuevoTicket(S As Sitio, Optional opciones As String = "0000000000", Optional ip As String = "") As String
         Dim es = 200000 + CInt(S.NuevoId("").Substring(0, 10))
-        S.Valor("Insert TEstaciones(NumEs, Siglas, RazonSocial, DirIPConexion, Opciones) Values(@p0, 'ES', 'ESTACION', @p1, @p2)", es, ip, opciones)
+        S.Valor("Insert TEstaciones(NumEs, Siglas, RazonSocial, DirIPConexion, Opciones) Values(@p0, 'ES', 'ZZ TICKET', @p1, @p2)", es, ip, opciones)
         Dim folio = "T" & S.NuevoId("")
         S.Valor("Insert TVentasPendientes(NumVentaPorAutorizar, NumEs, NumPosCarga, FechaMov, Producto, Volumen, Precio, Monto, RazonSocial, CodAut) " &
                 "Values(-1, @p0, 2, GETDATE(), 1, 10, 20, 200, 'CLIENTE TICKET', @p1)", es, folio)

@@ -128,7 +128,7 @@ Public Class VentasManualesTicketsTests
     ' A station answering at l, and a user of option 13 on tickets3 for it: gives back the station.
     Private Function Entrar3(l As HttpListener, b As Navegador) As Integer
         Dim es = 300000 + CInt(S.NuevoId("").Substring(0, 10))
-        S.Valor("Insert TEstaciones(NumEs, Siglas, RazonSocial, DirIPConexion) Values(@p0, 'est3', 'ESTACION 3', @p1)", es, If(l Is Nothing, "127.0.0.1:9", Direccion(l)))
+        S.Valor("Insert TEstaciones(NumEs, Siglas, RazonSocial, DirIPConexion) Values(@p0, 'est3', 'ZZ TICKET 3', @p1)", es, If(l Is Nothing, "127.0.0.1:9", Direccion(l)))
         Dim u = S.NuevoUsuario(91, 13)
         S.Valor("Update TUsuarios Set FechaCadMovs = '19790204' Where Identificador = @p0", u)
         b.Entrar(S.NuevoId("81"), u)
