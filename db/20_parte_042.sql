@@ -13,47 +13,29 @@ GO
 CREATE PROCEDURE dbo.CancelarFacturaDebito @NumEmpresa int, @NumUsuario int, @Fecha datetime, @NumSerie int,
     @NumFactura int
 AS
-BEGIN
- UPDATE TFacturas SET Cancelada = 1, Fecha_Cancelacion = @Fecha WHERE NumFactura = @NumFactura AND NumSerie = @NumSerie
- UPDATE TMovs SET NumFactura = 0, NumSerie = 0
-  WHERE NumFactura = @NumFactura AND NumSerie = @NumSerie AND TipoMov NOT IN (7, 8)
-END
+ EXEC dbo.CancelarFacturaContado @NumEmpresa, @NumUsuario, @Fecha, @NumSerie, @NumFactura
 GO
 CREATE PROCEDURE dbo.CancelarFacturaVales @NumEmpresa int, @NumUsuario int, @Fecha datetime, @NumSerie int,
     @NumFactura int
 AS
-BEGIN
- UPDATE TFacturas SET Cancelada = 1, Fecha_Cancelacion = @Fecha WHERE NumFactura = @NumFactura AND NumSerie = @NumSerie
- UPDATE TMovs SET NumFactura = 0, NumSerie = 0
-  WHERE NumFactura = @NumFactura AND NumSerie = @NumSerie AND TipoMov NOT IN (7, 8)
-END
+ EXEC dbo.CancelarFacturaContado @NumEmpresa, @NumUsuario, @Fecha, @NumSerie, @NumFactura
 GO
 CREATE PROCEDURE dbo.CancelarFacturaUnoPorciento @NumEmpresa int, @NumUsuario int, @Fecha datetime, @NumSerie int,
     @NumFactura int
 AS
-BEGIN
- UPDATE TFacturas SET Cancelada = 1, Fecha_Cancelacion = @Fecha WHERE NumFactura = @NumFactura AND NumSerie = @NumSerie
- UPDATE TMovs SET NumFactura = 0, NumSerie = 0
-  WHERE NumFactura = @NumFactura AND NumSerie = @NumSerie AND TipoMov NOT IN (7, 8)
-END
+ EXEC dbo.CancelarFacturaContado @NumEmpresa, @NumUsuario, @Fecha, @NumSerie, @NumFactura
 GO
 CREATE PROCEDURE dbo.CancelarFacturaCredito1IVA @NumEmpresa int, @NumUsuario int, @Fecha datetime, @NumSerie int,
     @NumFactura int
 AS
-BEGIN
- UPDATE TFacturas SET Cancelada = 1, Fecha_Cancelacion = @Fecha WHERE NumFactura = @NumFactura AND NumSerie = @NumSerie
- UPDATE TMovs SET NumFactura = 0, NumSerie = 0
-  WHERE NumFactura = @NumFactura AND NumSerie = @NumSerie AND TipoMov NOT IN (7, 8)
-END
+ EXEC dbo.CancelarFacturaContado @NumEmpresa, @NumUsuario, @Fecha, @NumSerie, @NumFactura
 GO
 -- A credit invoice: the reason goes to the log.
 CREATE PROCEDURE dbo.CancelarFacturaCredito @NumEmpresa int, @NumUsuario int, @Fecha datetime, @NumSerie int,
     @NumFactura int, @DescripcionCancelacion varchar(255)
 AS
 BEGIN
- UPDATE TFacturas SET Cancelada = 1, Fecha_Cancelacion = @Fecha WHERE NumFactura = @NumFactura AND NumSerie = @NumSerie
- UPDATE TMovs SET NumFactura = 0, NumSerie = 0
-  WHERE NumFactura = @NumFactura AND NumSerie = @NumSerie AND TipoMov NOT IN (7, 8)
+ EXEC dbo.CancelarFacturaContado @NumEmpresa, @NumUsuario, @Fecha, @NumSerie, @NumFactura
  INSERT INTO TBitacora (NumUsuario, NumEmpresa, NumFactura, NumSerie, Descripcion)
  VALUES (@NumUsuario, @NumEmpresa, @NumFactura, @NumSerie, @DescripcionCancelacion)
 END
@@ -65,11 +47,7 @@ CREATE PROCEDURE dbo.CancelarFacturaCreditoP @NumEmpresa int, @NumUsuario int, @
     @DescripcionCancelacion varchar(255)
 AS
 BEGIN
- UPDATE TFacturas SET Cancelada = 1, Fecha_Cancelacion = @Fecha WHERE NumFactura = @NumFactura AND NumSerie = @NumSerie
- UPDATE TMovs SET NumFactura = 0, NumSerie = 0
-  WHERE NumFactura = @NumFactura AND NumSerie = @NumSerie AND TipoMov NOT IN (7, 8)
- INSERT INTO TBitacora (NumUsuario, NumEmpresa, NumFactura, NumSerie, Descripcion)
- VALUES (@NumUsuario, @NumEmpresa, @NumFactura, @NumSerie, @DescripcionCancelacion)
+ EXEC dbo.CancelarFacturaCredito @NumEmpresa, @NumUsuario, @Fecha, @NumSerie, @NumFactura, @DescripcionCancelacion
  UPDATE TFacturas SET NumFacturaSustituta = @NumFactura
   WHERE NumSerie = @NumSerie AND Cancelada = 0
   AND CHARINDEX(',' + LTRIM(STR(NumFactura)) + ',', ',' + REPLACE(@OtraFactura, ' ', '') + ',') > 0
