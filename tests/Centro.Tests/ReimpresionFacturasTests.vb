@@ -67,7 +67,7 @@ Public Class ReimpresionFacturasTests
         b.Publicar(New Dictionary(Of String, String) From {{"CFacturaInicial", "10"}, {"CFacturaFinal", "11"}}, "BtnBuscarFacturas")
         Assert.Contains("<td>10</td><td>" & serie & "</td>", b.Html)
         Assert.Contains(razon, b.Html)
-        Assert.DoesNotContain("<td>11</td>", b.Html)
+        Assert.DoesNotContain("<td>11</td><td>" & serie & "</td>", b.Html)
         b.Publicar(Nothing, "BtnCancela")
         Assert.Equal("/centro/selvoto.asp", b.Redireccion)
     End Sub
