@@ -60,6 +60,11 @@ GO
 -- The fuels are products 1, 2 and 3 (manejo_productos keeps them, other pages read product 1's price).
 INSERT INTO dbo.TProductos (Codigo, Descripcion, Tipo) VALUES ('1','MAGNA',1),('2','PREMIUM',1),('3','DIESEL',1)
 GO
+-- Product 0: the movements that are no fuel sale (payments, charges, ticket sales); the lists of products leave it out (Producto > 0).
+SET IDENTITY_INSERT dbo.TProductos ON
+INSERT INTO dbo.TProductos (Producto, Codigo, Descripcion, Tipo) VALUES (0,'0','VARIOS',0)
+SET IDENTITY_INSERT dbo.TProductos OFF
+GO
 -- The service centre (index.aspx reads it; its IVA is what dbo.DameIVA answers).
 INSERT INTO dbo.TCentrosSelvoto (NumCentro, Siglas, RazonSocial, Direccion, Colonia, Ciudad, Estado, CodigoPostal, Telefono, Fax, RFC, Puerto, IVA, HoraActPresupuestos, FolioBitacora)
  VALUES (1,'CENTRO','CENTRO','DOMICILIO','CENTRO','CIUDAD',9,'00000','0','0','XAXX010101000','80',16,'19000101 02:00',1)
