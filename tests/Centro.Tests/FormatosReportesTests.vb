@@ -1,5 +1,6 @@
 ' 018: the custom-report wizard under reportes/reportespersonalizados/ (option 63): the list of
-' formats, step 1, the SQL definition, "Paso 4 Prioridad de Ordenado" and "Paso 5 Formato para las Columnas".
+' formats, step 1, the SQL definition, "Paso 2 Establecer Orden de las Columnas", "Paso 4 Prioridad de Ordenado"
+' and "Paso 5 Formato para las Columnas".
 <Collection("sitio")>
 Public Class FormatosReportesTests
     Private ReadOnly S As Sitio
@@ -75,6 +76,30 @@ Public Class FormatosReportesTests
         b.Publicar(New Dictionary(Of String, String) From {{"CProcedimiento", "NoSirve"}, {"CProcedimientoDetalle", "SELECT * FROM TablaQueNoExiste055"}}, "BtnAceptar")
         Assert.Null(b.Redireccion)
         Assert.Contains("TablaQueNoExiste055", b.Texto("LResultados"))
+    End Sub
+
+    <Fact>
+    Public Sub OrdenDeLasColumnasSeGuardaYElReporteLoSigue()
+        Dim fmt = Formato("TMovs")
+        Dim m = Columna(fmt, "Monto", "Float", 1)
+        Dim d = Columna(fmt, "Descripcion", "Char", 2)
+        S.Valor("Update TFormatosReportesColumnas Set FormatoDateTime = '' Where NumFormatoReporte = @p0", fmt)
+        Dim b = Entrar(91, 63)
+        b.Abrir(Carpeta & "nuevo_reporte_personalizado2.aspx?NumFormatoReporte=" & fmt)
+        Assert.Null(b.Redireccion)
+        Assert.StartsWith("FMT ", b.Texto("CDescripcion"))
+        Assert.Matches("<option value=""" & m & """>TMovs.Monto</option>\s*<option value=""" & d & """>TMovs.Descripcion</option>", b.Html)
+        b.Publicar(New Dictionary(Of String, String) From {{"ColumnasAut", d & "," & m}}, "BtnAceptar")
+        Assert.EndsWith("/centro/reportes/reportespersonalizados/nuevo_reporte_personalizado5.aspx?NumFormatoReporte=" & fmt, b.Redireccion)
+        b.Abrir(Carpeta & "reporte_personalizado.aspx?NumCentro=1&TipoReporte=" & fmt)
+        Assert.Contains("<td>TMovs Descripcion</td><td>TMovs Monto</td>", b.Html)
+    End Sub
+
+    <Fact>
+    Public Sub OrdenDeLasColumnasSinLaOpcion63NoEntra()
+        Dim b = Entrar(91)
+        b.Abrir(Carpeta & "nuevo_reporte_personalizado2.aspx?NumFormatoReporte=1")
+        Assert.EndsWith("/centro/selvoto.aspx?mensaje=1", b.Redireccion)
     End Sub
 
     <Fact>
