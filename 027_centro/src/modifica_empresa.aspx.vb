@@ -271,11 +271,10 @@ Partial Class modifica_empresa
                 CEstado.SelectedIndex = CEstado.Items.IndexOf(CEstado.Items.FindByValue(DataReader.Item("Estado")))
                 CColonia.Text = Trim(DataReader.Item("Colonia"))
                 CCodigoPostal.Text = Trim(DataReader.Item("CodigoPostal"))
-                ' RFC is split into its first 13 and last 5 characters, which is exact only for
-                ' 18-character values. For example, "ABCD123456XYZ12345" gives "ABCD123456XYZ" and
-                ' "12345". A shorter RFC shows overlapping parts in both boxes.
+                ' RFC is split into its first 13 characters and the up to 5 that follow them. For
+                ' example, "ABCD123456XYZ12345" gives "ABCD123456XYZ" and "12345".
                 CRFC.Text = Left(DataReader.Item("RFC"), 13).Trim()
-                CRFC2.Text = Right(DataReader.Item("RFC"), 5).Trim()
+                CRFC2.Text = Mid(DataReader.Item("RFC"), 14, 5).Trim()
                 CNumeroCuenta.Text = Trim(DataReader.Item("NumeroCuenta"))
                 CDefinible1.Text = Trim(DataReader.Item("Definible1"))
                 CDefinible2.Text = Trim(DataReader.Item("Definible2"))

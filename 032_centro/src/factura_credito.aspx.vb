@@ -779,7 +779,7 @@ Terminar:
         'Regresar a esta pagina
         Session("NumSerie1") = ""
         Session("NumSerie2") = ""
-        Session("Regresar") = "/centro/facturacion/factura_credito/factura_credito.aspx?NumEmpresa=" & Request("NumEmpresa")
+        Session("Regresar") = "/centro/facturacion/factura_credito/factura_credito.aspx?opcion=3&NumEmpresa=" & Request("NumEmpresa")
         Response.Redirect("/centro/facturacion/selecciona_serie.aspx")
     End Sub
 
@@ -859,7 +859,7 @@ Terminar:
         'Regresar a esta pagina
         Session("NumSerie1") = ""
         Session("NumSerie2") = ""
-        Session("Regresar") = "/centro/facturacion/factura_credito/factura_credito.aspx?NumEmpresa=" & Request("NumEmpresa")
+        Session("Regresar") = "/centro/facturacion/factura_credito/factura_credito.aspx?opcion=3&NumEmpresa=" & Request("NumEmpresa")
         Response.Redirect("/centro/facturacion/selecciona_serie.aspx")
     End Sub
 

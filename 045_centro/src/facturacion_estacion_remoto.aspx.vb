@@ -198,7 +198,7 @@ Partial Class facturacion_estacion_remoto
                 "FROM #FC " & _
                 "Group By Descripcion, Precio, PrecioDesglosado"
 
-            LinkReporte.NavigateUrl = LinkReporte.NavigateUrl & "&FechaInicial=" & CFechaInicial.Value & " " & Left(CHoraInicial.Text, 2) & ":" & Right(CHoraInicial.Text, 2) & "&FechaFinal=" & CFechaFinal.Value & " " & Left(CHoraFinal.Text, 2) & ":" & Right(CHoraFinal.Text, 2) & "&ProductosSql=" & ProductosSql.Text & "&DeptosSql=" & DeptosSql.Text & "&NumEmpresa=" & CNumEmpresa.Text
+            LinkReporte.NavigateUrl = LinkReporte.NavigateUrl & "&FechaInicial=" & CFechaInicial.Value & " " & Left(CHoraInicial.Text, 2) & ":" & Right(CHoraInicial.Text, 2) & "&FechaFinal=" & CFechaFinal.Value & " " & Left(CHoraFinal.Text, 2) & ":" & Right(CHoraFinal.Text, 2) & "&ProductosSql=" & ProductosSql.Text & "&DeptosSql=" & DeptosSql.Text & "&EstacionesSql=" & Session("NumEs").ToString() & "&NumEmpresa=" & CNumEmpresa.Text
 
             da = New SqlDataAdapter(strSQL, Con)
 

@@ -681,13 +681,14 @@ Public Class factura_rapida
                 Case "1"
                     Response.Redirect(Application("PaginaError") & "?back=-1&err=911&ref=en el select case&error=" & QuitarCambioDeLinea(Err.Description, Consulta))
                 Case Else
-                    Dim Nombre As String = Application("FolderFacturas") & "F" & Trim(CDescripcionSerie.Text) & ".txt"
+                    Dim Nombre As String = Server.MapPath(Application("FolderFacturas") & "F" & Trim(CDescripcionSerie.Text) & ".txt")
                     If Left(ImpresionProm, 2) = "00" Then 'Imprimir
                         NombreFileFE = Right(ImpresionProm, ImpresionProm.Length - 2)
                     End If
                     If Left(ImpresionProm, 2) = "01" Or Left(ImpresionProm, 7) = "MENSAJE" Then
                         NombreFileFE = "MENSAJE " & Right(ImpresionProm, ImpresionProm.Length - 2)
                     End If
+                    Facturas.GenerarArchivoFactura(Nombre, Trim(CDescripcionSerie.Text), ImpresionProm, Request.ServerVariables("REMOTE_ADDR"))
             End Select
         Catch
             Response.Redirect(Application("PaginaError") & "?back=-1&err=911&ref=NO en el select case&error=" & QuitarCambioDeLinea(Err.Description, Consulta))

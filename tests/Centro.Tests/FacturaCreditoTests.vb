@@ -215,7 +215,7 @@ Public Class FacturaCreditoTests
     End Sub
 
     <Fact>
-    Public Sub CreditoCambiarSerieYSinLaOpcionNoEntra()
+    Public Sub CreditoCambiarSerieCancelarYSinLaOpcionNoEntra()
         Dim clave = S.NuevoId()
         Dim num = Empresa(clave)
         Dim b = Credito(clave, num, Serie("D" & Right(clave, 6)))
@@ -227,6 +227,12 @@ Public Class FacturaCreditoTests
         Assert.Equal("/centro/facturacion/selecciona_serie.aspx", b.Redireccion)
         b.Abrir(b.Redireccion)
         Assert.Contains("DatosSeries", b.Html)
+        b.Publicar(Nothing, elegir, evento:=True)
+        b.Abrir(b.Redireccion)
+        b.Publicar(Nothing, "BtnCancelar")
+        Assert.Matches("^/centro/facturacion/listar_empresas_factura.aspx\?opcion=3&idenvalidar=\w+$", b.Redireccion)
+        b.Abrir(b.Redireccion)
+        Assert.Contains("<title>Empresas para Facturacion", b.Html)
         b = Entrar(Serie("E" & Right(clave, 6)), 0, 91, 75)
         Abrir(b, Carpeta & "factura_credito.aspx?opcion=3&NumEmpresa=" & num)
         Assert.Equal("/centro/selvoto.asp?mensaje=1", b.Redireccion)

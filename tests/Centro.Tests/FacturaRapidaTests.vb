@@ -108,6 +108,7 @@ Public Class FacturaRapidaTests
         Assert.Equal("2|VentaMostradorContado|1000.00|1000.00|200.00|10", Valor("Select Str(TipoMov, 1) + '|' + Descripcion + '|' + Str(SaldoAnt, 7, 2) + '|' + Str(Saldo, 7, 2) + '|' + Str(Monto, 6, 2) + '|' + Str(NumFactura, 2) From TMovs Where NumEmpresa = @p0", num).Replace(" ", ""))
         Assert.Equal("1000|1|", Valor("Select Str(Saldo, 4, 0) + '|' + Str(TipoPagoDefault, 1) + '|' + NumCtaPagoDefault From TEmpresas Where NumEmpresa = @p0", num))
         Assert.Equal("11", Valor("Select NumFacturaSerie From TSeriesFact Where NumSerie = @p0", ns))
+        Assert.Contains("EMPRESA " & clave, b.Abrir("temporales/FC" & Right(clave, 6) & ".txt"))
     End Sub
 
     <Fact>

@@ -77,7 +77,10 @@ Public Class FacturacionEstacionRemotoTests
         Assert.Equal("$54.90", b.Texto("LIVA"))
         Assert.Equal(e.M1 & "," & e.M2 & "," & e.M3, b.Texto("CFoliosArea").Trim())
         Assert.Matches("href=""/centro/facturacion/factura_credito/reporte_rapido_factura.aspx\?valores=0&amp;FechaInicial=01/02/2020 08:30&amp;FechaFinal=28/02/2020 23:59" &
-                       "&amp;ProductosSql=[\d,]+&amp;DeptosSql=" & e.D1 & "," & e.D2 & "&amp;NumEmpresa=" & e.Empresa & """", b.Html)
+                       "&amp;ProductosSql=[\d,]+&amp;DeptosSql=" & e.D1 & "," & e.D2 & "&amp;EstacionesSql=" & e.Es & "&amp;NumEmpresa=" & e.Empresa & """", b.Html)
+        b.Abrir(Net.WebUtility.HtmlDecode(Regex.Match(b.Html, "id=""LinkReporte"" href=""([^""]*)""").Groups(1).Value).Replace(" ", "%20"))
+        Assert.Equal("398", CDbl(b.Texto("LTVentas")).ToString())
+        Assert.Contains("<td>" & e.M1 & "</td>", b.Html)
     End Sub
 
     <Fact>

@@ -1,8 +1,9 @@
 Imports System.IO
 
 ' Part 022: a customer company's remote pages under /centro/remoto/reportesremoto/ (no link names
-' them): movimientos_remoto (a movement), mtto_facturas_remoto (its invoices) and factura_remoto (an
-' invoice, its payments and its electronic files). The company signs in on each page with Bandera=1.
+' them): movimientos_remoto (a movement), mtto_facturas_remoto (its invoices, also served at
+' listar_facturas_remoto, where factura_remoto returns) and factura_remoto (an invoice, its payments
+' and its electronic files). The company signs in on each page with Bandera=1.
 <Collection("sitio")>
 Public Class FacturasMovimientosRemotoTests
     Private ReadOnly S As Sitio
@@ -116,6 +117,8 @@ Public Class FacturasMovimientosRemotoTests
         Assert.DoesNotContain("<td>VENTA</td>", b.Html)
         b.Publicar(Nothing, "BtnCerrar")
         Assert.Equal("/centro/remoto/reportesremoto/listar_facturas_remoto.aspx?NumEmpresa=" & e.Num, b.Redireccion)
+        b.Abrir(b.Redireccion)
+        Assert.Equal({"7|$600.00|0"}, Filas(b))
     End Sub
 
     <Fact>

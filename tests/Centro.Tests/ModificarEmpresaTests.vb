@@ -69,6 +69,23 @@ Public Class ModificarEmpresaTests
         Assert.Equal(1, CInt(S.Valor("Select Count(*) From TBitacora Where NumEmpresa = @p0 and Descripcion = @p1", num, "Modif de Empresa: NUEVA " & clave)))
     End Sub
 
+    ' An RFC without a suffix (12 characters) is saved as it was, and the company still signs in
+    ' remotely with it (049's movil.aspx).
+    <Fact>
+    Public Sub RfcSinSufijoNoCambiaAlGuardar()
+        Dim clave = S.NuevoId()
+        Dim num = Empresa(clave)
+        S.Valor("Update TEmpresas Set RFC = @p0 Where NumEmpresa = @p1", clave, num)
+        Dim b = Abrir(num)
+        b.Publicar(Nothing, "BtnAceptar")
+        Assert.StartsWith("/centro/empresas/listar_empresas.aspx", b.Redireccion)
+        Assert.Equal(clave, CStr(S.Valor("Select RTrim(RFC) From TEmpresas Where NumEmpresa = @p0", num)))
+        b = New Navegador(S)
+        b.Abrir("remoto/movil.aspx")
+        b.Publicar(New Dictionary(Of String, String) From {{"CRFC", clave}, {"CClave", "COD"}, {"BtnAceptar.x", "5"}, {"BtnAceptar.y", "5"}})
+        Assert.Equal("/centro/remoto/selvoto_remoto.aspx", b.Redireccion)
+    End Sub
+
     <Fact>
     Public Sub SinDiasDeFacturacionNoGuarda()
         Dim clave = S.NuevoId()
