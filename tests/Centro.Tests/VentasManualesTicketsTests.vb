@@ -125,14 +125,14 @@ Public Class VentasManualesTicketsTests
                End Function
     End Function
 
-    ' A station answering at l, and a user of option 13 on tickets3 for it: gives back the station.
-    Private Function Entrar3(l As HttpListener, b As Navegador) As Integer
+    ' A station answering at l, and a user of option 13 on tickets3 (or pagina) for it: gives back the station.
+    Private Function Entrar3(l As HttpListener, b As Navegador, Optional pagina As String = Pagina3) As Integer
         Dim es = 300000 + CInt(S.NuevoId("").Substring(0, 10))
         S.Valor("Insert TEstaciones(NumEs, Siglas, RazonSocial, DirIPConexion) Values(@p0, 'est3', 'ZZ TICKET 3', @p1)", es, If(l Is Nothing, "127.0.0.1:9", Direccion(l)))
         Dim u = S.NuevoUsuario(91, 13)
         S.Valor("Update TUsuarios Set FechaCadMovs = '19790204' Where Identificador = @p0", u)
         b.Entrar(S.NuevoId("81"), u)
-        b.Abrir(Pagina3 & es)
+        b.Abrir(pagina & es)
         Return es
     End Function
 
@@ -220,5 +220,51 @@ Public Class VentasManualesTicketsTests
         End Using
         Assert.Contains("No se pudo obtener una IP valida del sitio de Vellaro", b.Html)
         Assert.Equal({"/selvoto/dame_ip_estacion.aspx?NumEs=" & es}, pedidas)
+    End Sub
+
+    ' manuales3: tickets3 without the station's folio; the product is chosen from the fuel products and the amount typed.
+    Private Const Pagina4 As String = "jalvero/operacion/ventascombustibles/basadasentickets/finalizar_ventas_manuales3.aspx?NumEs="
+
+    <Fact>
+    Public Sub VentaManualConSuProductoYMonto()
+        Dim pedidas As New List(Of String)
+        Using l = Estacion(Movimiento(), pedidas)
+            Dim nombre = "MANUAL3 " & S.NuevoId("")
+            Dim emp = FinalizarVentasTicketsTests.NuevaEmpresa(S, nombre)
+            Dim prod = CInt(S.Valor("Insert TProductos(Codigo, Descripcion, Precio, Tipo) Values('M3', @p0, 23.45, 1) Select @@IDENTITY", "COMB " & S.NuevoId("")))
+            Dim b As New Navegador(S)
+            Dim es = Entrar3(l, b, Pagina4)
+            Assert.Equal("Conn OK", b.Texto("LConn"))
+            b.Publicar(New Dictionary(Of String, String) From {{"CBusqueda", nombre}}, "BtnBuscar")
+            Assert.DoesNotContain(">VARIOS<", b.Html)
+            b.Publicar(New Dictionary(Of String, String) From {{"CProducto", prod.ToString}}, "CProducto", evento:=True)
+            Assert.Equal("$23.45", b.Texto("LPrecio"))
+            b.Publicar(New Dictionary(Of String, String) From {{"CMonto", "250"}, {"CDescripcion", "VENTA MANUAL"}}, "BtnAceptar")
+            Dim mov = S.Valor("Select NumMov From TMovs Where NumEs=@p0 and NumEmpresa=@p1 and Producto=@p2 and Monto=250 and TipoMov=3 and CodAut='0'", es, emp, prod)
+            Assert.NotNull(mov)
+            Assert.Equal("Venta Manual: " & nombre & ", Monto:250, Folio:" & mov.ToString, b.Texto("LInfo"))
+            Assert.Equal(750D, CDec(S.Valor("Select Saldo From TEmpresas Where NumEmpresa=@p0", emp)))
+            Assert.Contains(pedidas, Function(p) p.StartsWith("/radecred/gasolinera/operacion/ventascombustibles/actualizar_folio_CR2.aspx?FolioCR=" & mov.ToString & "&Monto=250&"))
+        End Using
+    End Sub
+
+    ' An empty amount is refused by its validator; a sale the station does not accept is undone.
+    <Fact>
+    Public Sub VentaManualSinMontoOSinLaEstacionNoQueda()
+        Dim pedidas As New List(Of String)
+        Using l = Estacion(Movimiento(folioCR2:="01 Venta invalida"), pedidas)
+            Dim nombre = "RECHAZO M3 " & S.NuevoId("")
+            Dim emp = FinalizarVentasTicketsTests.NuevaEmpresa(S, nombre)
+            Dim b As New Navegador(S)
+            Entrar3(l, b, Pagina4)
+            b.Publicar(New Dictionary(Of String, String) From {{"CBusqueda", nombre}}, "BtnBuscar")
+            b.Publicar(New Dictionary(Of String, String) From {{"CMonto", ""}, {"CDescripcion", "SIN MONTO"}}, "BtnAceptar")
+            Assert.Equal("*", b.Texto("Requiredfieldvalidator1"))
+            Assert.DoesNotContain(pedidas, Function(p) p.Contains("actualizar_folio_CR2"))
+            b.Publicar(New Dictionary(Of String, String) From {{"CMonto", "90"}}, "BtnAceptar")
+            Assert.StartsWith("Error Venta Manual, 01 Venta invalida", b.Texto("LInfo"))
+            Assert.Null(S.Valor("Select NumMov From TMovs Where NumEmpresa=@p0", emp))
+            Assert.Equal(1000D, CDec(S.Valor("Select Saldo From TEmpresas Where NumEmpresa=@p0", emp)))
+        End Using
     End Sub
 End Class

@@ -1,0 +1,1 @@
+<%@ Page Language="VB" AutoEventWireup="false" Inherits="ASP.jalvero_operacion_ventascombustibles_basadasentickets_finalizar_ventas_manuales3_aspx" ClassName="jalvero_operacion_ventascombustibles_basadasentickets_finalizar_ventas_manuales3_aspx_pagina" %>
