@@ -1,10 +1,12 @@
 -- Part 055: custom reports (reporte_personalizado.aspx). Both build the work tables dbo.TMovsReportes
 -- (the reported columns of the format, in OrdenColumna order, rows filtered by the columns' fixed conditions:
--- Campo TipoCondicion ValorCondicion)
+-- Campo TipoCondicion ValorCondicion, with the value as 021's condicion_reporte stores it put in quotes, a Float's
+-- as it is, an IN/NOT IN list in brackets; its dates are dd/mm/yyyy)
 -- and dbo.TMovsReportesSuma (the sums of its Float columns).
 CREATE PROCEDURE dbo.ReportePersonalizadoTabla @TipoReporte int, @From varchar(1000)
 AS
 BEGIN
+ SET DATEFORMAT dmy
  DECLARE @Cols varchar(4000), @Suma varchar(4000), @Where varchar(4000), @Clave int, @Campo varchar(120), @Nombre varchar(120), @Tipo varchar(20), @Cond varchar(255), @Rep int
  SET @Cols = ''
  SET @Suma = ''
@@ -13,7 +15,8 @@ BEGIN
  WHILE EXISTS (SELECT * FROM dbo.TFormatosReportesColumnas WHERE NumFormatoReporte = @TipoReporte AND OrdenColumna * 100000 + NumColumnaReporte > @Clave)
  BEGIN
   SELECT TOP 1 @Clave = OrdenColumna * 100000 + NumColumnaReporte, @Campo = LTRIM(RTRIM(Tabla)) + '.' + LTRIM(RTRIM(Columna)), @Nombre = LTRIM(RTRIM(Tabla)) + ' ' + LTRIM(RTRIM(Columna)),
-   @Tipo = TipoDato, @Cond = CASE WHEN Condicion = 1 AND CondicionFija = 1 AND ISNULL(ValorCondicion, '') <> '' THEN ISNULL(TipoCondicion, '') + ' ' + ValorCondicion ELSE '' END, @Rep = Reporteada
+   @Tipo = TipoDato, @Cond = CASE WHEN Condicion = 1 AND CondicionFija = 1 AND ISNULL(ValorCondicion, '') <> '' THEN ISNULL(TipoCondicion, '') + ' ' +
+   CASE WHEN TipoCondicion IN ('IN', 'NOT IN') THEN '(' + ValorCondicion + ')' WHEN TipoDato = 'Float' THEN ValorCondicion ELSE '''' + ValorCondicion + '''' END ELSE '' END, @Rep = Reporteada
    FROM dbo.TFormatosReportesColumnas WHERE NumFormatoReporte = @TipoReporte AND OrdenColumna * 100000 + NumColumnaReporte > @Clave
    ORDER BY OrdenColumna, NumColumnaReporte
   IF @Rep = 1

@@ -32,7 +32,9 @@ class Session : IDisposable
         Db.Open();
         Funcs.Register(Db, this);
         Sql("PRAGMA journal_mode=WAL; PRAGMA busy_timeout=30000;" +
-            "CREATE TABLE IF NOT EXISTS sysobjects (id INTEGER PRIMARY KEY AUTOINCREMENT, name varchar(128) COLLATE SQLCI, xtype char(2), type char(2), uid smallint DEFAULT 1, crdate datetime, body text)");
+            "CREATE TABLE IF NOT EXISTS sysobjects (id INTEGER PRIMARY KEY AUTOINCREMENT, name varchar(128) COLLATE SQLCI, xtype char(2), type char(2), uid smallint DEFAULT 1, crdate datetime, body text);" +
+            // INFORMATION_SCHEMA.PARAMETERS (the schema name is dropped like dbo's): the procedures' parameters
+            "CREATE TABLE IF NOT EXISTS PARAMETERS (SPECIFIC_NAME varchar(128) COLLATE SQLCI, ORDINAL_POSITION int, PARAMETER_NAME varchar(128) COLLATE SQLCI, DATA_TYPE varchar(128))");
         using var cmd = new SqliteCommand("SELECT body FROM sysobjects WHERE xtype = 'FN'", Db);
         var bodies = new List<string>();
         using (var r = cmd.ExecuteReader()) while (r.Read()) bodies.Add(r.GetString(0));
@@ -107,7 +109,19 @@ class Session : IDisposable
         c.ExecuteNonQuery();
     }
 
-    void DropObject(string name) { using var c = new SqliteCommand("DELETE FROM sysobjects WHERE name = $n", Db); c.Parameters.AddWithValue("$n", name); c.ExecuteNonQuery(); }
+    void DropObject(string name) { using var c = new SqliteCommand("DELETE FROM sysobjects WHERE name = $n; DELETE FROM PARAMETERS WHERE SPECIFIC_NAME = $n", Db); c.Parameters.AddWithValue("$n", name); c.ExecuteNonQuery(); }
+
+    void AddParameters(string name, IList<ProcedureParameter> ps)
+    {
+        using var c = new SqliteCommand("DELETE FROM PARAMETERS WHERE SPECIFIC_NAME = $n", Db); c.Parameters.AddWithValue("$n", name); c.ExecuteNonQuery();
+        for (int i = 0; i < ps.Count; i++)
+        {
+            using var a = new SqliteCommand("INSERT INTO PARAMETERS VALUES ($n, $i, $p, $t)", Db);
+            a.Parameters.AddWithValue("$n", name); a.Parameters.AddWithValue("$i", i + 1); a.Parameters.AddWithValue("$p", ps[i].VariableName.Value);
+            a.Parameters.AddWithValue("$t", Translator.TypeName(ps[i].DataType).Split('(')[0]);
+            a.ExecuteNonQuery();
+        }
+    }
 
     // ---------- parsing ----------
     static IList<TSqlStatement> Parse(string sql)
@@ -308,8 +322,8 @@ class Session : IDisposable
                         Dmy = (g.Parameter is Literal l ? l.Value : g.Parameter is ColumnReferenceExpression cr ? cr.MultiPartIdentifier.Identifiers[0].Value : "mdy").ToLowerInvariant() == "dmy";
                 break;
             case CreateTableStatement ct: CreateTable(ct); break;
-            case CreateProcedureStatement cp: AddObject(Translator.TableName(cp.ProcedureReference.Name), "P", Text(cp)); procs.Remove(Translator.TableName(cp.ProcedureReference.Name)); break;
-            case AlterProcedureStatement ap: AddObject(Translator.TableName(ap.ProcedureReference.Name), "P", "CREATE" + Text(ap).Substring(5)); procs.Remove(Translator.TableName(ap.ProcedureReference.Name)); break;
+            case CreateProcedureStatement cp: AddObject(Translator.TableName(cp.ProcedureReference.Name), "P", Text(cp)); AddParameters(Translator.TableName(cp.ProcedureReference.Name), cp.Parameters); procs.Remove(Translator.TableName(cp.ProcedureReference.Name)); break;
+            case AlterProcedureStatement ap: AddObject(Translator.TableName(ap.ProcedureReference.Name), "P", "CREATE" + Text(ap).Substring(5)); AddParameters(Translator.TableName(ap.ProcedureReference.Name), ap.Parameters); procs.Remove(Translator.TableName(ap.ProcedureReference.Name)); break;
             case CreateFunctionStatement cf: DefineFunction(cf, Text(cf)); break;
             case AlterFunctionStatement af: break;
             case CreateViewStatement cv:

@@ -3,7 +3,8 @@ Imports System.Net
 Imports System.Net.Http
 
 ' 055: running a saved custom report (reportes/reportespersonalizados/reporte_personalizado.aspx, no
-' sign-in) and the wizard step "Tipos de Condiciones" (nuevo_reporte_personalizado6.aspx, option 63).
+' sign-in) and the wizard step "Tipos de Condiciones" (nuevo_reporte_personalizado6.aspx, option 63); 018's
+' step 8 "Condiciones Fijas" after it (nuevo_reporte_personalizado8.aspx), which opens the report.
 <Collection("sitio")>
 Public Class ReportePersonalizadoTests
     Private ReadOnly S As Sitio
@@ -168,5 +169,73 @@ Public Class ReportePersonalizadoTests
         Dim b = New Navegador(S).Entrar(S.NuevoId("81"), S.NuevoUsuario(91))
         b.Abrir(Carpeta & "nuevo_reporte_personalizado6.aspx?NumFormatoReporte=1")
         Assert.EndsWith("/centro/selvoto.aspx?mensaje=1", b.Redireccion)
+    End Sub
+
+    ' The report URL that step 8 opens, opened in the same session.
+    Private Sub AbrirReporte(b As Navegador)
+        Dim m = Regex.Match(b.Html, "<script>window.open\('([^']*)'")
+        Assert.True(m.Success)
+        b.Abrir(Regex.Unescape(m.Groups(1).Value))
+        Assert.Null(b.Redireccion)
+    End Sub
+
+    <Fact>
+    Public Sub Paso8GuardaLasCondicionesYElReporteLasAplica()
+        Dim nombre = "P8 " & S.NuevoId()
+        Dim emp = S.Valor("Insert TEmpresas(RazonSocial, Siglas) Values(@p0, 'P8') Select @@IDENTITY", nombre)
+        Dim otra = S.Valor("Insert TEmpresas(RazonSocial, Siglas) Values(@p0, 'P8') Select @@IDENTITY", "OTRA " & nombre)
+        S.Valor("Insert TMovs(NumEmpresa, Fecha, Monto) Values(@p0, '2031-07-10 10:00', 111)", emp)
+        S.Valor("Insert TMovs(NumEmpresa, Fecha, Monto) Values(@p0, '2031-07-12 10:00', 222)", emp)
+        S.Valor("Insert TMovs(NumEmpresa, Fecha, Monto) Values(@p0, '2031-07-10 10:00', 333)", otra)
+        Dim fmt = Formato("TMovs")
+        Dim colFecha = Columna(fmt, "TMovs", "Fecha", "DateTime", 1, "", "Between", "")
+        Dim colNombre = Columna(fmt, "TEmpresas", "RazonSocial", "Char", 2, "", "=", "")
+        Columna(fmt, "TMovs", "Monto", "Float", 3)
+        Dim b = New Navegador(S).Entrar(S.NuevoId("81"), S.NuevoUsuario(91, 63))
+        b.Abrir(Carpeta & "nuevo_reporte_personalizado8.aspx?NumFormatoReporte=" & fmt)
+        Assert.Null(b.Redireccion)
+        Assert.Equal("TMovs.Fecha", b.Texto("Condicion_reporte1_LDateTime1"))
+        Assert.Equal("TEmpresas.RazonSocial", b.Texto("Condicion_reporte2_LChar"))
+        Assert.DoesNotContain("Condicion_reporte3", b.Html)
+        Dim campos As New Dictionary(Of String, String) From {
+            {"Condicion_reporte1$CFechaInicial", ""}, {"Condicion_reporte1$CHoraInicial", "0000"},
+            {"Condicion_reporte1$CFechaFinal", "10/07/2031"}, {"Condicion_reporte1$CHoraFinal", "2359"},
+            {"Condicion_reporte2$CCharr", nombre}}
+        ' An empty date is refused by the control's validator: nothing saved, no report.
+        b.Publicar(campos, "BtnAceptar")
+        Assert.Equal("*", b.Texto("Condicion_reporte1_VFechaInicial"))
+        Assert.DoesNotContain("window.open", b.Html)
+        Assert.Equal("", CStr(S.Valor("Select ValorCondicion From TFormatosReportesColumnas Where NumColumnaReporte = @p0", colNombre)))
+        campos("Condicion_reporte1$CFechaInicial") = "09/07/2031"
+        b.Publicar(campos, "BtnAceptar")
+        Assert.Equal("09/07/2031 00:00' and '10/07/2031 23:59", CStr(S.Valor("Select ValorCondicion From TFormatosReportesColumnas Where NumColumnaReporte = @p0", colFecha)))
+        AbrirReporte(b)
+        Assert.Equal("09/07/2031 00:00 - 10/07/2031 23:59", b.Texto("LPeriodo"))
+        Assert.Contains("<td>111.0000</td>", b.Html)
+        Assert.DoesNotContain("222.0000", b.Html)
+        Assert.DoesNotContain("333.0000", b.Html)
+    End Sub
+
+    <Fact>
+    Public Sub Paso8PasaLosParametrosDelProcedimientoAlReporteSQL()
+        Dim clave = S.NuevoId()
+        S.Valor("Insert TMovs(NumEmpresa, Fecha, Descripcion) Values(0, '2032-01-15 12:00', @p0)", "DENTRO " & clave)
+        S.Valor("Insert TMovs(NumEmpresa, Fecha, Descripcion) Values(0, '2032-02-15 12:00', @p0)", "FUERA " & clave)
+        Dim nombre = "RepPaso8" & clave
+        S.Valor("CREATE PROCEDURE dbo." & nombre & " @Desde datetime, @Hasta datetime, @NumEmpresa int = 0 AS BEGIN " &
+                "SELECT Descripcion INTO dbo.TMovsReportes FROM TMovs WHERE Fecha BETWEEN @Desde AND @Hasta AND (@NumEmpresa = 0 OR NumEmpresa = @NumEmpresa) " &
+                "SELECT Total = COUNT(*) INTO dbo.TMovsReportesSuma FROM dbo.TMovsReportes END")
+        Dim fmt = Formato("SQL", nombre)
+        Dim b = New Navegador(S).Entrar(S.NuevoId("81"), S.NuevoUsuario(91, 63))
+        b.Abrir(Carpeta & "nuevo_reporte_personalizado8.aspx?NumFormatoReporte=" & fmt)
+        Assert.Equal("Desde", b.Texto("Condicion_reporte1_LDateTime"))
+        Assert.Equal("Hasta", b.Texto("Condicion_reporte2_LDateTime"))
+        Assert.DoesNotContain("Condicion_reporte3", b.Html)
+        b.Publicar(New Dictionary(Of String, String) From {
+            {"Condicion_reporte1$CFecha", "01/01/2032"}, {"Condicion_reporte1$CHora", "0000"},
+            {"Condicion_reporte2$CFecha", "31/01/2032"}, {"Condicion_reporte2$CHora", "2359"}}, "BtnAceptar")
+        AbrirReporte(b)
+        Assert.Contains("<td>DENTRO " & clave & "</td>", b.Html)
+        Assert.DoesNotContain("FUERA " & clave, b.Html)
     End Sub
 End Class
