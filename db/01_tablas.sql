@@ -70,20 +70,20 @@ CREATE TABLE dbo.TEmpresas (
  NumEmpresa int IDENTITY(1,1) NOT NULL PRIMARY KEY, RazonSocial varchar(100) NULL, Siglas varchar(20) NULL,
  Direccion varchar(100) NULL, Colonia varchar(50) NULL, Ciudad varchar(50) NULL, Estado int NULL DEFAULT 0,
  CodigoPostal varchar(10) NULL, Telefono varchar(30) NULL, Fax varchar(30) NULL, RFC varchar(20) NULL,
- CURP varchar(20) NULL, Email varchar(100) NULL, CodAccesoRem varchar(20) NULL,
+ CURP varchar(20) NULL, Email varchar(100) NULL DEFAULT '', CodAccesoRem varchar(20) NULL DEFAULT '',
  TipoEmpresa int NULL DEFAULT 0, EstadoOper int NULL DEFAULT 1, Saldo money NULL DEFAULT 0,
  SaldoEnProceso money NULL DEFAULT 0, CreditoMaximo money NULL DEFAULT 0, DiasCreditoFact int NULL DEFAULT 0,
  DiasDeCorte varchar(31) NULL DEFAULT '0000000000000000000000000000000', DiasDeCorteSem varchar(7) NULL DEFAULT '0000000',
- NumFactVencidas int NULL DEFAULT 0, NumeroCuenta varchar(30) NULL, Definible1 varchar(50) NULL,
+ NumFactVencidas int NULL DEFAULT 0, NumeroCuenta varchar(30) NULL DEFAULT '', Definible1 varchar(50) NULL,
  Definible2 varchar(50) NULL, Definible3 varchar(50) NULL, SecDespCond int NULL DEFAULT 0,
  SecDespVehi int NULL DEFAULT 0, CargaMaxPeriodo money NULL DEFAULT 0, TipoPeriodo int NULL DEFAULT 0,
- UnidadDeSaldo int NULL DEFAULT 0, TipoSaldo int NULL DEFAULT 0, FechaCaducidad datetime NULL,
+ UnidadDeSaldo int NULL DEFAULT 0, TipoSaldo int NULL DEFAULT 0, FechaCaducidad datetime NULL DEFAULT '20991231',
  CargaMaxpVenta money NULL DEFAULT 0, DiasAutSem varchar(7) NULL DEFAULT '1111111',
  DiasAut varchar(31) NULL DEFAULT '1111111111111111111111111111111', HorasAut varchar(24) NULL DEFAULT '111111111111111111111111',
  Opciones varchar(10) NULL DEFAULT '0000000000', OpcionesCond varchar(10) NULL DEFAULT '000000000',
  OpcionesVehi varchar(10) NULL DEFAULT '000000000', TipoPagoDefault int NULL DEFAULT 0,
- NumCtaPagoDefault varchar(30) NULL, FechaUltFact datetime NULL, FechaUltCargo datetime NULL,
- FechaUltAbono datetime NULL, FechaUltCorte datetime NULL, Firma int NULL DEFAULT 0)
+ NumCtaPagoDefault varchar(30) NULL DEFAULT '', FechaUltFact datetime NULL DEFAULT GETDATE(), FechaUltCargo datetime NULL,
+ FechaUltAbono datetime NULL, FechaUltCorte datetime NULL DEFAULT GETDATE(), Firma int NULL DEFAULT 0)
 GO
 CREATE TABLE dbo.TDeptos (
  NumDepto int IDENTITY(1,1) NOT NULL PRIMARY KEY, NumEmpresa int NULL, Descripcion varchar(50) NULL,
@@ -197,11 +197,11 @@ CREATE TABLE dbo.TFacturas (
  NumFactura int NOT NULL, NumSerie int NOT NULL, NumEmpresa int NULL, NumUsuario int NULL,
  Fecha_Emision datetime NULL, Fecha_Real datetime NULL DEFAULT GETDATE(), Fecha_Pago datetime NULL,
  Fecha_Cancelacion datetime NULL, Concepto varchar(255) NULL, InfoAdicional varchar(255) NULL,
- Monto money NULL DEFAULT 0, MontoPagado money NULL DEFAULT 0, IVA int NULL, TipoPago int NULL DEFAULT 0,
+ Monto money NULL DEFAULT 0, MontoPagado money NULL DEFAULT 0, IVA int NULL DEFAULT 0, TipoPago int NULL DEFAULT 0,
  NumCtaPago varchar(30) NULL, TipoFactura int NULL DEFAULT 0, Cancelada tinyint NULL DEFAULT 0,
  NumFacturaSustituta int NULL DEFAULT 0, NumFacturaIVA int NULL, NumSerieIVA int NULL, FolioInicial int NULL DEFAULT 0,
  FolioFinal int NULL DEFAULT 0, SerieElectronica tinyint NULL DEFAULT 0, VerificadaCFD tinyint NULL DEFAULT 0,
- NumFacturaE int NULL, SerieE varchar(20) NULL, PRIMARY KEY (NumFactura, NumSerie))
+ NumFacturaE int NULL DEFAULT 0, SerieE varchar(20) NULL DEFAULT '', PRIMARY KEY (NumFactura, NumSerie))
 GO
 CREATE TABLE dbo.TArticulosFactura (
  NumFactura int NOT NULL, NumSerie int NOT NULL, Volumen float NULL DEFAULT 0, Descripcion varchar(100) NULL,
@@ -239,7 +239,7 @@ CREATE TABLE dbo.TFormatosReportesColumnas (
  NumColumnaReporte int IDENTITY(1,1) NOT NULL PRIMARY KEY, NumFormatoReporte int NULL, Tabla varchar(50) NULL,
  Columna varchar(50) NULL, TipoDato varchar(20) NULL, Reporteada tinyint NULL DEFAULT 0, OrdenColumna int NULL DEFAULT 0,
  Ordenado tinyint NULL DEFAULT 0, Tamano int NULL DEFAULT 0, PosicionInicial int NULL DEFAULT 0, Decimales int NULL DEFAULT 0,
- FormatoDateTime varchar(30) NULL, TipoCondicion varchar(20) NULL, Condicion varchar(255) NULL,
+ FormatoDateTime varchar(30) NULL DEFAULT '', TipoCondicion varchar(20) NULL, Condicion varchar(255) NULL,
  CondicionFija tinyint NULL DEFAULT 0, ValorCondicion varchar(255) NULL)
 GO
 CREATE TABLE dbo.TFormatosRepTexto (NumFormato int IDENTITY(1,1) NOT NULL PRIMARY KEY, Nombre varchar(60) NULL, Formato text NULL)

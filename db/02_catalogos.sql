@@ -34,13 +34,17 @@ INSERT INTO dbo.TTLocalizacionId (LocalizacionId, Descripcion) VALUES (0,'LIBRE'
 GO
 INSERT INTO dbo.TTipoVenta (TipoVenta, Descripcion) VALUES (0,'CONTADO'),(1,'CREDITO')
 GO
--- Fields of the conventional invoice layout (Facturas.ImprimirFacturaConvencional: Select <Seleccionar> as <Igual> From <Tabla>).
+-- Elements of the conventional invoice layout, as Facturas.ImprimirFacturaConvencional reads them: Tipo 1 a field
+-- (Select <Seleccionar> as <Igual> From <Tabla>); Tipo 2 by its Descripcion: 'Descripcion' starts the articles,
+-- one line each, in the columns 'Volumen', 'Descripcion', 'Precio' and 'Monto' placed on its row; 'SubTotal',
+-- 'IVA' and 'Total' of the articles; 'Cantidad Letra 1' the invoice's amount in words.
 INSERT INTO dbo.TElementosFact (NumElementoFact, Descripcion, Tipo, Seleccionar, Tabla, Igual) VALUES
  (1,'Razon Social',1,'RazonSocial','TEmpresas','RazonSocial'),(2,'RFC',1,'RFC','TEmpresas','RFC'),
  (3,'Direccion',1,'Direccion','TEmpresas','Direccion'),(4,'Colonia',1,'Colonia','TEmpresas','Colonia'),
  (5,'Ciudad',1,'Ciudad','TEmpresas','Ciudad'),(6,'Codigo Postal',1,'CodigoPostal','TEmpresas','CodigoPostal'),
- (7,'Fecha',1,'',NULL,NULL),(8,'Articulos',1,'',NULL,NULL),(9,'Subtotal',1,'',NULL,NULL),(10,'IVA',1,'',NULL,NULL),
- (11,'Total',1,'',NULL,NULL),(12,'Importe con Letra',1,'',NULL,NULL)
+ (7,'Fecha',1,'Convert(char(10), Fecha_Emision, 103)','TFacturas','Fecha'),(8,'Descripcion',2,'',NULL,NULL),
+ (9,'SubTotal',2,'',NULL,NULL),(10,'IVA',2,'',NULL,NULL),(11,'Total',2,'',NULL,NULL),(12,'Cantidad Letra 1',2,'',NULL,NULL),
+ (13,'Volumen',2,'',NULL,NULL),(14,'Precio',2,'',NULL,NULL),(15,'Monto',2,'',NULL,NULL)
 GO
 INSERT INTO dbo.TOpciones (Opcion, Descripcion, Nivel) VALUES
  (11,'BAJA EMPRESA',1),(12,'MODIFICAR EMPRESA',1),(13,'ABONO/CARGO EMPRESA',1),(14,'SUSP/ACTIVAR EMPRESA',1),(15,'CONSULTA EMPRESA',1),

@@ -15,19 +15,23 @@ BEGIN
   @Monto, @SaldoAnt, @SaldoAnt + @Monto)
 END
 GO
--- A sale to a company on a station's ticket (@Folio): lowers the company's balance and records the
--- sale (TipoMov 3, no dispenser) with its department, driver and vehicle and the ticket as CodAut.
+-- A sale to a company on a station's ticket (@Folio, the CodAut of the station's pending sale): lowers the
+-- company's balance and records the sale (TipoMov 3, no dispenser) at the ticket's station, of its product
+-- and volume (none when no pending sale has that folio), with its department, driver and vehicle and the
+-- ticket as CodAut.
 CREATE PROCEDURE dbo.VentaManualTicket @Folio varchar(20), @NumEmpresa int, @NumDepto int, @NumConductor int,
     @NumVehiculo int, @NumUsuario int, @Fecha datetime, @Descripcion varchar(60), @Monto money
 AS
 BEGIN
- DECLARE @SaldoAnt money
+ DECLARE @SaldoAnt money, @NumEs int, @Producto smallint, @Volumen float
+ SELECT @NumEs = 0, @Producto = 0, @Volumen = 0
+ SELECT @NumEs = NumEs, @Producto = Producto, @Volumen = Volumen FROM TVentasPendientes WHERE CodAut = @Folio
  SELECT @SaldoAnt = ISNULL(Saldo, 0) FROM TEmpresas WHERE NumEmpresa = @NumEmpresa
  UPDATE TEmpresas SET Saldo = @SaldoAnt - @Monto, FechaUltCargo = @Fecha WHERE NumEmpresa = @NumEmpresa
- INSERT INTO TMovs (NumEmpresa, NumDepto, NumConductor, NumVehiculo, NumUsuario, TipoMov, NumPosCarga, Fecha,
-  FechaIni, FechaFact, Descripcion, Monto, MontoAut, SaldoAnt, Saldo, CodAut)
- VALUES (@NumEmpresa, @NumDepto, @NumConductor, @NumVehiculo, @NumUsuario, 3, 0, @Fecha,
-  @Fecha, @Fecha, @Descripcion, @Monto, @Monto, @SaldoAnt, @SaldoAnt - @Monto, @Folio)
+ INSERT INTO TMovs (NumEs, NumEmpresa, NumDepto, NumConductor, NumVehiculo, NumUsuario, TipoMov, NumPosCarga, Producto,
+  Volumen, Fecha, FechaIni, FechaFact, Descripcion, Monto, MontoAut, SaldoAnt, Saldo, CodAut)
+ VALUES (@NumEs, @NumEmpresa, @NumDepto, @NumConductor, @NumVehiculo, @NumUsuario, 3, 0, @Producto,
+  @Volumen, @Fecha, @Fecha, @Fecha, @Descripcion, @Monto, @Monto, @SaldoAnt, @SaldoAnt - @Monto, @Folio)
 END
 GO
 -- Cancels a ticket sale (movement @FolioCR): gives its amount back to its company and records the

@@ -150,6 +150,22 @@ Public Class CancelacionFacturasTests
         Assert.Equal(1, CInt(S.Valor("Select Count(*) From TBitacora Where NumFactura = 10 and NumSerie = @p0 and Descripcion = 'ReImpresion de Factura: 10'", serie)))
     End Sub
 
+    ' A layout placing the date, an article's columns, subtotal, IVA, total and the amount in words prints them.
+    <Fact>
+    Public Sub ReimprimirConFechaArticulosTotalesYLetra()
+        Dim serie = NuevaSerie(), empresa = NuevaEmpresa()
+        Factura(serie, 10, empresa)
+        S.Valor("Insert TArticulosFactura(NumFactura, NumSerie, Volumen, Descripcion, Precio, Monto, TotalIVA) Values(10, @p0, 50, 'MAGNA', 20, 1000, 137.93)", serie)
+        Dim formato = S.Valor("Select NumFormatoFactura From TSeriesFact Where NumSerie = @p0", serie)
+        S.Valor("Update TTFormatoFactura Set TamañoFact = 6, NumArtFact = 1 Where NumFormatoFactura = @p0", formato)
+        S.Valor("Insert TPosFactura(NumFormatoFactura, NumElementoFact, Renglon, Columna, Tamaño, Alineacion) Values(@p0, 7, 1, 40, 10, 2), (@p0, 13, 2, 0, 8, 1), " &
+                "(@p0, 8, 2, 10, 10, 2), (@p0, 14, 2, 22, 10, 1), (@p0, 15, 2, 34, 12, 1), (@p0, 9, 3, 34, 12, 1), (@p0, 10, 4, 34, 12, 1), (@p0, 11, 5, 34, 12, 1), (@p0, 12, 6, 0, 60, 2)", formato)
+        Dim b = Reimprimir(serie, Consulta(serie, 10, empresa, 2))
+        Dim texto = b.Abrir("temporales/F" & Descripcion(serie) & ".txt")
+        Assert.Contains("  05/03/2026" & vbCrLf & "   50.00  MAGNA          17.2414        862.07" & vbCrLf & Space(40) & "862.07" & vbCrLf &
+                        Space(40) & "137.93" & vbCrLf & Space(38) & "1,000.00" & vbCrLf & "  MIL  PESOS  00/100 M.N.", texto)
+    End Sub
+
     ' Under a new number the invoice is copied to the series' next number with its sales, articles and
     ' payments (a cancelled one is applied and cancelled again), and the old one is cancelled.
     <Fact>

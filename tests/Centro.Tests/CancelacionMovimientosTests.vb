@@ -98,6 +98,21 @@ Public Class CancelacionMovimientosTests
         Assert.Equal(2, Cancelados(mov, nuevo))
     End Sub
 
+    ' A payment made on the company's page (046) is no fuel sale: its folio shows product 0 and is cancelled.
+    <Fact>
+    Public Sub AbonoDeLaPaginaDeEmpresaSeEncuentraYSeCancela()
+        Dim num = Empresa("PAGO " & S.NuevoId())
+        Dim p = New Navegador(S).Entrar(S.NuevoId("81"), S.NuevoUsuario(91, 13))
+        p.Abrir("empresas/abono_cargo_empresa.aspx?NumEmpresa=" & num)
+        p.Publicar(Campos("CMonto", "80", "CDescripcion", "PAGO"), "BtnAceptar")
+        Dim mov = CInt(S.Valor("Select NumMov From TMovs Where NumEmpresa = @p0 and TipoMov = 0", num))
+        Dim b = Folio(mov)
+        Assert.Equal("VARIOS", b.Texto("LProducto"))
+        b.Publicar(Nothing, "BtnCancelarNota")
+        Assert.Equal(500D, Saldo(num))
+        Assert.Equal(1, Cancelados(mov))
+    End Sub
+
     ' Each kind of movement is undone by its opposite: the company's balance goes back by the amount.
     <Theory>
     <InlineData(1, 50, "0", 550)>

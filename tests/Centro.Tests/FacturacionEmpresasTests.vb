@@ -182,6 +182,49 @@ Public Class FacturacionEmpresasTests
         Assert.Equal("/centro/selvoto.asp?mensaje=1", b.Redireccion)
     End Sub
 
+    ' A company added here has its other columns at their defaults: it opens in 027, is invoiced in the credit (032),
+    ' deposit (002) and quick (056) invoices, and sees its deposit invoice (022) and its profile (054) remotely.
+    <Fact>
+    Public Sub AltaSeAbreYSeFacturaEnLasOtrasPaginas()
+        Dim razon = "DEFECTOS " & S.NuevoId(), rfc = "DEF" & Right(S.NuevoId(""), 9)
+        Dim formato = S.Valor("Insert TTFormatoFactura(NumCentro, Descripcion, NumArtFact, TamañoFact, RenglonesTickets) Values(2, 'DF', 0, 1, 0) Select @@IDENTITY")
+        S.Valor("Insert TPosFactura(NumFormatoFactura, NumElementoFact, Renglon, Columna, Tamaño, Alineacion) Values(@p0, 1, 1, 0, 30, 2)", formato)
+        Dim serie = CInt(S.Valor("Insert TSeriesFact(NumCentro, Descripcion, NumFacturaSerie, NumFormatoFactura) Values(1, @p0, 10, @p1) Select @@IDENTITY", Right(rfc, 8), formato))
+        S.Valor("Insert TProductos(Codigo, Descripcion, Tipo, PrecioFact) Values('X', @p0, 1, 20)", rfc)
+        Dim adap = S.NuevoId("81"), usuario = S.NuevoUsuario(91, 12, 75, 77, 79)
+        S.Valor("Update TUsuarios Set FechaCadMovs = '19790227' Where Identificador = @p0", usuario)
+        Dim b = New Navegador(S).Entrar(adap, usuario)
+        S.Valor("Update TEstacionesTrabajo Set NumSerie1 = @p0, NumSerie2 = 0 Where Identificador = @p1", serie, adap)
+        b.Abrir("facturacion/alta_empresa_facturacion.aspx?opcion=4")
+        b.Publicar(Campos(razon, rfc), "BtnAceptar")
+        Dim num = CInt(S.Valor("Select NumEmpresa From TEmpresas Where RazonSocial = @p0", razon))
+        b.Abrir("empresas/modifica_empresa.aspx?NumEmpresa=" & num)
+        Assert.Contains("value=""31/12/2099""", b.Html)
+        ' The credit invoice bills the sales of the company's departments: it is given one, and a sale in it.
+        Dim depto = S.Valor("Insert TDeptos(NumEmpresa, Descripcion) Values(@p0, 'GENERAL') Select @@IDENTITY", num)
+        S.Valor("Insert TMovs(TipoMov, Producto, Volumen, Monto, NumEmpresa, NumDepto, NumFactura) Values(3, 1, 10, 200, @p0, @p1, 0)", num, depto)
+        b.Abrir("facturacion/factura_credito/factura_credito.aspx?opcion=3&NumEmpresa=" & num)
+        b.Abrir(b.Redireccion) ' selecciona_serie takes the only series and comes back
+        b.Abrir(b.Redireccion)
+        b.Publicar(New Dictionary(Of String, String) From {{"CHoraInicial", "0000"}, {"CHoraFinal", "2359"}}, "BtnAceptar")
+        b.Publicar(Nothing, "BtnRealizarFactura")
+        b.Abrir("facturacion/factura_deposito/factura_deposito.aspx?opcion=2&NumEmpresa=" & num)
+        Dim producto = Regex.Match(b.Html, "<option value=""([^""]*)"">" & rfc & "<").Groups(1).Value
+        b.Publicar(New Dictionary(Of String, String) From {{"CMonto", "116"}, {"CProducto", producto}}, "BtnAceptar")
+        b.Abrir("facturacion/factura_rapida/factura_rapida.aspx?opcion=4&NumEmpresa=" & num)
+        Dim fila = Regex.Match(b.Html, "name=""(DatosFactura\$ctl\d+)\$CCantidad""").Groups(1).Value
+        producto = Regex.Match(b.Html, "<option value=""([^""]*)"">" & rfc & "<").Groups(1).Value
+        b.Publicar(New Dictionary(Of String, String) From {{fila & "$CCantidad", "100"}, {fila & "$CProducto", producto}}, fila & "$BtnAgregar")
+        b.Publicar(New Dictionary(Of String, String) From {{"CTipoPago", "1"}}, "BtnRealizarFactura")
+        Assert.Equal("10 2 200|11 1 116|12 3 100", String.Join("|", {10, 11, 12}.Select(Function(f) CStr(S.Valor("Select LTrim(Str(NumFactura)) + Str(TipoFactura, 2) + Str(Monto, 4) From TFacturas Where NumEmpresa = @p0 and NumSerie = @p1 and NumFactura = @p2", num, serie, f)))))
+        S.Valor("Update TEmpresas Set CodAccesoRem = 'remota' Where NumEmpresa = @p0", num)
+        Dim r As New Navegador(S)
+        r.Abrir("remoto/reportesremoto/factura_remoto.aspx?NumFactura=11&NumSerie=" & serie & "&Bandera=1&CRFC=" & rfc & "&CCodAccesoRem=remota")
+        Assert.Equal("$116.00", r.Texto("LMonto"))
+        r.Abrir("remoto/empresasremoto/consulta_empresa_remoto.aspx")
+        Assert.Equal("31/12/2099", r.Texto("CFechaCaducidad"))
+    End Sub
+
     ' --- ed_empresa_facturacion ---
 
     <Fact>

@@ -73,6 +73,20 @@ Public Class ModificarMovimientosTests
         Assert.Equal({f(4), 0, f(6)}, {"NumDepto", "NumVehiculo", "NumConductor"}.Select(Function(c) CInt(S.Valor("Select " & c & " From TMovs Where NumMov = @p0", mov))).ToArray())
     End Sub
 
+    ' A ticket sale finished in 015 is found, at the ticket's station with its product and volume.
+    <Fact>
+    Public Sub VentaDeTicketMuestraSuEstacion()
+        Dim nombre = "TICKET " & S.NuevoId("")
+        FinalizarVentasTicketsTests.NuevaEmpresa(S, nombre)
+        Dim folio = FinalizarVentasTicketsTests.NuevoTicket(S)
+        Dim t = FinalizarVentasTicketsTests.Entrar(S)
+        t.Publicar(New Dictionary(Of String, String) From {{"CBusquedaNumMov", folio}}, "Button1")
+        FinalizarVentasTicketsTests.Aceptar(t, nombre)
+        Dim b = Buscar(CInt(S.Valor("Select NumMov From TMovs Where CodAut = @p0", folio)))
+        Assert.Equal({CStr(S.Valor("Select NumEs From TVentasPendientes Where CodAut = @p0", folio)), "MAGNA", "10.00", "$150.00"},
+                     {b.Texto("LNumEs"), b.Texto("LProducto"), b.Texto("LVolumen"), b.Texto("LMonto")})
+    End Sub
+
     <Fact>
     Public Sub SoloSeEncuentranVentasManuales()
         Dim f = Flota("BOMBA " & S.NuevoId())

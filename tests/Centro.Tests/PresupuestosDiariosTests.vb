@@ -18,14 +18,17 @@ Public Class PresupuestosDiariosTests
         Return CStr(S.Valor("Select Str(CreditoMax, 4) + Str(VentasUltimoPeriodo, 4) From TConductores Where NumConductor = @p0", num))
     End Function
 
-    ' A fixed daily budget starts again from its amount; what was used becomes the last period's sales.
+    ' A fixed daily budget starts again from its amount; what was used becomes the last period's sales. The hour
+    ' set in the centre's configuration (005) stays.
     <Fact>
     Public Sub AbrirReiniciaLosPresupuestosDelDia()
         Dim fijo = Conductor(1, 1)
+        Dim hora = S.Valor("Select HoraActPresupuestos From TCentrosSelvoto Where NumCentro = 1")
         Dim b = New Navegador(S)
         b.Abrir(Pagina)
         Assert.Equal("/centro/selvoto.asp?mensaje=1", b.Redireccion)
         Assert.Equal(" 500 380", Saldos(fijo))
+        Assert.Equal(hora, S.Valor("Select HoraActPresupuestos From TCentrosSelvoto Where NumCentro = 1"))
     End Sub
 
     ' A cumulative budget adds the period's amount; a free balance and a budget with no period stay as they were.

@@ -65,6 +65,20 @@ Public Class ReportePersonalizadoTests
         Assert.Contains("<td>CONCEPTO 055</td>", b.Html)
     End Sub
 
+    ' A column as the wizard (018) saves it, with no date format, is shown as it comes.
+    <Fact>
+    Public Sub ColumnaSinFormatoDeFechaSeMuestra()
+        Dim emp = S.Valor("Insert TEmpresas(RazonSocial, Siglas) Values(@p0, 'SF') Select @@IDENTITY", "SIN FORMATO " & S.NuevoId())
+        S.Valor("Insert TMovs(NumEmpresa, Monto) Values(@p0, 75)", emp)
+        Dim fmt = Formato("TMovs")
+        S.Valor("Insert Into TFormatosReportesColumnas (NumFormatoReporte, Tabla, Columna, TipoDato, Reporteada) Values(@p0, 'TEmpresas', 'RazonSocial', 'Char', 1)", fmt)
+        Columna(fmt, "TMovs", "NumEmpresa", "Float", 2, "", "=", emp.ToString())
+        Dim b = New Navegador(S)
+        b.Abrir(Carpeta & "reporte_personalizado.aspx?NumCentro=1&TipoReporte=" & fmt)
+        Assert.Null(b.Redireccion)
+        Assert.Contains("<td>SIN FORMATO ", b.Html)
+    End Sub
+
     <Fact>
     Public Sub ReporteSQLEjecutaSuProcedimientoConLaEmpresa()
         Dim emp = S.Valor("Insert TEmpresas(RazonSocial, Siglas) Values(@p0, 'RS') Select @@IDENTITY", "SQL " & S.NuevoId())

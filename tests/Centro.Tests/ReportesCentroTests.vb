@@ -28,8 +28,8 @@ Public Class ReportesCentroTests
         Return Regex.Unescape(m.Groups(1).Value)
     End Function
 
-    ' A credit company with a sale of 300 and a payment of 100 (not invoiced) at a new station on 10/12/2026,
-    ' and an invoice of 1000 with 200 paid; gives back its number and Siglas.
+    ' A credit company with a sale of 300 (product 1) and a payment of 100 (product 0, no fuel; not invoiced) at a
+    ' new station on 10/12/2026, and an invoice of 1000 with 200 paid; gives back its number and Siglas.
     Private Function NuevaEmpresa(ByRef siglas As String, ByRef numEs As Integer) As Integer
         siglas = "R" & S.NuevoId().Substring(4, 6)
         Dim emp = CInt(S.Valor("Insert TEmpresas(RazonSocial, Siglas, TipoEmpresa, DiasCreditoFact) Values(@p0, @p1, 1, 15) Select @@IDENTITY", "EMPRESA " & siglas, siglas))
@@ -37,8 +37,8 @@ Public Class ReportesCentroTests
         S.Valor("Insert TEstaciones(NumEs, Siglas, Opciones) Values(@p0, @p1, '0010000000')", numEs, "E" & numEs)
         Dim serie = CInt(S.Valor("Insert TSeriesFact(NumCentro, Descripcion) Values(1, @p0) Select @@IDENTITY", "S" & siglas))
         S.Valor("Set DateFormat dmy Insert TFacturas(NumFactura, NumSerie, NumEmpresa, Fecha_Emision, Monto, MontoPagado, IVA, SerieElectronica, SerieE, NumFacturaE) Values(7, @p0, @p1, '05/11/2026 10:00', 1000, 200, 16, 1, 'FE', 77)", serie, emp)
-        For Each mov In {New Object() {3, 300, "10/12/2026 09:00"}, New Object() {0, 100, "10/12/2026 09:30"}}
-            S.Valor("Set DateFormat dmy Insert TMovs(NumEs, TipoMov, Fecha, FechaFact, Producto, Volumen, Monto, NumEmpresa, NumFactura) Values(@p0, @p1, @p2, @p2, 1, 10, @p3, @p4, 0)", numEs, mov(0), mov(2), mov(1), emp)
+        For Each mov In {New Object() {3, 300, "10/12/2026 09:00", 1}, New Object() {0, 100, "10/12/2026 09:30", 0}}
+            S.Valor("Set DateFormat dmy Insert TMovs(NumEs, TipoMov, Fecha, FechaFact, Producto, Volumen, Monto, NumEmpresa, NumFactura) Values(@p0, @p1, @p2, @p2, @p5, 10, @p3, @p4, 0)", numEs, mov(0), mov(2), mov(1), emp, mov(3))
         Next
         Return emp
     End Function

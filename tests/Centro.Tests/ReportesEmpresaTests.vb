@@ -142,7 +142,7 @@ Public Class ReportesEmpresaTests
 
     <Fact>
     Public Sub UnaEmpresaSinFechaDeCorteVaAlError160()
-        Dim num = CInt(S.Valor("Insert TEmpresas(RazonSocial, Siglas, RFC, TipoEmpresa) Values('SIN CORTE', 'S', 'R', 1) Select @@IDENTITY"))
+        Dim num = CInt(S.Valor("Insert TEmpresas(RazonSocial, Siglas, RFC, TipoEmpresa, FechaUltCorte) Values('SIN CORTE', 'S', 'R', 1, NULL) Select @@IDENTITY"))
         Dim b = Abrir(num)
         Assert.StartsWith("/centro/comunes/error.aspx?back=-1&err=160&ref=" & num, b.Redireccion)
     End Sub
