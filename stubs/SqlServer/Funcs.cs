@@ -63,6 +63,7 @@ static class Types
         {
             case long l: return l; case double d: return d; case decimal m: return (double)m; case int i: return i; case bool b: return b ? 1 : 0;
             case string s:
+                if (s.Trim() == "") return 0;
                 if (double.TryParse(s.Trim().Replace("$", ""), NumberStyles.Float | NumberStyles.AllowThousands, Inv, out var r)) return r;
                 throw new SqlError(245, "Conversion failed when converting the varchar value '" + s + "' to data type int.");
         }

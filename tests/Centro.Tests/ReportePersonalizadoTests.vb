@@ -185,6 +185,16 @@ Public Class ReportePersonalizadoTests
         Assert.EndsWith("/centro/selvoto.aspx?mensaje=1", b.Redireccion)
     End Sub
 
+    ' Step 2's Aceptar with no column chosen goes on to step "Paso 4".
+    <Fact>
+    Public Sub Paso2SinColumnasElegidasSigue()
+        Dim fmt = Formato("TMovs")
+        Dim b = New Navegador(S).Entrar(S.NuevoId("81"), S.NuevoUsuario(91, 63))
+        b.Abrir(Carpeta & "nuevo_reporte_personalizado2.aspx?NumFormatoReporte=" & fmt)
+        b.Publicar(Nothing, "BtnAceptar")
+        Assert.EndsWith("/centro/" & Carpeta & "nuevo_reporte_personalizado5.aspx?NumFormatoReporte=" & fmt, b.Redireccion)
+    End Sub
+
     ' The report URL that step 8 opens, opened in the same session.
     Private Sub AbrirReporte(b As Navegador)
         Dim m = Regex.Match(b.Html, "<script>window.open\('([^']*)'")
