@@ -165,7 +165,7 @@ Partial Public Class nuevo_reporte_personalizado4
             For i = 0 To DatosColumnasDateTime.Items.Count - 1
                 ' A blank stored format is shown as a day/month/year pattern with 24-hour hours
                 ' and minutes. That default is saved back if the user leaves it unchanged.
-                If Trim(DatosColumnasDateTime.Items(i).Cells(2).Text) = "" Then
+                If Trim(DatosColumnasDateTime.Items(i).Cells(2).Text) = "" Or DatosColumnasDateTime.Items(i).Cells(2).Text = "&nbsp;" Then
                     CType(DatosColumnasDateTime.Items(i).FindControl("CFormatoDateTime"), TextBox).Text = "dd/MM/yyyy HH:mm"
                 Else
                     CType(DatosColumnasDateTime.Items(i).FindControl("CFormatoDateTime"), TextBox).Text = Trim(DatosColumnasDateTime.Items(i).Cells(2).Text)

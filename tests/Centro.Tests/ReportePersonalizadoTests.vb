@@ -178,6 +178,22 @@ Public Class ReportePersonalizadoTests
         Assert.Equal(0, CInt(S.Valor("Select CondicionFija From TFormatosReportesColumnas Where NumColumnaReporte = @p0", colFecha)))
     End Sub
 
+    ' 018's step 5 offers a date column with no format as dd/MM/yyyy HH:mm; left as offered, it is saved and the report prints it.
+    <Fact>
+    Public Sub Paso5OfreceElFormatoDeFechaYElReporteLoUsa()
+        Dim emp = S.Valor("Insert TEmpresas(RazonSocial, Siglas) Values(@p0, 'P5') Select @@IDENTITY", "P5 " & S.NuevoId())
+        S.Valor("Insert TMovs(NumEmpresa, Fecha, Monto) Values(@p0, '2033-04-05 16:20', 55)", emp)
+        Dim fmt = Formato("TMovs")
+        Dim colFecha = Columna(fmt, "TMovs", "Fecha", "Datetime", 1)
+        Columna(fmt, "TMovs", "NumEmpresa", "Float", 2, "", "=", emp.ToString())
+        Dim b = New Navegador(S).Entrar(S.NuevoId("81"), S.NuevoUsuario(91, 63))
+        b.Abrir(Carpeta & "nuevo_reporte_personalizado4.aspx?NumFormatoReporte=" & fmt)
+        b.Publicar(Nothing, "BtnAceptar")
+        Assert.Equal("dd/MM/yyyy HH:mm", CStr(S.Valor("Select FormatoDateTime From TFormatosReportesColumnas Where NumColumnaReporte = @p0", colFecha)))
+        b.Abrir(Carpeta & "reporte_personalizado.aspx?NumCentro=1&TipoReporte=" & fmt)
+        Assert.Contains("<td>05/04/2033 16:20</td>", b.Html)
+    End Sub
+
     <Fact>
     Public Sub TiposDeCondicionSinLaOpcion63NoEntra()
         Dim b = New Navegador(S).Entrar(S.NuevoId("81"), S.NuevoUsuario(91))
