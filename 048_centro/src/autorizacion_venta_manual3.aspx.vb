@@ -229,6 +229,7 @@ Public Class autorizacion_venta_manual3
     Private Sub MontoAutorizado()
         Dim Sql As String
         If CNumEmpresa.Text = "" Then Exit Sub
+        If (CSecDespacho.Text <> "2" And CNumConductor.Text = "") Or (CSecDespacho.Text <> "1" And CNumVehiculo.Text = "") Then Exit Sub
         Try
             Sql = "Select Empresa=(Select Saldo + CreditoMaximo From TEmpresas Where NumEmpresa = @NumEmpresa), " & _
                 "Conductor=(Select CreditoMax * (Case UnidadDeSaldo When 1 Then (Select Precio From TProductos Where Producto = @Producto) Else 1 End) From TConductores Where NumConductor = @NumConductor), " & _

@@ -151,12 +151,17 @@ Public Class FinalizarVentaManualTests
         Dim es = NuevaEstacion()
         Dim b = Sesion(13)
         b.Abrir(Autorizacion)
-        b.Publicar(New Dictionary(Of String, String) From {{"DSecDespacho", "2"}, {"DProducto", CStr(prod)}}, "DSecDespacho", evento:=True)
+        b.Publicar(New Dictionary(Of String, String) From {{"DSecDespacho", "2"}}, "DSecDespacho", evento:=True)
         b.Publicar(Nothing, "BtnCambiarEmpresa")
         b.Publicar(New Dictionary(Of String, String) From {{"CBusquedaEmpresa", razon}}, "BtnBuscarEmpresa")
         Elegir(b, "DatosEmpresa")
         ' Vehicle only: no driver is asked for.
         Assert.Null(b.Texto("PanelConductores"))
+        ' The product changes before the vehicle is chosen.
+        b.Publicar(Nothing, "BtnRegresarVehiculo")
+        b.Publicar(New Dictionary(Of String, String) From {{"DProducto", CStr(prod)}}, "DProducto", evento:=True)
+        Assert.Null(b.Redireccion)
+        b.Publicar(Nothing, "BtnCambiarVehiculo")
         Elegir(b, "DatosVehiculo")
         Assert.Null(b.Texto("Conductor"))
         ' Balance 100 plus limit 50, under the vehicle's 30 litres at 20.
