@@ -64,6 +64,9 @@ GO
 -- The fuels are products 1, 2 and 3 (manejo_productos keeps them, other pages read product 1's price).
 INSERT INTO dbo.TProductos (Codigo, Descripcion, Tipo) VALUES ('1','MAGNA',1),('2','PREMIUM',1),('3','DIESEL',1)
 GO
+-- The 1 % charge: its rate is product IVA1's Precio (023's cobrar1porciento, 076's factura_credito1; Tipo 4 is 'Tipo IVA').
+INSERT INTO dbo.TProductos (Codigo, Descripcion, Precio, Tipo) VALUES ('IVA1','CARGO 1%',1,4)
+GO
 -- Product 0: the movements that are no fuel sale (payments, charges, ticket sales); the lists of products leave it out (Producto > 0).
 SET IDENTITY_INSERT dbo.TProductos ON
 INSERT INTO dbo.TProductos (Producto, Codigo, Descripcion, Tipo) VALUES (0,'0','VARIOS',0)

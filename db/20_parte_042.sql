@@ -20,10 +20,14 @@ CREATE PROCEDURE dbo.CancelarFacturaVales @NumEmpresa int, @NumUsuario int, @Fec
 AS
  EXEC dbo.CancelarFacturaContado @NumEmpresa, @NumUsuario, @Fecha, @NumSerie, @NumFactura
 GO
+-- A 1 % invoice: the invoice it charged no longer names it, so its 1 % can be invoiced again.
 CREATE PROCEDURE dbo.CancelarFacturaUnoPorciento @NumEmpresa int, @NumUsuario int, @Fecha datetime, @NumSerie int,
     @NumFactura int
 AS
+BEGIN
  EXEC dbo.CancelarFacturaContado @NumEmpresa, @NumUsuario, @Fecha, @NumSerie, @NumFactura
+ UPDATE TFacturas SET NumFacturaIVA = NULL, NumSerieIVA = NULL WHERE NumFacturaIVA = @NumFactura AND NumSerieIVA = @NumSerie
+END
 GO
 CREATE PROCEDURE dbo.CancelarFacturaCredito1IVA @NumEmpresa int, @NumUsuario int, @Fecha datetime, @NumSerie int,
     @NumFactura int

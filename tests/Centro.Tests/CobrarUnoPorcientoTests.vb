@@ -8,8 +8,6 @@ Public Class CobrarUnoPorcientoTests
 
     Public Sub New(sitio As Sitio)
         S = sitio
-        ' The 1 % rate (product IVA1, Precio 1), as in 076's tests.
-        S.Valor("If Not Exists (Select * From TProductos Where Codigo = 'IVA1') Insert TProductos(Codigo, Descripcion, Precio) Values('IVA1', 'CARGO 1%', 1)")
     End Sub
 
     ' A credit company (balance 100, last invoiced on 1 Feb 2026) with an unbilled sale, and its invoices (amount, paid)
@@ -95,7 +93,8 @@ Public Class CobrarUnoPorcientoTests
         Assert.Contains("UNO B " & clave, New Navegador(S).Abrir("temporales/F" & desc & ".txt"))
     End Sub
 
-    ' An invoice found by number is invoiced with its row's button; 042 cancels that 1 % invoice (type 8).
+    ' An invoice found by number is invoiced with its row's button; 042 cancels that 1 % invoice (type 8),
+    ' and the invoice it charged is offered again.
     <Fact>
     Public Sub FacturarUnaPorNumeroY042LaCancela()
         Dim clave = S.NuevoId()
@@ -111,7 +110,11 @@ Public Class CobrarUnoPorcientoTests
         Assert.Equal("|10", Valor("Select NumFacturaIVA From TFacturas Where NumSerie = @p0 and NumFactura = 1", e(1)) & "|" & Valor("Select NumFacturaIVA From TFacturas Where NumSerie = @p0 and NumFactura = 2", e(1)))
         b.Abrir("facturacion/mantenimiento_facturas/Cancelar_Factura.aspx?NumFactura=10&NumSerie=" & Serie & "&NumEmpresa=" & e(0) & "&tipobusqueda=2&tipofactura=8&pagina=0&serie_factura=F&FacturaInicial=10&FacturaFinal=10")
         Assert.Equal("/centro/facturacion/mantenimiento_facturas/listar_solo_facturas.aspx?FacturaInicial=10&FacturaFinal=10", b.Redireccion)
-        Assert.Equal("1|0", Valor("Select Str(Cancelada, 1) From TFacturas Where NumSerie = @p0 and NumFactura = 10", Serie) & "|" & Valor("Select Str(NumFactura, 1) From TMovs Where NumEmpresa = @p0 and TipoMov = 1", e(0)))
+        Assert.Equal("1|0|", Valor("Select Str(Cancelada, 1) From TFacturas Where NumSerie = @p0 and NumFactura = 10", Serie) & "|" & Valor("Select Str(NumFactura, 1) From TMovs Where NumEmpresa = @p0 and TipoMov = 1", e(0)) & "|" &
+                     Valor("Select Coalesce(NumFacturaIVA, NumSerieIVA) From TFacturas Where NumSerie = @p0 and NumFactura = 2", e(1)))
+        b.Abrir(Pagina)
+        b.Publicar(Campos("CBusqueda", clave), "BtnBuscar")
+        Assert.Equal(2, Regex.Matches(b.Html, "value=""Facturar""").Count)
     End Sub
 
     <Fact>

@@ -8,9 +8,8 @@ Public Class FacturaCreditoUnoPorCientoTests
 
     Public Sub New(sitio As Sitio)
         S = sitio
-        ' The station the sales are made at, and the 1 % charge (product IVA1, Precio 1).
+        ' The station the sales are made at.
         S.Valor("If Not Exists (Select * From TEstaciones Where NumEs = 76) Insert TEstaciones(NumEs, Siglas) Values(76, 'ES76')")
-        S.Valor("If Not Exists (Select * From TProductos Where Codigo = 'IVA1') Insert TProductos(Codigo, Descripcion, Precio) Values('IVA1', 'CARGO 1%', 1)")
     End Sub
 
     ' A series (next invoice 10), conventional with a layout printing the company's name, or electronic.
