@@ -308,8 +308,8 @@ Public Class reimpresion_factura
                 sqlstringBD = "Update TFacturas " & _
                             "Set NumFacturaIVA = " & NumFactura.ToString() & _
                             ", NumSerieIVA = " & NumSerie.ToString() & _
-                            " Where 	NumFactura = (Select Top 1 NumFactura From TFacturas Where NumFacturaIVA = " & NumFacturaOriginal.ToString() & " and NumSerie = " & NumSerieOriginal.ToString() & ") and " & _
-                                    "NumSerie =  (Select Top 1 NumSerie From TFacturas Where NumFacturaIVA = " & NumFacturaOriginal.ToString() & " and NumSerie = " & NumSerieOriginal.ToString() & ") "
+                            " Where 	NumFactura = (Select Top 1 NumFactura From TFacturas Where NumFacturaIVA = " & NumFacturaOriginal.ToString() & " and NumSerieIVA = " & NumSerieOriginal.ToString() & ") and " & _
+                                    "NumSerie =  (Select Top 1 NumSerie From TFacturas Where NumFacturaIVA = " & NumFacturaOriginal.ToString() & " and NumSerieIVA = " & NumSerieOriginal.ToString() & ") "
 
                 sqlestaciones.CommandText = sqlstringBD
                 sqlestaciones.ExecuteNonQuery()

@@ -167,14 +167,16 @@ Public Class CancelacionFacturasTests
     End Sub
 
     ' Under a new number the invoice is copied to the series' next number with its sales, articles and
-    ' payments (a cancelled one is applied and cancelled again), and the old one is cancelled.
+    ' payments (a cancelled one is applied and cancelled again), an invoice of another series whose 1 % it is names the new
+    ' one, and the old one is cancelled.
     <Fact>
     Public Sub ReimprimirConNuevoFolioPasaTodoALaNuevaFactura()
         Dim serie = NuevaSerie(), empresa = NuevaEmpresa()
         Factura(serie, 10, empresa)
         Dim venta = Consumo(serie, 10, empresa)
         S.Valor("Insert TArticulosFactura(NumFactura, NumSerie, Descripcion, Monto) Values(10, @p0, 'MAGNA', 1000)", serie)
-        S.Valor("Insert TFacturas(NumFactura, NumSerie, NumEmpresa, Monto, NumFacturaIVA, NumSerieIVA) Values(5, @p0, @p1, 0, 10, @p0)", serie, empresa)
+        Dim otra = NuevaSerie()
+        S.Valor("Insert TFacturas(NumFactura, NumSerie, NumEmpresa, Monto, NumFacturaIVA, NumSerieIVA) Values(5, @p2, @p1, 0, 10, @p0)", serie, empresa, otra)
         For Each p In {New Object() {100, 0}, New Object() {200, 1}, New Object() {300, 0}, New Object() {400, 0}}
             S.Valor("Insert TMovs(TipoMov, Descripcion, Monto, NumEmpresa, NumFactura, NumSerie, FechaFact, Cancelado) Values(7, 'PAGO', @p0, @p1, 10, @p2, '2026-03-06 09:00', @p3)", p(0), empresa, serie, p(1))
         Next
@@ -185,7 +187,7 @@ Public Class CancelacionFacturasTests
         Assert.Equal(800D, CDec(S.Valor("Select MontoPagado From TFacturas Where NumFactura = 20 and NumSerie = @p0", serie)))
         Assert.Equal(20, CInt(S.Valor("Select NumFactura From TMovs Where NumMov = @p0", venta)))
         Assert.Equal(20, CInt(S.Valor("Select NumFactura From TArticulosFactura Where NumSerie = @p0", serie)))
-        Assert.Equal(20, CInt(S.Valor("Select NumFacturaIVA From TFacturas Where NumFactura = 5 and NumSerie = @p0", serie)))
+        Assert.Equal(20, CInt(S.Valor("Select NumFacturaIVA From TFacturas Where NumFactura = 5 and NumSerie = @p0 and NumSerieIVA = @p1", otra, serie)))
         Assert.Equal(4, CInt(S.Valor("Select Count(*) From TMovs Where TipoMov = 7 and NumFactura = 20 and NumSerie = @p0 and Descripcion = 'PAGO*'", serie)))
         Assert.Equal(21, CInt(S.Valor("Select NumFacturaSerie From TSeriesFact Where NumSerie = @p0", serie)))
         Assert.Equal(1, CInt(S.Valor("Select Count(*) From TBitacora Where NumFactura = 20 and NumSerie = @p0 and Descripcion = 'ReImpresion de Factura: 10'", serie)))
