@@ -295,6 +295,13 @@ namespace centro
                 Response.Redirect("/centro/jalvero/configuracion/estaciontrabajo/alta_estacion_trabajo.aspx");
                 ProjectData.ClearProjectError();
             }
+            finally
+            {
+                if (Command.Connection != null)
+                {
+                    Command.Connection.Close();
+                }
+            }
 
             // On postbacks the grid is rebound by the event handlers after they change page or
             // edit state, not here.
@@ -452,6 +459,13 @@ namespace centro
                 ProjectData.SetProjectError(ex);
                 Response.Redirect(Convert.ToString(Application["PaginaError"] + "?back=-1&err=-1&error=" + Information.Err().Description + "&sql=" + sql));
                 ProjectData.ClearProjectError();
+            }
+            finally
+            {
+                if (Connection != null)
+                {
+                    Connection.Close();
+                }
             }
 
             // Edit mode is cleared before rebinding so the saved row shows in read-only form with
