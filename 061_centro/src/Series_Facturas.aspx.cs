@@ -355,7 +355,7 @@ namespace centro
 			}
 			catch(Exception ex)
 			{
-
+				Response.Redirect(Application["PaginaError"] + "?back=-1&err=116&error=" + Codificar.QuitarCambioDeLinea(ex.Message, consulta));
 			}
 
 			//Almacena el mensaje en la bitacora.
@@ -374,6 +374,7 @@ namespace centro
 			{
 				Response.Redirect(Application["PaginaError"] + "?back=-1&err=118&ref=Actualizacion de Serie: " + ((TextBox)e.Item.FindControl("CDescripcion")).Text + ((TextBox)e.Item.FindControl("CNumFacturaSerie")).Text + "&error=" + ex.Message + "&sql=" + consulta);
 			}
+			Comando.Connection.Close();
 
 			DatosSeries.EditItemIndex = -1;
 			DoDataBind(false, 0);
@@ -434,6 +435,7 @@ namespace centro
 			{
 				Response.Redirect(Application["PaginaError"] + "?back=-1&err=118&ref=Eliminacion de Serie: " + CSerie.Text + "&error=" + ex.Message + "&sql=" + consulta);
 			}
+			Comando.Connection.Close();
 
 			DatosSeries.EditItemIndex = -1;
 			DoDataBind(false, 0);
@@ -511,6 +513,7 @@ namespace centro
 			{
 				Response.Redirect(Application["PaginaError"] + "?back=-1&err=118&ref=Alta de Serie: " + CSerieNueva.Text + CNumFacturaNueva.Text + "&error=" + ex.Message + "&sql=" + consulta);
 			}
+			Comando.Connection.Close();
 
 			DatosSeries.EditItemIndex = -1;
 			DoDataBind(false, 0);
