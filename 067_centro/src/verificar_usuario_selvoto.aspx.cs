@@ -67,7 +67,7 @@ namespace centro
             catch (Exception SqlError)
             {
                 Response.Redirect(Convert.ToString(Application["PaginaError"] + "?back=-1&err=0&ref=Base Datos: " 
-                                                   + Application["BD"] + ", Servidor: " + Application["Servidor"] + "&error=" + SqlError.Message  + "&sql=" + Conexion));
+                                                   + Application["BD"] + ", Servidor: " + Application["Servidor"] + "&error=" + SqlError.Message));
             }
 
             try
