@@ -55,6 +55,7 @@ namespace centro
 			string SQL = null;
 			string cnnStr;
 			System.Data.SqlClient.SqlTransaction Transaccion = null;
+			bool Confirmado = false;
 			
 			// A missing "Conexion" entry converts to an empty connection string, so Open fails and
 			// control goes to the error redirect below.
@@ -100,6 +101,7 @@ namespace centro
 				// The return still passes through finally, so success also ends with the session
 				// messages and the redirect to the menu.
 				Transaccion.Commit();
+				Confirmado = true;
 				return;
 			}
 			catch (Exception e5)
@@ -116,13 +118,16 @@ namespace centro
             {
                 // Conexion1 is null here if the connection constructor threw.
                 Conexion1.Close();
-                Session["mensaje1"] = "Procesos Diarios";
-                Session["mensaje2"] = "Terminados Satisfactoriamente";
-                Session["mensaje3"] = "";
-                Session["mensaje4"] = "";
-                // This redirect in finally also runs after a caught commit failure, so the menu
-                // redirect can replace the error redirect issued above.
-                Response.Redirect("/centro/selvoto.asp?mensaje=1");
+                if (Confirmado)
+                {
+                    Session["mensaje1"] = "Procesos Diarios";
+                    Session["mensaje2"] = "Terminados Satisfactoriamente";
+                    Session["mensaje3"] = "";
+                    Session["mensaje4"] = "";
+                    // This redirect in finally runs only after a successful commit, so it does not
+                    // replace the error redirect issued above.
+                    Response.Redirect("/centro/selvoto.asp?mensaje=1");
+                }
             }
         }
     }
