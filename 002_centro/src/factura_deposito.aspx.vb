@@ -72,7 +72,7 @@ Partial Class factura_deposito
 
         Catch
 
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + cn)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
         Dim Selvoto As New ClassSelvoto
@@ -81,7 +81,7 @@ Partial Class factura_deposito
         Select Case validacion_permisos
             Case 0
                 'Hubo bronca al validar el permiso
-                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Application("Conexion"))
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
             Case -1
                 'Error: el usuario no tiene permisos a esta opcion
                 Session("mensaje1") = "Usuario no tiene Privilegios"
@@ -287,7 +287,7 @@ Partial Class factura_deposito
             command.Connection = conexion
             command.Transaction = transaccion
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + cn)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
         Try
@@ -455,7 +455,7 @@ Partial Class factura_deposito
         Try
             Select Case mensaje
                 Case "0"
-                    Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + cn)
+                    Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
                 Case "1" 'La base de datos no existe.
                     Response.Redirect(Application("PaginaError") + "?back=-1&err=911&ref=en el select case" + "&error=" + Err.Description + "&sql=" + cadSQL)
 

@@ -35,7 +35,7 @@ Public Class finalizar_ventas_basadas_en_tickets2
             Select Case SelvotoXML.Permiso(Application("Conexion"), Session("idenvalidar"), 13)
                 Case 0 'No se encontro el Permiso de Usuario
                     Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=" & _
-                    "Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description & "&sql=" & Application("Conexion"))
+                    "Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description)
                 Case -1 'El Usuario No tiene Acceso
                     Session("mensaje1") = "Usuario no tiene Privilegios"
                     Session("mensaje2") = "Privilegio Denegado: Finalizar Venta Manual"
@@ -67,7 +67,7 @@ Public Class finalizar_ventas_basadas_en_tickets2
             Select Case SelvotoXML.PermisoRemoto(Application("Conexion"), Request.Item("ad"), 3)
                 Case 0 'No se encontro el Permiso de Usuario
                     Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=" & _
-                    "Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description & "&sql=" & Application("Conexion"))
+                    "Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description)
                 Case -1 'El Usuario No tiene Acceso
                     Session("mensaje1") = "Usuario no tiene Privilegios"
                     Session("mensaje2") = "Privilegio Denegado: Finalizar Venta Manual"
@@ -170,7 +170,7 @@ Public Class finalizar_ventas_basadas_en_tickets2
             Comando.Connection = Conn
         Catch
             Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=" & _
-                "Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description & "&sql=" & CadenaConexion)
+                "Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description)
         End Try
         PanelAutomatico.Visible = True
         PanelBusquedaEmpresa.Visible = False
@@ -279,7 +279,7 @@ Public Class finalizar_ventas_basadas_en_tickets2
             Comando.Connection = Conn
         Catch
             Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=" & _
-                "Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description & "&sql=" & CadenaConexion)
+                "Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description)
         End Try
         PanelAutomatico.Visible = True
         PanelBusquedaEmpresa.Visible = False
@@ -704,7 +704,7 @@ Public Class finalizar_ventas_basadas_en_tickets2
             Comando.Connection = Conn
         Catch
             Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=" & _
-                "Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description & "&sql=" & CadenaConexion)
+                "Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description)
         End Try
 
         Try 'Leer Conductores

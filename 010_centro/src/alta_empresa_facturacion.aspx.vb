@@ -47,13 +47,13 @@ Partial Class alta_empresa_facturacion
             cn.Open()
             cmd.Connection = cn
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + strcnn)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
         Dim selvoto As New ClassSelvoto
         Select Case selvoto.Permiso(Application("Conexion"), Session("idenvalidar"), 79)
             Case 0
-                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Application("Conexion"))
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Alta Empresa de Facturacion"

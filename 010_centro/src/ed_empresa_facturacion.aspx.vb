@@ -45,14 +45,14 @@ Public Class ed_empresa_facturacion
             ConexionQL.Open()
             Comando.Connection = ConexionQL
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Conexion)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
         Dim Permiso As New ClassSelvoto
 
         Select Case Permiso.Permiso(Application("Conexion"), Session("idenvalidar"), 79)
             Case 0
-                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Application("Conexion"))
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Modificar Empresa Facturacion"

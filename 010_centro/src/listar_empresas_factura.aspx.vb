@@ -63,7 +63,7 @@ Public Class listar_empresas_factura
 
         Select Case PermisoEspecial.Permiso(Application("Conexion"), Session("idenvalidar"), Opcion)
             Case 0
-                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Application("Conexion"))
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje4") = ""
@@ -238,7 +238,7 @@ Public Class listar_empresas_factura
 
             cmd.Connection = conn
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + ConexionActual)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
         lblMensaje.Text = ""

@@ -58,7 +58,7 @@ Public Class listar_empresas_vehiculo
         Dim Permiso As New ClassSelvoto
         Select Case Permiso.Permiso(Application("Conexion"), Session("idenvalidar"), CInt(Request("opcion")))
             Case 0
-                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Application("Conexion"))
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
 
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
@@ -172,7 +172,7 @@ Public Class listar_empresas_vehiculo
             SQLConn.Open()
 
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Conexion)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
         Try
@@ -313,7 +313,7 @@ Public Class listar_empresas_vehiculo
             CommandoBV.Connection = SQCBV
 
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Conexion)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
         CommandoBV.Parameters.AddWithValue("@Busqueda2", Convert.ToString(Session("CBusqueda2")))

@@ -37,8 +37,7 @@ Partial Class listar_solo_vehiculos
                 Response.Redirect(CType(Application("PaginaError") + "?back=-1" _
                                       + "&err=0" _
                                       + "&ref=" + "Base Datos: " + Application("BD") + "," + " Servidor: " + Application("Servidor") _
-                                      + "&error=" + Err.Description _
-                                      + "&sql=" + Application("Conexion"), String))
+                                      + "&error=" + Err.Description, String))
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Select Case Request("opcion")
@@ -151,8 +150,7 @@ Partial Class listar_solo_vehiculos
             Response.Redirect(CType(Application("PaginaError") + "?back=-1" _
                                   + "&err=0" _
                                   + "&ref=" + "Base Datos: " + Application("BD") + "," + " Servidor: " + Application("Servidor") _
-                                  + "&error=" + Err.Description _
-                                  + "&sql=" + Conexion, String))
+                                  + "&error=" + Err.Description, String))
         End Try
 
         Try
@@ -295,8 +293,7 @@ Partial Class listar_solo_vehiculos
             Response.Redirect(CType(Application("PaginaError") + "?back=-1" _
             + "&err=0" _
             + "&ref=" + "Base Datos: " + Application("BD") + "," + " Servidor: " + Application("Servidor") _
-            + "&error=" + Err.Description _
-            + "&sql=" + Conexion, String))
+            + "&error=" + Err.Description, String))
         End Try
 
         oCommand.Parameters.AddWithValue("@NumVehiculo", CNumVehiculo.Text.ToString)
@@ -380,8 +377,7 @@ Partial Class listar_solo_vehiculos
             Response.Redirect(CType(Application("PaginaError") + "?back=-1" _
             + "&err=0" _
             + "&ref=" + "Base Datos: " + Application("BD") + "," + " Servidor: " + Application("Servidor") _
-            + "&error=" + Err.Description _
-            + "&sql=" + Conexion, String))
+            + "&error=" + Err.Description, String))
         End Try
 
         Select Case Session("hdnEstadoOper").ToString

@@ -197,7 +197,7 @@ Public Class alta_conductor
         Dim Sesion As New ClassSelvoto
         Select Case Sesion.Permiso(Application("Conexion"), Session("idenvalidar"), 32)
             Case 0
-                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Application("Conexion"))
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
             Case -1  'Usuario No Tiene Privilegios para esta Pagina
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Alta de Conductor"

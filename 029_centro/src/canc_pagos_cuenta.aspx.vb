@@ -82,7 +82,7 @@ Public Class canc_pagos_cuenta
         Dim Permiso As New ClassSelvoto
         Select Case Permiso.Permiso(Application("Conexion"), Session("idenvalidar"), 75)
             Case 0
-                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Application("Conexion"))
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Cancelacion de Pagos a la Cuenta"
@@ -153,7 +153,7 @@ Public Class canc_pagos_cuenta
             Conn = New SqlConnection(connectionString)
             Conn.Open()
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + connectionString)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
         Try
@@ -213,7 +213,7 @@ Public Class canc_pagos_cuenta
             Cmd.Connection = Conn
             Cmd.Transaction = Tran
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + connectionString)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
         '*** Obtenemos el Identificador de la Sesion ***
@@ -227,7 +227,7 @@ Public Class canc_pagos_cuenta
             IdSesion = Trim(Dr.Item("NumEs"))
             Dr.Close()
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=19&ref=" + Session("adaptador") + "&error=" + Err.Description + "&sql=" + connectionString)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=19&ref=" + Session("adaptador") + "&error=" + Err.Description)
         End Try
 
         '*** Actualizamos el Movimiento a Cancelado en la Tabla de Movimientos ***

@@ -85,7 +85,7 @@ Public Class pagos_cuenta
         Dim Permiso As New ClassSelvoto
         Select Case Permiso.Permiso(Application("Conexion"), Session("idenvalidar"), 87)
             Case 0
-                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Application("Conexion"))
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Pagos a la Cuenta"
@@ -156,7 +156,7 @@ Public Class pagos_cuenta
             Conn = New SqlConnection(connectionString)
             Conn.Open()
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + connectionString)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
         Try
@@ -216,7 +216,7 @@ Public Class pagos_cuenta
             Cmd.Connection = Conn
             Cmd.Transaction = Tran
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + connectionString)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
         '*** Obtenemos el Identificador de la Sesion ***
@@ -230,7 +230,7 @@ Public Class pagos_cuenta
             IdSesion = Trim(Dr.Item("NumEs"))
             Dr.Close()
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=19&ref=" + Session("adaptador") + "&error=" + Err.Description + "&sql=" + connectionString)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=19&ref=" + Session("adaptador") + "&error=" + Err.Description)
         End Try
 
         '*** Agregamos el Pago a la Tabla de Movimientos ***

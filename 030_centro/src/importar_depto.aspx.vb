@@ -33,7 +33,7 @@ Partial Class importar_depto
         Select Case selvoto.Permiso(Application("Conexion"), Session("idenvalidar"), 95)
             Case 0
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + _
-                ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Application("Conexion"))
+                ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
             Case -1 'El usuario no tiene privilegio de acceso
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Importar Depto a Centro Selvoto"
@@ -63,7 +63,7 @@ Partial Class importar_depto
                 cmd.Connection = conn
             Catch
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + _
-                ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + StrConn)
+                ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
             End Try
 
             'Seleccionamos los datos de la empresa
@@ -238,7 +238,7 @@ Partial Class importar_depto
             cmd.Connection = DBConn
         Catch
             Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + _
-            ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + StrConn)
+            ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
         'Seleccionamos los datos del departamento del cliente
@@ -305,7 +305,7 @@ Partial Class importar_depto
             cmd.Transaction = trans
         Catch
             Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + _
-            ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + StrConn)
+            ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
         'Verificamos la acción que se debe realizar con 
@@ -729,7 +729,7 @@ NextVehiculo:
                     cmd.Connection = Conn
                 Catch
                     Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + _
-                    ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + StrConn)
+                    ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
                 End Try
 
                 Do While ValidoDesp = False

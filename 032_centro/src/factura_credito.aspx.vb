@@ -71,14 +71,14 @@ Public Class factura_credito
             Conexion.Open()
             Comando.Connection = Conexion
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + StrConexion)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
         Dim ClaseSelvoto = New ClassSelvoto
         'DETERMINAR PERMISOS DEL USUARIO: 77 .- Facturación Credito
         Select Case ClaseSelvoto.Permiso(Application("Conexion"), Session("idenvalidar"), 77)
             Case 0
-                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Application("Conexion"))
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Factura Credito"
@@ -346,7 +346,7 @@ Public Class factura_credito
             Conexion.Open()
             Comando.Connection = Conexion
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + StrConexion)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
         Comando.Parameters.AddWithValue("@NumEmpresa", CNumEmpresa.Text)
@@ -569,7 +569,7 @@ Terminar:
             Comando.Connection = Conexion
             Comando.Transaction = Transaccion
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + StrConexion)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
         Comando.Parameters.AddWithValue("@NumEmpresa", CNumEmpresa.Text)
@@ -733,7 +733,7 @@ Terminar:
         Try
             Select Case Respuesta
                 Case "0" 'a) No encuentra el archivo de configuración del reporte
-                    Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + StrConexion)
+                    Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
                 Case "1" 'b) general, no crea el archivo final
                     Response.Redirect(Application("PaginaError") + "?back=-1&err=911&ref=en el select case&error=" + Err.Description + "&sql=" + StrQuery)
                 Case Else 'c) Cuando todo marcha bien, crea el archivo final

@@ -60,7 +60,7 @@ Partial Public Class reporte_rapido_factura
             cnxReporte.Open()
             cmdReporte.Connection = cnxReporte
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Conexion)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
         If CargosAbonos = "1" Then
             ProductosSql &= ",0"

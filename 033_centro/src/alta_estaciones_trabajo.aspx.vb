@@ -35,13 +35,13 @@ Public Class alta_estacion_trabajo
       conexion.Open()
       comando.Connection = conexion
     Catch
-      Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=0" & "&ref=" & "Base Datos: " & Application.Item("BD") & ", Servidor: " & Application.Item("Servidor") & "&error=" & Err.Description & "&sql=" & cadena_conexion)
+      Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=0" & "&ref=" & "Base Datos: " & Application.Item("BD") & ", Servidor: " & Application.Item("Servidor") & "&error=" & Err.Description)
     End Try
     Dim P As New ClassSelvoto
 
     Select Case P.Permiso(Application.Item("Conexion"), Session("idenvalidar"), 91)
       Case 0 'error
-        Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=0" & "&ref=" & "Base Datos: " & Application.Item("BD") & ", Servidor: " & Application.Item("Servidor") & "&error=" & Err.Description & "&sql=" & Application.Item("Conexion"))
+        Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=0" & "&ref=" & "Base Datos: " & Application.Item("BD") & ", Servidor: " & Application.Item("Servidor") & "&error=" & Err.Description)
       Case -1 'sin privilegios
         Session("mensaje1") = "Usuario no tiene Privilegios"
         Session("mensaje2") = "Privilegio Denegado: Datos de Estacion de Servicio"
@@ -108,7 +108,7 @@ Public Class alta_estacion_trabajo
       comando.Connection = conexion
       comando.Transaction = transaccion
     Catch
-      Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=0" & "&ref=" & "Base Datos: " & Application.Item("BD") & ", Servidor: " & Application.Item("Servidor") & "&error=" & Err.Description & "&sql=" & cadena_conexion)
+      Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=0" & "&ref=" & "Base Datos: " & Application.Item("BD") & ", Servidor: " & Application.Item("Servidor") & "&error=" & Err.Description)
     End Try
     Try
       cadenasql = "Insert Into TEstacionesTrabajo (Identificador, NumCentro, Descripcion, NumSerie1, NumSerie2)" & _
@@ -173,7 +173,7 @@ Public Class alta_estacion_trabajo
       conexion = New SqlClient.SqlConnection(cadena_conexion)
       conexion.Open()
     Catch
-      Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=0" & "&ref=" & "Base Datos: " & Application.Item("BD") & ", Servidor: " & Application.Item("Servidor") & "&error=" & Err.Description & "&sql=" & cadena_conexion)
+      Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=0" & "&ref=" & "Base Datos: " & Application.Item("BD") & ", Servidor: " & Application.Item("Servidor") & "&error=" & Err.Description)
     End Try
 
     DSLlena = New DataSet
@@ -205,7 +205,7 @@ Public Class alta_estacion_trabajo
       conexion = New SqlClient.SqlConnection(cadena_conexion)
       conexion.Open()
     Catch
-      Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=0" & "&ref=" & "Base Datos: " & Application.Item("BD") & ", Servidor: " & Application.Item("Servidor") & "&error=" & Err.Description & "&sql=" & cadena_conexion)
+      Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=0" & "&ref=" & "Base Datos: " & Application.Item("BD") & ", Servidor: " & Application.Item("Servidor") & "&error=" & Err.Description)
     End Try
 
     DSLlena = New DataSet
@@ -238,7 +238,7 @@ Public Class alta_estacion_trabajo
       conexion = New SqlClient.SqlConnection(cadena_conexion)
       conexion.Open()
     Catch
-      Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=0" & "&ref=" & "Base Datos: " & Application.Item("BD") & ", Servidor: " & Application.Item("Servidor") & "&error=" & Err.Description & "&sql=" & cadena_conexion)
+      Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=0" & "&ref=" & "Base Datos: " & Application.Item("BD") & ", Servidor: " & Application.Item("Servidor") & "&error=" & Err.Description)
     End Try
 
     DSLlena = New DataSet

@@ -55,14 +55,14 @@ Public Class estacion_trabajo
             conexion.Open()
             comando.Connection = conexion
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Conexion_centro)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
         Dim _class As New ClassSelvoto
 
         'Llamada a método de ClassSelvoto para validar permiso y obtener sobrenombre de usuario
         Select Case _class.Permiso(Application("Conexion"), Session("idenvalidar"), 91)
-            Case 0 : Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Application("Conexion"))
+            Case 0 : Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
             Case -1 : Session("mensaje1") = "Usuario no tiene Privilegios" : Session("mensaje2") = "Privilegio Denegado: Datos de Estacion de Servicio" : Session("mensaje3") = "Opcion: Configuracion de Estacion" : Response.Redirect("/centro/selvoto.asp?mensaje=1")
             Case 1 : LUsuario.Text = _class.SobreNombre : CNumUsuario.Text = _class.NumUsuario
             Case 2 : Session("mensaje1") = "Usuario Suspendido" : Session("mensaje2") = "Pongase en Contacto con" : Session("mensaje3") = "el Administrador del Sistema" : Response.Redirect("/centro/selvoto.asp?mensaje=1")
@@ -196,7 +196,7 @@ Public Class estacion_trabajo
          comando.Connection = conexion
          comando.Transaction = transaccion
       Catch
-         Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Conexion_centro)
+         Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
       End Try
 
       Try
@@ -274,7 +274,7 @@ Public Class estacion_trabajo
          comando.Connection = conexion
          comando.Transaction = transaccion
       Catch
-         Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Conexion_centro)
+         Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
       End Try
 
       cadena = "Update TEstacionesTrabajo set " & _
@@ -350,7 +350,7 @@ Public Class estacion_trabajo
          conexion = New SqlConnection(Conexion_centro)
          conexion.Open()
       Catch
-         Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Conexion_centro)
+         Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
       End Try
 
       _dataSet = New DataSet
@@ -389,7 +389,7 @@ Public Class estacion_trabajo
          conexion = New SqlConnection(Conexion_centro)
          conexion.Open()
       Catch
-         Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Conexion_centro)
+         Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
       End Try
 
       _dataSet = New DataSet
@@ -426,7 +426,7 @@ Public Class estacion_trabajo
          conexion = New SqlConnection(Conexion_centro)
          conexion.Open()
       Catch
-         Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Conexion_centro)
+         Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
       End Try
 
       _dataSet = New DataSet

@@ -72,7 +72,7 @@ Namespace centro
             Dim ClaseSelvoto As New ClassSelvoto
             Select Case ClaseSelvoto.Permiso(Application("Conexion"), Session("idenvalidar"), 95)
                 Case 0
-                    Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Application("Conexion"))
+                    Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
                 Case -1
                     Session("mensaje1") = "Usuario no tiene Privilegios"
                     Session("mensaje2") = "Privilegio Denegado: Corte a Empresas"

@@ -79,7 +79,7 @@ Partial Class Cancelar_Factura
                 Comando.Connection = Conexion
                 Comando.Transaction = Transaccion
             Catch
-                Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description & "&sql=" & CadenaConexion)
+                Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description)
             End Try
 
         'Procedimiento para verificar los Permisos
@@ -88,7 +88,7 @@ Partial Class Cancelar_Factura
             ' and only code 1 sets NumUsuario for the calls below.
             Select Case o_selvoto.Permiso(Application("Conexion"), Session("idenvalidar"), 81)
                 Case 0 'error  
-                    Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description & "&sql=" & Application("Conexion"))
+                    Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description)
                 Case -1 'no tiene permiso
                     Session("mensaje1") = "Usuario no tiene Privilegios"
                     Session("mensaje2") = "Privilegio Denegado: Cancelar Factura"

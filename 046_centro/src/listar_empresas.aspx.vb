@@ -67,7 +67,7 @@ Public Class listar_empresas
         Dim SelvoTo As New ClassSelvoto
         Select Case SelvoTo.Permiso(Application("Conexion"), Session("idenvalidar"), Request("opcion"))
             Case 0
-                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Application("Conexion"))
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
 
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
@@ -179,7 +179,7 @@ Public Class listar_empresas
             MyConnection = New SqlConnection(CNomina)
             MyConnection.Open()
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + CNomina)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
         Try
@@ -329,7 +329,7 @@ Public Class listar_empresas
             DBCommand.Connection = MyConnection
             DBCommand.Transaction = DBTransaction
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + CNomina)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
 
@@ -408,7 +408,7 @@ Public Class listar_empresas
             DBCommand.Connection = MyConnection
             DBCommand.Transaction = DBTransaction
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + CNomina)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
         DBCommand.Parameters.AddWithValue("@NumEmpresa", CNumEmpresa.Text)

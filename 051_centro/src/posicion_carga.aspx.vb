@@ -43,7 +43,7 @@ Partial Class posicion_carga
             conn.Open()
             comm.Connection = conn
         Catch ex As Exception
-            Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description & "&sql=" & strConexion)
+            Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description)
         End Try
 
         Try

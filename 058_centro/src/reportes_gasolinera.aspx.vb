@@ -193,7 +193,7 @@ Public Class reportes_gasolinera
             Conn.Open()
             cmd.Connection = Conn
         Catch
-            Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description & "&sql=" & ConnStr)
+            Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description)
         End Try
 
         Dim claseSelvoto As New ClassSelvoto
@@ -201,7 +201,7 @@ Public Class reportes_gasolinera
         ' results 0, -1 and 2 redirect away before any report panel is built.
         Select Case claseSelvoto.Permiso(CStr(Application("Conexion")), CStr(Session("idenvalidar")), 59)
             Case 0 'Error en base de datos
-                Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description & "&sql=" & Application("Conexion"))
+                Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description)
             Case -1 ' No tiene privilegio
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Reportes Gasolinera"

@@ -76,7 +76,7 @@ Public Class alta_usuario
             CnxLet.Open()
             Comando.Connection = CnxLet
         Catch
-            Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application.Item("BD") + ", Servidor: " + Application.Item("Servidor") + "&error=" + Err.Description + "&sql=" + CadenaConexion)
+            Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application.Item("BD") + ", Servidor: " + Application.Item("Servidor") + "&error=" + Err.Description)
         End Try
 
 #Region " Verificación del Permiso de Selvoto "
@@ -84,7 +84,7 @@ Public Class alta_usuario
         Dim Selvoto As New ClassSelvoto
         Select Case Selvoto.Permiso(Application.Item("Conexion"), Session.Item("idenvalidar"), 42)
             Case 0
-                Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application.Item("BD") + ", Servidor: " + Application.Item("Servidor") + "&error=" + Err.Description + "&sql=" + Application.Item("Conexion"))
+                Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application.Item("BD") + ", Servidor: " + Application.Item("Servidor") + "&error=" + Err.Description)
             Case -1
                 Session.Item("mensaje1") = "Usuario no tiene Privilegios"
                 Session.Item("mensaje2") = "Privilegio Denegado: Alta de Usuario"
@@ -171,7 +171,7 @@ Public Class alta_usuario
             Comando.Connection = CnxLet
             Comando.Transaction = Trans
         Catch
-            Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application.Item("BD") + ", Servidor: " + Application.Item("Servidor") + "&error=" + Err.Description + "&sql=" + CadenaConexion)
+            Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application.Item("BD") + ", Servidor: " + Application.Item("Servidor") + "&error=" + Err.Description)
         End Try
 
         '-- Localizacion del Identificador Seleccionado, los Identificadores con menor de 2

@@ -61,14 +61,14 @@ Partial Class modifica_usuario
             Conexion.Open()
             Comando1.Connection = Conexion
         Catch
-            Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description & "&sql=" & Cadena)
+            Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description)
         End Try
 
         '--------------------------------SEGURIDAD---------------------------------------------------------------------------
         Dim ValidaSeguridad As New ClassSelvoto
         Select Case ValidaSeguridad.Permiso(Application("Conexion"), Session("idenvalidar"), 42)
             Case 0
-                Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description & "&sql=" & Application("Conexion"))
+                Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description)
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Modificar Usuario"
@@ -250,7 +250,7 @@ Partial Class modifica_usuario
             Comando.Connection = Conexion
             Comando.Transaction = Transaccion
         Catch
-            Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description & "&sql=" & Cadena)
+            Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description)
         End Try
 
         Try

@@ -56,7 +56,7 @@ Partial Public Class listados
             dn.Open()
             cmd.Connection = dn
         Catch
-            Response.Redirect(CType(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + ConexionStr, String))
+            Response.Redirect(CType(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description, String))
         End Try
 
         '*** Verificar Privilegios del Usuario ***'
@@ -66,7 +66,7 @@ Partial Public Class listados
         Select Case Resultado
             Case 0
                 'Error al obtener Privilegios
-                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Application("Conexion"))
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
             Case -1
                 'Usuario no Tiene Privilegios para la Opcion Actual
                 Session("mensaje1") = "Usuario no tiene Privilegios"

@@ -43,7 +43,7 @@ Partial Public Class exportar_id
         With New ClassSelvoto
             Select Case .Permiso(Application("Conexion"), Session("idenvalidar"), 97)
                 Case 0
-                    Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Application("Conexion"))
+                    Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
                     'BASE DE DATOS NO CONECTADA
 
                 Case -1
@@ -82,7 +82,7 @@ Partial Public Class exportar_id
                 sCmd.Connection = sCon
 
             Catch
-                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Conex)
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
             End Try
 
             Try
@@ -140,7 +140,7 @@ Partial Public Class exportar_id
             sCmd.Connection = sCon
 
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Conex)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
 
         sRuta = "/centro/temporales/exporta_id.txt"
