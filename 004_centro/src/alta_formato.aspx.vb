@@ -316,16 +316,16 @@ Public Class alta_formato
         'Commit de la Transaccion
 
         Try
-            ' The Finally closes the connection and redirects to the formats list whether the
-            ' commit succeeds or fails.
+            ' The Finally closes the connection; the redirect to the formats list after End Try
+            ' runs only when the commit succeeds.
             Transaccion.Commit()
         Catch
             Transaccion.Rollback()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=140" & "&error=" & Err.Description & "&sql=" & SqlCmd)
         Finally
             Conex.Close()
-            Response.Redirect("/centro/facturacion/formatos/formatos.aspx?idenvalidar=" & idenvalidar.Value & "&adaptador=" & adaptador.Value)
         End Try
+        Response.Redirect("/centro/facturacion/formatos/formatos.aspx?idenvalidar=" & idenvalidar.Value & "&adaptador=" & adaptador.Value)
 
     End Sub
 
