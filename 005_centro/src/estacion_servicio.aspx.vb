@@ -282,8 +282,8 @@ Partial Public Class estacionservicio
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + sql)
         Finally
             conn.Close()
-            Response.Redirect("/centro/jalvero/configuracion/confjalvero/centro_selvoto.aspx")
         End Try
+        Response.Redirect("/centro/jalvero/configuracion/confjalvero/centro_selvoto.aspx")
 
 
     End Sub
