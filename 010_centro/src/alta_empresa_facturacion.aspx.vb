@@ -220,8 +220,8 @@ Partial Class alta_empresa_facturacion
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=140&error=" + Err.Description + "&sql=" + sql)
             Finally
                 cn.Close()
-                Response.Redirect("/centro/facturacion/listar_empresas_factura.aspx?opcion=" & Request("opcion") & "&idenvalidar=" & idenvalidar.Value)
             End Try  'cerramos la conexión
+            Response.Redirect("/centro/facturacion/listar_empresas_factura.aspx?opcion=" & Request("opcion") & "&idenvalidar=" & idenvalidar.Value)
         End If
 
     End Sub

@@ -243,7 +243,6 @@ Public Class ed_empresa_facturacion
         Try
             'Guardar los cambios
             ComandoQL.Commit()
-            Exit Sub
         Catch
             'Abortar transaccion
             ComandoQL.Rollback()
@@ -251,8 +250,8 @@ Public Class ed_empresa_facturacion
             Exit Sub
         Finally
             ConexionQL.Close()
-            Response.Redirect("/centro/facturacion/listar_empresas_factura.aspx?opcion=" + Request("opcion") + "&idenvalidar=" + idenvalidar.Value)
         End Try
+        Response.Redirect("/centro/facturacion/listar_empresas_factura.aspx?opcion=" + Request("opcion") + "&idenvalidar=" + idenvalidar.Value)
 
     End Sub
 
