@@ -116,7 +116,7 @@ Public Class finalizar_venta_manual_remoto2
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + SQL)
         Finally
             Conn.Close()
-            Response.Redirect("/centro/remotogas/ventasmanuales/finalizar_venta_manual_remoto.aspx")
         End Try
+        Response.Redirect("/centro/remotogas/ventasmanuales/finalizar_venta_manual_remoto.aspx")
     End Sub
 End Class

@@ -194,6 +194,16 @@ Public Class VentasManualesRemotoTests
     End Sub
 
     <Fact>
+    Public Sub UnBorradoFallidoNoLaDaPorFinalizada()
+        Dim es As Integer
+        Dim b = Entrar("finalizar_venta_manual_remoto2.aspx", es)
+        ' A key the column refuses: the Delete fails. (Its err=-1 redirect carries the error text, which Mono's SqlClient gives on two lines: Redirect refuses it.)
+        b.Abrir(Carpeta & "finalizar_venta_manual_remoto2.aspx?NumVentaPendiente=X")
+        b.Publicar(New Dictionary(Of String, String) From {{"hid_f", "1"}})
+        Assert.NotEqual("/centro/remotogas/ventasmanuales/finalizar_venta_manual_remoto.aspx", b.Redireccion)
+    End Sub
+
+    <Fact>
     Public Sub UnUsuarioDesconocidoNoVeNada()
         Dim es As Integer
         Entrar("listar_ventas_autorizadas.aspx", es)
