@@ -545,8 +545,8 @@ Public Class alta_conductor
             Response.Redirect(Application("PaginaError") + "?back=-1&err=141&error=" + Err.Description + "&sql=" + sSql)
         Finally
             sqlCnx.Close()
-            Response.Redirect("/centro/conductores/listar_alta_conductor.aspx?NumEmpresa=" & CNumEmpresa.Text & "&idenvalidar=" & idenvalidar.Value)
         End Try
+        Response.Redirect("/centro/conductores/listar_alta_conductor.aspx?NumEmpresa=" & CNumEmpresa.Text & "&idenvalidar=" & idenvalidar.Value)
     End Sub
 
     Private Sub BtnLeer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnLeer.Click
