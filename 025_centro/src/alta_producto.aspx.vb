@@ -156,8 +156,8 @@ Partial Public Class alta_producto
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + sql)
         Finally
             conx.Close()
-            Response.Redirect("/centro/jalvero/administracion/productos/listar_productos.aspx")
         End Try
+        Response.Redirect("/centro/jalvero/administracion/productos/listar_productos.aspx")
     End Sub
 
     Private Sub CTipo_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles CTipo.SelectedIndexChanged

@@ -253,9 +253,8 @@ Partial Public Class manejo_productos
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1" + "&error=" + Codificar.QuitarCambioDeLinea(Err.Description, sql))
         Finally
             con.Close()
-
-            Response.Redirect("/centro/jalvero/administracion/productos/listar_productos.aspx?idenvalidar=" & idenvalidar.Value)
         End Try
+        Response.Redirect("/centro/jalvero/administracion/productos/listar_productos.aspx?idenvalidar=" & idenvalidar.Value)
 
     End Sub
 
