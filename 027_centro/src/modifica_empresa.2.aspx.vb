@@ -404,8 +404,8 @@ Partial Public Class modifica_empresa
                 Response.Redirect(Application("PaginaError") & "?err=145&error=" & Err.Description & "&sql=" & strSql)
             Finally
                 cnnAct.Close()
-                Response.Redirect("/centro/empresas/listar_empresas.aspx?opcion=12&idenvalidar=" & idenvalidar.Value)
             End Try
+            Response.Redirect("/centro/empresas/listar_empresas.aspx?opcion=12&idenvalidar=" & idenvalidar.Value)
         End If
 
     End Sub
