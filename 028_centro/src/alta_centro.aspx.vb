@@ -152,10 +152,10 @@ Partial Public Class alta_centro
         Finally
             'Cerramos la conexion con la BD.
             Conexion.Close()
-            Session("mensaje1") = "Alta de Estacion de Servicio"
-            Session("mensaje2") = "Razon Social: " & CRazonSocial.Text
-            Response.Redirect("/centro/selvoto.asp?mensaje=1")
         End Try
+        Session("mensaje1") = "Alta de Estacion de Servicio"
+        Session("mensaje2") = "Razon Social: " & CRazonSocial.Text
+        Response.Redirect("/centro/selvoto.asp?mensaje=1")
 
     End Sub
 #End Region

@@ -251,8 +251,8 @@ Public Class modifica_centro
             Response.Redirect(Application("PaginaError") & "?err=145&error=" & Err.Description & "&sql=" & sql)
         Finally
             cn.Close()
-            Response.Redirect("/centro/jalvero/administracion/estaciones/listar_estaciones.aspx?opcion=112")
         End Try
+        Response.Redirect("/centro/jalvero/administracion/estaciones/listar_estaciones.aspx?opcion=112")
     End Sub
 
     Private Sub BtnCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCancelar.Click
