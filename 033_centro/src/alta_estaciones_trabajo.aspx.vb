@@ -155,8 +155,8 @@ Public Class alta_estacion_trabajo
       Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=140" & "&error=" & Err.Description & "&sql=" & cadenasql)
     Finally
       conexion.Close()
-      Response.Redirect("/centro/jalvero/configuracion/estaciontrabajo/listar_estaciones_trabajo.aspx?idenvalidar=" & idenvalidar.Value & "&adaptador=" & CIdentificador.Text)
     End Try
+    Response.Redirect("/centro/jalvero/configuracion/estaciontrabajo/listar_estaciones_trabajo.aspx?idenvalidar=" & idenvalidar.Value & "&adaptador=" & CIdentificador.Text)
   End Sub
 
   Private Sub BtnCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCancelar.Click

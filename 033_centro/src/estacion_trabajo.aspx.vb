@@ -240,8 +240,8 @@ Public Class estacion_trabajo
          Response.Redirect(Application("PaginaError") + "?back=-2&err=225&error=" + Err.Description + "&sql=" + cadena)
       Finally
          conexion.Close()
-         Response.Redirect("/centro/jalvero/configuracion/estaciontrabajo/listar_estaciones_trabajo.aspx?idenvalidar=" & idenvalidar.Value & "&adaptador=" & adaptador.Value)
       End Try
+      Response.Redirect("/centro/jalvero/configuracion/estaciontrabajo/listar_estaciones_trabajo.aspx?idenvalidar=" & idenvalidar.Value & "&adaptador=" & adaptador.Value)
 
    End Sub
 
@@ -330,8 +330,8 @@ Public Class estacion_trabajo
          Response.Redirect(Application("PaginaError") + "?back=-1&err=140&error=" + Err.Description + "&sql=" + cadena)
       Finally
          conexion.Close()
-         Response.Redirect("/centro/jalvero/configuracion/estaciontrabajo/listar_estaciones_trabajo.aspx?idenvalidar=" & idenvalidar.Value & "&adaptador=" & CIdentificador.Text)
       End Try
+      Response.Redirect("/centro/jalvero/configuracion/estaciontrabajo/listar_estaciones_trabajo.aspx?idenvalidar=" & idenvalidar.Value & "&adaptador=" & CIdentificador.Text)
 
 
    End Sub
