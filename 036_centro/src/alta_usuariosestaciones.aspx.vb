@@ -167,9 +167,8 @@ Partial Public Class alta_usuariosestaciones
         Catch
             TBase.Rollback()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=144&error=" & Err.Description & "&sql=" & strSQL)
-        Finally
-            Response.Redirect("/centro/jalvero/administracion/estaciones/usuariosestaciones/listar_estaciones_usuarios.aspx?opcion=2")
         End Try
+        Response.Redirect("/centro/jalvero/administracion/estaciones/usuariosestaciones/listar_estaciones_usuarios.aspx?opcion=2")
 
     End Sub
 End Class

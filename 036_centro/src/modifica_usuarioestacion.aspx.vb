@@ -210,16 +210,15 @@ Public Class modifica_usuarioestacion
             Response.Redirect(Application("PaginaError") + "?back=-1&err=149&error=" + Err.Description + "&sql=" + sql)
         Finally
             ConexionPuntoVenta.Close()
-
-            Dim tipo As String
-            tipo = Request("tipo")
-            Select Case tipo
-                Case 1
-                    Response.Redirect("/centro/jalvero/administracion/estaciones/usuariosestaciones/listar_usuariosestaciones.aspx?opcion=3&NumEs=" + Me.CNumEs.SelectedItem.Value.ToString)
-                Case 2
-                    Response.Redirect("/centro/jalvero/administracion/estaciones/usuariosestaciones/listar_solo_usuariosestaciones.aspx?opcion=3&NumEs=" + Me.CNumEs.SelectedItem.Value.ToString)
-            End Select
         End Try
+        Dim tipo As String
+        tipo = Request("tipo")
+        Select Case tipo
+            Case 1
+                Response.Redirect("/centro/jalvero/administracion/estaciones/usuariosestaciones/listar_usuariosestaciones.aspx?opcion=3&NumEs=" + Me.CNumEs.SelectedItem.Value.ToString)
+            Case 2
+                Response.Redirect("/centro/jalvero/administracion/estaciones/usuariosestaciones/listar_solo_usuariosestaciones.aspx?opcion=3&NumEs=" + Me.CNumEs.SelectedItem.Value.ToString)
+        End Select
     End Sub
 
 End Class
