@@ -310,11 +310,11 @@ Public Class transfiere_depto
             Response.Redirect(Application("PaginaError") & "?back=-1&err=500&error=" & Codificar.QuitarCambioDeLinea(Err.Description,sql))
         Finally
             conexion.Close()
-            Session("mensaje1") = "Departamento Transferido"
-            Session("mensaje2") = "Empresa Origen: " & EmpresaOrigen.SelectedItem.Text
-            Session("mensaje3") = "Departamento: " & DeptoOrigen.SelectedItem.Text
-            Session("mensaje4") = "Empresa Destino: " & EmpresaDestino.SelectedItem.Text
-            Response.Redirect("/centro/selvoto.asp?mensaje=1")
         End Try
+        Session("mensaje1") = "Departamento Transferido"
+        Session("mensaje2") = "Empresa Origen: " & EmpresaOrigen.SelectedItem.Text
+        Session("mensaje3") = "Departamento: " & DeptoOrigen.SelectedItem.Text
+        Session("mensaje4") = "Empresa Destino: " & EmpresaDestino.SelectedItem.Text
+        Response.Redirect("/centro/selvoto.asp?mensaje=1")
     End Sub
 End Class
