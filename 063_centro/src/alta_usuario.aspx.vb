@@ -276,12 +276,11 @@ Public Class alta_usuario
         Catch
             Trans.Rollback()
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=144&error=" + Err.Description + "&sql=" + Sql)
-        Finally
-            Session.Item("mensaje1") = "Alta de Usuario"
-            Session.Item("mensaje2") = "Nombre: " & CNombre.Text
-            Session.Item("mensaje3") = "Nombre Corto: " & CSobreNombre.Text
-            Response.Redirect("/centro/selvoto.asp?mensaje=1")
         End Try
+        Session.Item("mensaje1") = "Alta de Usuario"
+        Session.Item("mensaje2") = "Nombre: " & CNombre.Text
+        Session.Item("mensaje3") = "Nombre Corto: " & CSobreNombre.Text
+        Response.Redirect("/centro/selvoto.asp?mensaje=1")
     End Sub
 
     Private Sub BtnLeer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnLeer.Click

@@ -463,12 +463,12 @@ Partial Class modifica_usuario
             Return
         Finally
             Conexion.Close()
-            Session("mensaje1") = "Modificacion de Usuario"
-            Session("mensaje2") = "Nombre: " & CNombre.Text
-            Session("mensaje3") = "Nombre Corto: " & CSobreNombre.Text
-
-            Response.Redirect("/centro/usuarios/listar_usuarios.aspx?opcion=42&idenvalidar=" & idenvalidar.Value & "&NumUsuario=" & CNumUsuario.Text)
         End Try
+        Session("mensaje1") = "Modificacion de Usuario"
+        Session("mensaje2") = "Nombre: " & CNombre.Text
+        Session("mensaje3") = "Nombre Corto: " & CSobreNombre.Text
+
+        Response.Redirect("/centro/usuarios/listar_usuarios.aspx?opcion=42&idenvalidar=" & idenvalidar.Value & "&NumUsuario=" & CNumUsuario.Text)
 
     End Sub
 
