@@ -181,8 +181,8 @@ Public Class modifica_formato
             Response.Redirect(Application("PaginaError") + "?back=-1&err=149&error=" + Err.Description + "&sql=" + SQL)
         Finally
             Conexion.Close()
-            Response.Redirect("/centro/reportes/texto/formatos_texto/listar_formatos_texto.aspx")
         End Try
+        Response.Redirect("/centro/reportes/texto/formatos_texto/listar_formatos_texto.aspx")
     End Sub
 
     
