@@ -76,6 +76,19 @@ Public Class SeriesFacturasTests
         Assert.Contains(">" & descripcion & "</span>", Fila(b, serie))
     End Sub
 
+    ' A number that is not one ends on the error page, and the log keeps no update that did not happen.
+    <Fact>
+    Public Sub ActualizarConNumeroNoNumericoVaAlErrorSinBitacora()
+        Dim adaptador = S.NuevoId("81")
+        Dim b = Entrar(adaptador, 77)
+        Dim serie = NuevaSerie(adaptador, "0X" & S.NuevoId().Substring(4, 6), 10, 1, "XB", "CADISA")
+        b.Abrir(Pagina)
+        b.Publicar(Nothing, Comando(b, serie, "Editar"), evento:=True)
+        b.Publicar(New Dictionary(Of String, String) From {{Campo(b, "CNumFacturaSerie"), "ABC"}}, Comando(b, serie, "Actualizar"), evento:=True)
+        Assert.StartsWith("/centro/comunes/error.aspx?back=-1&err=116&error=", b.Redireccion)
+        Assert.Equal(0, CInt(S.Valor("Select Count(*) From TBitacora Where NumSerie = @p0 and Descripcion Like 'Actualizacion de Serie:%'", serie)))
+    End Sub
+
     <Fact>
     Public Sub CancelarSaleDeLaEdicionSinGuardar()
         Dim adaptador = S.NuevoId("81")
