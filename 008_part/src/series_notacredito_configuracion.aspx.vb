@@ -270,6 +270,7 @@ Partial Class facturacion_series_notacredito_series_notacredito_configuracion
             Cmm.ExecuteNonQuery()
 
         Catch
+            Response.Redirect(Application("PaginaError") & "?back=-1&err=116&error=" & centro.Codificar.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
 
         Try ' Se coloca en un Bitacora
