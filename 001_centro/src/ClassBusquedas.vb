@@ -24,6 +24,7 @@ Public Class ClassBusquedas
         Catch Ex As Exception
             Throw Ex ' Se envia el mismo error para que lo despliegue el programa.
         End Try
+        objConn.Close()
         Return DS
     End Function
 

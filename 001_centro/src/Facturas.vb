@@ -1293,6 +1293,7 @@ SaltoAPU:
                 If RSTemp.Item("Estado") <> 0 Then
                     TiempoLimite = DateAdd(DateInterval.Minute, -1, Now)
                     CancelarFacturaElectronica = "OK"
+                    ConnectionSt.Close()
                     Exit Function
                 End If
                 RSTemp.Close()

@@ -85,6 +85,7 @@ Public Class ReportesWS
 
         R.DS = DS
         R.Respuesta = "OK"
+        SQLCon.Close()
         Return R
     End Function
 

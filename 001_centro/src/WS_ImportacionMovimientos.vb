@@ -73,6 +73,7 @@ Public Class WS_ImportacionMovimientos
                 Respuesta.NumError = 1
                 Respuesta.Respuesta = ex.Message
             End Try
+            objConn.Close()
         Else
             Respuesta.NumError = 1
             Respuesta.Respuesta = "No coincide Verificacion"
@@ -95,6 +96,7 @@ Public Class WS_ImportacionMovimientos
             Respuesta.NumError = 1
             Respuesta.Respuesta = ex.Message
         End Try
+        objConn.Close()
         Return Respuesta
     End Function
 
