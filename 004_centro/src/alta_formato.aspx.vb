@@ -137,6 +137,7 @@ Public Class alta_formato
         Catch
             Response.Redirect("/centro/jalvero/configuracion/estaciontrabajo/alta_estacion_trabajo.aspx")
         End Try
+        Conex.Close()
         ' The grid is bound only on the first load. Rebinding on a postback would replace the
         ' ticks and values the user entered before BtnAceptar_Click reads them.
         If Not Me.Page.IsPostBack Then

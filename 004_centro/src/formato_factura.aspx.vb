@@ -155,6 +155,7 @@ Partial Public Class formato_factura
         Catch
             Response.Redirect("/centro/jalvero/configuracion/estaciontrabajo/alta_estacion_trabajo.aspx")
         End Try
+        cn.Close()
 
         'Obtenemos el valor del IVA
         CIVA.Text = Facturas.DameIVA(Application("Conexion"), Now)

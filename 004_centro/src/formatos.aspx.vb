@@ -75,6 +75,7 @@ Public Class formatos
         Catch
             Me.Response.Redirect(Me.Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Me.Application("BD") & ", Servidor: " & Me.Application("Servidor") & "&error=" & Err.Description)
         End Try
+        cnnConexion.Close()
 
         Dim cRutinasSelvoto As New ClassSelvoto
         ' Four privilege codes are tried in order, and the first one not returning -1 decides.
