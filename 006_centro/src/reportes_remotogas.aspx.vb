@@ -97,6 +97,7 @@ Partial Public Class reportes_remotogas
                               Right(FormatDateTime(Now, DateFormat.ShortTime), 2)
 
         End If
+        ConConsultas.Close()
 
     End Sub
     Private Sub BtnAceptar_Click(ByVal Sender As Object, ByVal E As EventArgs) Handles BtnAceptar.Click
