@@ -54,6 +54,7 @@ Partial Public Class modificarmovimientos
             Session("mensaje2") = "Conecte su Identificador"
             Response.Redirect("/centro/selvoto.asp?mensaje=1")
         End Try
+        Conn.Close()
 
     End Sub
 
