@@ -255,6 +255,7 @@ Public Class modifica_vehiculo_remoto
                 BtnCancelar.Attributes("onclick") = "location='/centro/remoto/vehiculosremoto/listar_vehiculos_remoto.aspx?opcion=32';"
                 If Session("ImprimirComprobante") = "0" Then ChkImprimir.Checked = False
             End If
+            Cn.Close()
         End If
 
     End Sub
