@@ -119,6 +119,7 @@ Public Class ed_empresa_facturacion
             End Try
 
         End If
+        ConexionQL.Close()
 
     End Sub
 
