@@ -66,6 +66,7 @@ Public Class autorizacion_venta_manual
             Catch
                 Response.Redirect(Application("PaginaError") + "?back=-2&err=28&error=" + Err.Description + "&sql=" + SQL)
             End Try
+            cn.Close()
         End If
     End Sub
 
@@ -104,6 +105,7 @@ Public Class autorizacion_venta_manual
             DR.Close()
         Catch
         End Try
+        Command.Connection.Close()
         Dim UrlVenta As String = "venta_autorizada.aspx?NumVentaPorAutorizar=" & NumVentaPorAutorizar.ToString() & "&RazonSocial=" & Server.UrlEncode(CRazonSocial.Text) & "&Nombre=" & Server.UrlEncode(CNombre.Text) & "&Descripcion=" & Server.UrlEncode(CDescripcion.Text) & "&NumPosCarga=" & Server.UrlEncode(CNumPosCarga.Text)
         Response.Write("<script>window.open('" & System.Web.HttpUtility.JavaScriptStringEncode(UrlVenta) & "','" & System.Web.HttpUtility.JavaScriptStringEncode(CNumPosCarga.Text & CNombre.Text) & "','resizable=no,width=450,height=300,left=0,top=0')</script>")
         CRazonSocial.Text = ""

@@ -44,6 +44,7 @@ Partial Public Class finalizar_venta_manual_remoto_real
                 Catch
                     Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
                 End Try
+                cn.Close()
 
                 If Not Page.IsPostBack Then
                     CMonto.Attributes.Add("onkeypress", "javascript: submitbuscar('BtnFinaliza');")

@@ -71,6 +71,7 @@ Public Class venta_autorizada
         Catch
             Response.Write("<script>setTimeout('refrescar()',1000);</script>")
         End Try
+        SQLTotal.Connection.Close()
 
         ' Introducir aquí el código de usuario para inicializar la página
         If Not Page.IsPostBack Then
