@@ -187,6 +187,7 @@ Partial Public Class nuevo_reporte_personalizado
         End If
         'Si el tipo de reporte es SQL, en lugar de este forma, debe presentarse:
         If Me.CTipoReporte.SelectedItem.Value = "SQL" Then
+            cnxBD.Close()
             Response.Redirect("/centro/reportes/reportespersonalizados/nuevo_reporte_SQL.aspx?NumFormatoReporte=" & Me.CNumFormatoReporte.Text)
         End If
         ' The posted list mixes two kinds of entry. A numeric entry is the NumColumnaReporte of an
@@ -235,6 +236,7 @@ Partial Public Class nuevo_reporte_personalizado
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Query))
             End Try
         End If
+        cnxBD.Close()
         'Redireccionar a las siguientes hojas de definición del nuevo formato de reporte
         Response.Redirect("/centro/reportes/reportespersonalizados/nuevo_reporte_personalizado2.aspx?NumFormatoReporte=" & Me.CNumFormatoReporte.Text)
     End Sub

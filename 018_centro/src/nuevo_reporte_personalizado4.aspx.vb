@@ -161,6 +161,7 @@ Partial Public Class nuevo_reporte_personalizado4
             Finally
                 Dr.Close()
             End Try
+            Cn1.Close()
 
             For i = 0 To DatosColumnasDateTime.Items.Count - 1
                 ' A blank stored format is shown as a day/month/year pattern with 24-hour hours
@@ -246,6 +247,7 @@ Partial Public Class nuevo_reporte_personalizado4
                 Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, cModificar))
             End Try
         Next
+        Cn1.Close()
 
         ' Passes the format number on to the next setup page.
         Response.Redirect("/centro/reportes/reportespersonalizados/nuevo_reporte_personalizado7.aspx?NumFormatoReporte=" & CNumFormatoReporte.Text)
