@@ -106,6 +106,7 @@ Public Class identificadores
         Catch
             Response.Redirect("/centro/selvoto.asp")
         End Try
+        Conn.Close()
     End Sub
 
     ''' <summary>
