@@ -407,6 +407,7 @@ Public Class alta_conductor
             LHoras1.Text = "Horas Autorizadas"
             BtnCancelar.Attributes("onclick") = "location='/centro/conductores/listar_alta_conductor.aspx?NumEmpresa=" & CNumEmpresa.Text & "&idenvalidar='+document.forma.idenvalidar.value;"
         End If
+        sqlCnx.Close()
 
     End Sub
 
