@@ -37,6 +37,7 @@ Partial Public Class alta_producto
         Catch
             Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
         End Try
+        conx.Close()
 
         '----------------------------------
         ' OBTENER PERMISOS

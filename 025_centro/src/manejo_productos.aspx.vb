@@ -132,8 +132,10 @@ Partial Public Class manejo_productos
             End Try
         ElseIf Request.Form("hid_f") = "1" Then
             Request.Form("hid_f").Replace("1", "0")
+            con.Close()
             EliminarProducto()
         End If
+        con.Close()
 
     End Sub
 
