@@ -219,6 +219,7 @@ Public Class cuentas_contables : Inherits System.Web.UI.Page
         Catch
             Response.Redirect(Application("PaginaError") & "?back=-1&err=118&ref=Actualizacion de Serie: " & CType(e.Item.FindControl("CDescripcion"), TextBox).Text & CType(e.Item.FindControl("CNumFacturaSerie"), TextBox).Text & "&error=" & Err.Description & "&sql=" & XConsultaSQL)
         End Try
+        XCon.Close()
         ' Edit mode is left only after both the update and the log entry succeed.
         DatosCuentas.EditItemIndex = -1
         DoDataBind()
