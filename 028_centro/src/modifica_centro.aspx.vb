@@ -169,8 +169,10 @@ Public Class modifica_centro
             Javascript.SetFocusControl("CRazonSocial", Me.Page)
         ElseIf Request.Form("hid_f") = "1" Then
             Request.Form("hid_f").Replace("1", "0")
+            cnEstaciones.Close()
             ModificarEstacion()
         End If
+        cnEstaciones.Close()
     End Sub
 
     Private Sub BtnAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAceptar.Click
