@@ -80,6 +80,7 @@ Partial Class importar_depto
             Catch
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=30&error=" + Err.Description + "&sql=" + sqlstr)
             End Try
+            conn.Close()
         End If
     End Sub
 
@@ -667,6 +668,7 @@ NextVehiculo:
             trans.Rollback()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=1105&error=" + Err.Description + "&sql=" + sqlstr)
         End Try
+        conn.Close()
 
         'Desplegamos los resultados
         Dim iCantRegXImp As Integer
