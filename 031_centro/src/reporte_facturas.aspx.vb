@@ -202,6 +202,7 @@ Partial Class reportes_facturas
 			CFechaFinal.Value = FormatDateTime(Now, DateFormat.ShortDate)
 			CHoraFinal.Text = Left(FormatDateTime(Now(), DateFormat.ShortTime), 2) & Right(FormatDateTime(Now(), DateFormat.ShortTime), 2)
 		End If
+		Conexion.Close()
 
     End Sub
 
