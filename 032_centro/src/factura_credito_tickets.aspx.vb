@@ -312,6 +312,7 @@ Partial Class factura_credito_tickets
         Catch
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, tQuery))
         End Try
+        cnn.Close()
 
         DoDataBindTicketsFactura(EsteMovto)
         Return True
