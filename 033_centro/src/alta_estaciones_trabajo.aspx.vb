@@ -91,6 +91,7 @@ Public Class alta_estacion_trabajo
         Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=59" & "&error=" & Err.Description & "&sql=" & cadenasql)
       End Try
     End If
+    conexion.Close()
   End Sub
 
   Private Sub BtnAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAceptar.Click
@@ -192,6 +193,7 @@ Public Class alta_estacion_trabajo
     Catch
       Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=59" & "&error=" & Err.Description & "&sql=" & cadenasql)
     End Try
+    conexion.Close()
   End Sub
   Private Sub CSerie1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CSerie1.SelectedIndexChanged
     Dim adaptador As SqlClient.SqlDataAdapter
@@ -225,6 +227,7 @@ Public Class alta_estacion_trabajo
     Catch
       Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=59" & "&error=" & Err.Description & "&sql=" & cadenasql)
     End Try
+    conexion.Close()
   End Sub
   Private Sub CSerie2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CSerie2.SelectedIndexChanged
     Dim adaptador As SqlClient.SqlDataAdapter
@@ -258,6 +261,7 @@ Public Class alta_estacion_trabajo
     Catch
       Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=59" & "&error=" & Err.Description & "&sql=" & cadenasql)
     End Try
+    conexion.Close()
   End Sub
   Private Sub BtnLeer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnLeer.Click
     Try

@@ -372,6 +372,7 @@ Public Class estacion_trabajo
       Catch
          Response.Redirect(Application("PaginaError") + "?back=-1&err=59&error=" + Err.Description + "&sql=" + cadena)
       End Try
+      conexion.Close()
 
 
    End Sub
@@ -411,6 +412,7 @@ Public Class estacion_trabajo
       Catch
          Response.Redirect(Application("PaginaError") + "?back=-1&err=59&error=" + Err.Description + "&sql=" + cadena)
       End Try
+      conexion.Close()
    End Sub
 
    Private Sub CNumCentro_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CNumCentro.SelectedIndexChanged
@@ -446,6 +448,7 @@ Public Class estacion_trabajo
       Catch
          Response.Redirect(Application("PaginaError") + "?back=-1&err=59&error=" + Err.Description + "&sql=" + cadena)
       End Try
+      conexion.Close()
 
    End Sub
 
