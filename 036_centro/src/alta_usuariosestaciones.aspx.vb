@@ -84,6 +84,7 @@ Partial Public Class alta_usuariosestaciones
             Catch
 
             End Try
+            conexion.Close()
 
         End If
 
@@ -167,6 +168,8 @@ Partial Public Class alta_usuariosestaciones
         Catch
             TBase.Rollback()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=144&error=" & Err.Description & "&sql=" & strSQL)
+        Finally
+            conexion.Close()
         End Try
         Response.Redirect("/centro/jalvero/administracion/estaciones/usuariosestaciones/listar_estaciones_usuarios.aspx?opcion=2")
 
