@@ -112,6 +112,7 @@ Public Class time
          If Session("TOTAL") = 0 Then
             Session("mensaje1") = mensaje
             Session("mensaje2") = mensaje2 & Session("TOTAL").ToString()
+            Cn.Close()
             Response.Redirect("/centro/selvoto.asp?mensaje=1")
          End If
       End If
@@ -138,6 +139,7 @@ Public Class time
          End Try
          Session("mensaje1") = mensaje
          Session("mensaje2") = mensaje2 & Session("TOTAL").ToString()
+         Cn.Close()
          Response.Redirect("/centro/selvoto.asp?mensaje=1")
       End If
       Try
