@@ -202,6 +202,7 @@ Public Class exportar_depto
         Catch
             Response.Redirect(Application("PaginaError") & "?back=-1&err=32&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Qy))
         End Try
+        Cnn.Close()
 
     End Sub
 
@@ -232,6 +233,7 @@ Public Class exportar_depto
         Catch
             Response.Redirect(Application("PaginaError") & "?back=-1&err=33&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Qy))
         End Try
+        Cnn.Close()
 
 
     End Sub
