@@ -126,6 +126,7 @@ Partial Class facturacion_estacion_remoto
                 End Try
 
             End If
+            Con.Close()
         End If
     End Sub
 
