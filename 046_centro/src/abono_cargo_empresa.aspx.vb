@@ -111,6 +111,7 @@ Public Class abono_cargo_empresa
         Finally
             rs.Close()
         End Try
+        cn.Close()
     End Sub
 
     Private Sub BtnAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAceptar.Click
