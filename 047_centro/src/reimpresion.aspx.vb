@@ -198,6 +198,7 @@ Public Class reimpresion_facturas
             Request.Form("hid_f").Replace("1", "0")
             ImprimirMismoFolio()
         End If
+        Conn.Close()
 
     End Sub
 
@@ -239,6 +240,7 @@ Public Class reimpresion_facturas
         Catch
 
         End Try
+        Conn.Close()
 
         ' From here on, printing and new numbering use the searched series, not the one chosen in
         ' the session.
