@@ -189,6 +189,7 @@ Partial Public Class consulta_empresa_remoto
             Catch
                 Response.Redirect(Application("PaginaError") + "?back=-2&err=166&error=" + Err.Description + "&sql=" + Sql)
             End Try
+            cnx.Close()
             LSemana1.Text = "Dias Facturaci&oacute;n Semanal"
             LSemana2.Text = "Dias Autorizados Semanal"
             LMes1.Text = "Dias Facturaci&oacute;n Mensual"
