@@ -203,6 +203,7 @@ Partial Class nuevo_reporte_personalizado6
             Finally
                 sqlUsuario.Close()
             End Try
+            Conexion.Close()
             '
             'Ciclo del Data Grid para poner los Valores de Default
             '
@@ -322,6 +323,7 @@ Partial Class nuevo_reporte_personalizado6
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, tSQLQuery))
             End Try
         Next
+        Conexion.Close()
         '
         ' Página 8
         Response.Redirect("/centro/reportes/reportespersonalizados/nuevo_reporte_personalizado8.aspx?NumFormatoReporte=" & CNumFormatoReporte.Text)
