@@ -359,6 +359,7 @@ Public Class factura_rapida
                 Conexion.Close()
             End Try
         End If
+        Conexion.Close()
         If CFechaEmision.Text <> "" Then
             Session("FechaEmision") = CFechaEmision.Text
         End If
