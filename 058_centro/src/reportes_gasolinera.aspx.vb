@@ -406,6 +406,7 @@ Public Class reportes_gasolinera
             CFechaHasta.Value = CFechaFinal.Value
             CHoraHasta.Text = CHoraFinal.Text
         End If
+        Conn.Close()
 
         'Comprueba si el usuario modifica la fecha
         If CFechaInicial.Value <> "" Then
