@@ -153,6 +153,7 @@ Partial Class Reporte_Rapido_Remoto
             lectura.Close()
         Catch
         End Try
+        conexion.Close()
 
         LConsumos.Text = FormatCurrency(ventas + cargos)
         LMovimientos.Text = FormatCurrency(abonos - ventas - cargos)
