@@ -145,6 +145,7 @@ Public Class alta_usuario
                 DRSelect.Close()
             End Try
         End If
+        CnxLet.Close()
     End Sub
 
     Private Sub BtnAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAceptar.Click
@@ -276,6 +277,8 @@ Public Class alta_usuario
         Catch
             Trans.Rollback()
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=144&error=" + Err.Description + "&sql=" + Sql)
+        Finally
+            CnxLet.Close()
         End Try
         Session.Item("mensaje1") = "Alta de Usuario"
         Session.Item("mensaje2") = "Nombre: " & CNombre.Text

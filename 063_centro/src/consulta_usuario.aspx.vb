@@ -100,6 +100,7 @@ Partial Class consulta_usuario
         Finally
             rs.Close()
         End Try
+        Conexion.Close()
     End Sub
 
     Private Sub BtnCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCancelar.Click

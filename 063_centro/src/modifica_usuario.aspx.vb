@@ -211,6 +211,7 @@ Partial Class modifica_usuario
             End Try
             '-----------------------------------FIN LISTA GRANDE----------------------
         End If
+        Conexion.Close()
 
 
 
