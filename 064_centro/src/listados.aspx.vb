@@ -119,6 +119,7 @@ Partial Public Class listados
                 CBusqueda.Text = Session("CBusqueda")
             End If
         End If
+        dn.Close()
     End Sub
 
     Private Sub BtnCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCancelar.Click
