@@ -780,6 +780,7 @@ Partial Public Class _error
                 Catch
                     Label3.Text = "Identificador No Existe"
                 End Try
+                cnn.Close()
                 Try
                     Dim sql As String = "Select Descripcion, Placas From TVehiculos Where Identificador = @ref"
                     cnn = New SqlConnection(cnn2)
@@ -792,6 +793,7 @@ Partial Public Class _error
                     drr.Close()
                 Catch
                 End Try
+                cnn.Close()
                 Try
                     Dim sql As String = "Select Nombre, SobreNombre From TUsuarios Where Identificador = @ref"
                     cnn = New SqlConnection(cnn2)
@@ -996,6 +998,7 @@ Partial Public Class _error
                 Label3.Text = Server.HtmlEncode(ref2)
                 Label4.Text = Server.HtmlEncode(ref3)
         End Select
+        If cnn IsNot Nothing Then cnn.Close()
 
     End Sub
 
