@@ -154,6 +154,7 @@ Partial Public Class reportes_empresa
             CBusqueda2.Attributes.Add("onkeypress", "javascript: submitbuscar('BtnBuscar');")
 
         End If
+        Coneccion.Close()
 
     End Sub
 
