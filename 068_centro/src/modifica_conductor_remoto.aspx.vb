@@ -271,6 +271,7 @@ Partial Public Class modifica_conductor_remoto
             BtnCancelar.Attributes("onclick") = "location='/centro/remoto/conductoresremoto/listar_conductores_remoto.aspx?opcion=32';"
             If Session("ImprimirComprobante") = "0" Then ChkImprimir.Checked = False
         End If
+        conn.Close()
 
     End Sub
 
