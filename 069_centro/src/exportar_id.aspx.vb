@@ -118,6 +118,7 @@ Partial Public Class exportar_id
             Catch
                 CNumCentro.Text = "error"
             End Try
+            sCon.Close()
         End If
     End Sub
 
