@@ -91,6 +91,7 @@ Public Class precios
         Catch
             Response.Redirect(Application("PaginaError") & "?back=-1&err=28&error=" & Err.Description)
         End Try
+        con.Close()
         '(Fin) Obteniendo los datos
     End Sub
 
