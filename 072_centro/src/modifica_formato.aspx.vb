@@ -120,6 +120,7 @@ Public Class modifica_formato
                 DR.Close()
             End Try
         End If
+        Conexion.Close()
     End Sub
 
     
