@@ -285,7 +285,7 @@ Public Class FacturacionEmpresasTests
 
     ' The chosen series is the session's NumSerie1, which the list of companies checks against
     ' its electronic folios. The page then returns to Session("Regresar"), which only the invoice
-    ' pages set (not yet joined), so that last redirect is not checked here.
+    ' pages set, so that last redirect is not checked here.
     <Fact>
     Public Sub SeleccionarLaSerieLaDejaEnLaSesion()
         Dim clave = S.NuevoId()
