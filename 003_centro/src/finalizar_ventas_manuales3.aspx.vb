@@ -80,7 +80,7 @@ Public Class finalizar_ventas_manuales3
         If Request("ad") = "" Then
             Try
                 Session("CadenaLID") = Identificador.ObtenerCadenaLID(Request.ServerVariables("REMOTE_ADDR"))
-                Session("idenvalidar") = Identificador.ObtenerIdentificador(Application("Conexion"), Session("IDSession"), Session("idenvalidar"), Request("idenvalidar2"), 1)
+                Session("idenvalidar") = Identificador.ObtenerIdentificador(Application("Conexion"), Session("IDSession"), Session("idenvalidar"), Request("idenvalidar2"), ObtenerIDSession.Si)
                 idenvalidar.Value = Session("idenvalidar")
             Catch
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=1100&error=" & Err.Description)
