@@ -562,8 +562,7 @@ class Session : IDisposable
             mute++;
             try { ExecList(f.StatementList.Statements, c); } finally { mute--; }
             (RowCount, LastError) = saved;
-            var r = Types.Coerce(def.ReturnType, c.Ret, Dmy);
-            return r;
+            return Types.Coerce(def.ReturnType, c.Ret, Dmy);
         }, false);
     }
 

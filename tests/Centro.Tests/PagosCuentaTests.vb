@@ -7,7 +7,7 @@ Public Class PagosCuentaTests
 
     Public Sub New(sitio As Sitio)
         S = sitio
-        S.Valor("If Not Exists (Select * From TEstaciones Where NumEs = 290) Insert TEstaciones(NumEs, Siglas, RazonSocial) Values(290, 'E290', 'ESTACION 290')")
+        S.Valor("If Not Exists (Select * From TEstaciones Where NumEs = @p0) Insert TEstaciones(NumEs, Siglas, RazonSocial) Values(@p0, 'E290', 'ESTACION 290')", Estacion)
     End Sub
 
     Private Function Empresa(nombre As String, Optional tipo As Integer = 1, Optional saldo As Decimal = 100, Optional estado As Integer = 1) As Integer
