@@ -1,4 +1,4 @@
-<%@ Page Language="VB" AutoEventWireup="false" CodeBehind="reporte_facturas.visor.aspx.vb" Inherits="centro.reportes_facturas_reporte_facturas" %>
+<%@ Page Language="VB" AutoEventWireup="false" CodeBehind="reporte_facturas.aspx.vb" Inherits="centro.reportes_facturas_reporte_facturas" %>
 <%@ Register Assembly="CrystalDecisions.Web" Namespace="CrystalDecisions.Web" TagPrefix="CR" %>
 
 <!DOCTYPE HTML PUBLIC "-//W3C//DTD HTML 4.0 Transitional//EN">
