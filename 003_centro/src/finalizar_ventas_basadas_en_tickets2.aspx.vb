@@ -476,6 +476,7 @@ Public Class finalizar_ventas_basadas_en_tickets2
                 Conn.Close()
             End Try
         Else
+            Conn.Close()
             Mensaje.alert("No se Encontro Ninguna Empresa")
         End If
     End Sub

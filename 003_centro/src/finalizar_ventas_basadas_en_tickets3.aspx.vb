@@ -361,6 +361,7 @@ Public Class finalizar_ventas_basadas_en_tickets3
                 conn.Close()
             End Try
         Else
+            conn.Close()
             Mensaje.alert("No se Encontro Ninguna Empresa")
         End If
     End Sub

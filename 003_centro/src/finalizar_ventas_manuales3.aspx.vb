@@ -354,6 +354,7 @@ Public Class finalizar_ventas_manuales3
                 conn.Close()
             End Try
         Else
+            conn.Close()
             Mensaje.alert("No se Encontro Ninguna Empresa")
         End If
     End Sub

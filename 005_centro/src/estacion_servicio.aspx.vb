@@ -121,7 +121,7 @@ Partial Public Class estacionservicio
         End If
 
         If CNUEVA.Text = "NUEVA" Then
-
+            conn.Close()
         Else
             '-----------------------   OBTIENE CENTRO SELVOTO Anterior  -----------------------   
             Try

@@ -465,6 +465,8 @@ Public Class modifica_vehiculo_remoto
                 Response.Redirect("/centro/remoto/vehiculosremoto/listar_vehiculos_remoto.aspx?opcion=32" & _
                 "&NumVehiculo=" & CNumVehiculo.Text & "&Pagina=1")
             End If
+        Else
+            Cn.Close()
         End If
 
     End Sub

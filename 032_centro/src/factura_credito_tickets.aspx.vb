@@ -277,6 +277,7 @@ Partial Class factura_credito_tickets
                 ResumenTickets(EsteMovto)
 
                 Mensaje.alert("Estos Movimientos Ya estan Facturados o No son Ventas de Contado. Vea el Resumen para identificar cuantos movimientos de cada tipo se encontraron")
+                cnn.Close()
                 Return False
             End If
             Try

@@ -439,10 +439,12 @@ Public Class factura_rapida
             'No se Realiz el Pago Completo y se Carga la Factura Completa a la Empresa
             If FactCredito.Text = "0" Then
                 Mensaje.alert("Usuario no tiene la Opcion Autorizada: Facturacion Credito")
+                Conexion.Close()
                 Exit Sub
             End If
             If TipoMov <> 2 Then
                 Mensaje.alert("No puedes hacer una Factura de Credito si la Empresa no es de Credito")
+                Conexion.Close()
                 Exit Sub
             Else
                 If CVales.Text = "2" Then
@@ -459,6 +461,7 @@ Public Class factura_rapida
                     CNumDepto.Visible = True
                     LNumDepto.Visible = True
                     Mensaje.alert("¿La Empresa es de Credito, desea cargar estas ventas a la cuenta de la Empresa, Seleccione un Departamento para Continuar?")
+                    Conexion.Close()
                     Exit Sub
                 End If
             End If

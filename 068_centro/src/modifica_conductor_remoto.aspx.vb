@@ -519,6 +519,8 @@ Partial Public Class modifica_conductor_remoto
             Else
                 Response.Redirect("/centro/remoto/conductoresremoto/listar_conductores_remoto.aspx?opcion=32&NumConductor=" & CNumConductor.Text & "&Pagina=1")
             End If
+        Else
+            conn.Close()
         End If
 
     End Sub
