@@ -134,6 +134,15 @@ Public Class VehiculosRemotoTests
     End Sub
 
     <Fact>
+    Public Sub ModificaConCreditoNoNumericoNoGuardaYLaSiguienteSi()
+        Dim e = NuevaEmpresa()
+        Entrar(e).Publicar(New Dictionary(Of String, String) From {{"CCreditoMax", "abc"}}, "BtnAceptar")
+        Assert.Equal(500D, Campo("CreditoMax", e.Vehiculo))
+        Entrar(e).Publicar(New Dictionary(Of String, String) From {{"CCreditoMax", "900"}, {"ChkImprimir", Nothing}}, "BtnAceptar")
+        Assert.Equal(900D, Campo("CreditoMax", e.Vehiculo))
+    End Sub
+
+    <Fact>
     Public Sub ModificaDeOtroDepartamentoNoGuarda()
         Dim e = NuevaEmpresa()
         Dim b = Entrar(e)
