@@ -502,7 +502,6 @@ class Translator
         if (v is DefaultLiteral) return "DEFAULT";
         var x = Expr(v, out var t);
         if (Types.IsDate(colType) && !Types.IsDate(t)) return "tsql_dt(" + x + ")";
-        if (Types.Base(colType) == "bit" && Types.IsStr(t)) return "tsql_convert('bit', " + x + ", NULL, NULL)";
         if (Types.IsNum(colType) && Types.IsStr(t)) return "tsql_convert(" + Lit(colType) + ", " + x + ", NULL, NULL)";
         return x;
     }
