@@ -319,12 +319,12 @@ Public Class ClassSelvoto
             NU = Reader.Item("NumUsuario")
             SN = Reader.Item("SobreNombre")
         Catch
-            Reader.Close()
+            If Reader IsNot Nothing Then Reader.Close()
             Con.Close()
             Permiso = -1
             Exit Function
         Finally
-            Reader.Close()
+            If Reader IsNot Nothing Then Reader.Close()
         End Try
 
         Try
@@ -379,12 +379,12 @@ Public Class ClassSelvoto
             SN = Reader.Item("SobreNombre")
             OptionRemoto = Reader.Item("OpcionesRemoto").ToString.PadLeft(10, "0"c)
         Catch
-            Reader.Close()
+            If Reader IsNot Nothing Then Reader.Close()
             Con.Close()
             PermisoRemoto = -1
             Exit Function
         Finally
-            Reader.Close()
+            If Reader IsNot Nothing Then Reader.Close()
         End Try
 
         If Mid(OptionRemoto, Opcion, 1) = "0" Then
