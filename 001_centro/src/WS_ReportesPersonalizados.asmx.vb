@@ -89,11 +89,13 @@ Public Class WS_ReportesPersonalizados
             DA = New SqlDataAdapter(SQLCmd)
             DA.SelectCommand.CommandType = CommandType.StoredProcedure
 
-            For i = 0 To Parametros.Length - 1
-                agregarParametroDA(Parametros(i).Nombre, Parametros(i).Valor, Parametros(i).Tipo, Param, DA)
-            Next
-
             Try
+                If Not Parametros Is Nothing Then
+                    For i = 0 To Parametros.Length - 1
+                        agregarParametroDA(Parametros(i).Nombre, Parametros(i).Valor, Parametros(i).Tipo, Param, DA)
+                    Next
+                End If
+
                 DA.Fill(DS, "TMovsReportesWS")
             Catch ex As Exception
                 R.DS = DS
@@ -130,6 +132,10 @@ Public Class WS_ReportesPersonalizados
         Pal.Add("ALTER")
         Pal.Add("RESTORE")
         Pal.Add("BACKUP")
+        Pal.Add("TRUNCATE")
+        Pal.Add("MERGE")
+        Pal.Add("EXEC")
+        Pal.Add("SP_EXECUTESQL")
         SQL = UCase(SQL)
         For Indx = 0 To Pal.Count - 1
             If InStr(SQL, Pal(Indx)) > 0 Then
