@@ -54,6 +54,7 @@ Public Class factFacturas
                 factDirs.DirectorioPDF = dr.Item("Valor").ToString.Trim
             End If
         End While
+        dr.Close()
         Return factDirs
     End Function
 
@@ -159,10 +160,12 @@ Public Class factFacturas
                         _RespuestaTransaccion.NombreArchivo = drM.Item("NombreArchivo")
                         _RespuestaTransaccion.HuboError = False
                         _RespuestaTransaccion.Respuesta = "00"
+                        drM.Close()
                         Return _RespuestaTransaccion
                     Else
                         _RespuestaTransaccion.HuboError = True
                         _RespuestaTransaccion.Respuesta = "01 " + drM.Item("Respuesta")
+                        drM.Close()
                         Return _RespuestaTransaccion
                     End If
                 Else
@@ -174,10 +177,12 @@ Public Class factFacturas
                 If drM.Item("Estado") = 2 Then
                     _RespuestaTransaccion.HuboError = False
                     _RespuestaTransaccion.Respuesta = "Nota de Credito Cancelada Correctamente"
+                    drM.Close()
                     Return _RespuestaTransaccion
                 ElseIf drM.Item("Estado") = 3 Then
                     _RespuestaTransaccion.HuboError = True
                     _RespuestaTransaccion.Respuesta = "01 " + drM.Item("Respuesta")
+                    drM.Close()
                     Return _RespuestaTransaccion
                 Else
                     drM.Close()
@@ -186,6 +191,7 @@ Public Class factFacturas
                 End If
             End If
         End If
+        drM.Close()
         _RespuestaTransaccion.HuboError = True
         _RespuestaTransaccion.Respuesta = "02 MENSAJE No HUBO RESPUESTA DEL PROGRAMA DE FACTURACION ELECTRONICA, REVISE QUE SE ESTE EJECUTANDO EN EL SERVIDOR"
         Return _RespuestaTransaccion
@@ -347,6 +353,7 @@ Public Class Remoto
             objConnR.Open()
             objCmdR.Connection = objConnR
         Catch
+            Throw
         End Try
         Dim drR As SqlClient.SqlDataReader = Nothing
         Try
