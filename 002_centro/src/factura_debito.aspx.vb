@@ -65,12 +65,14 @@ Public Class factura_debito
 
         Select Case Selvoto.Permiso(CStr(Application("Conexion")), CStr(Session("idenvalidar")), 77)
             Case 0
+                CnnBDR.Close()
                 Response.Redirect(CStr(Application("PaginaError")) + "?back=-1&err=0&ref=Base Datos: " & CStr(Application("BD")) & ", Servidor: " & CStr(Application("Servidor")) & "&error=" + Codificar.QuitarCambioDeLinea(Err.Description, ""))
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Factura Credito"
                 Session("mensaje3") = "Opcion: Facturacion Credito"
                 Session("mensaje4") = ""
+                CnnBDR.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
             Case 1
                 LUsuario.Text = CStr(Selvoto.SobreNombre)
@@ -80,6 +82,7 @@ Public Class factura_debito
                 Session("mensaje2") = "Pongase en Contacto con"
                 Session("mensaje3") = "el Administrador del Sistema"
                 Session("mensaje4") = ""
+                CnnBDR.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
         End Select
 
@@ -112,6 +115,7 @@ Public Class factura_debito
         Catch
 
             Session("Regresar") = "/centro/facturacion/factura_deposito/factura_debito.aspx?opcion=7&NumEmpresa=" & CStr(Request.Item("NumEmpresa"))
+            CnnBDR.Close()
             Response.Redirect("/centro/facturacion/selecciona_serie.aspx")
         End Try
 
@@ -149,6 +153,7 @@ Public Class factura_debito
                 Deptos.DataSource = DtSetEstaciones.Tables("TDeptos").DefaultView
                 Deptos.DataBind()
             Catch
+                CnnBDR.Close()
                 Response.Redirect(CStr(Application("PaginaError")) & "?back=-1&err=165&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Cadena))
             End Try
 
@@ -164,6 +169,7 @@ Public Class factura_debito
                 Productos.DataBind()
 
             Catch ELink As System.Exception
+                CnnBDR.Close()
                 Response.Redirect(CStr(Application("PaginaError")) & "?back=-1&err=56&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Cadena))
             End Try
 
@@ -178,6 +184,7 @@ Public Class factura_debito
                 CTipoPago.DataBind()
 
             Catch ERegCMS As System.Exception
+                CnnBDR.Close()
                 Response.Redirect(CStr(Application("PaginaError")) & "?back=-1&err=68&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Cadena))
             End Try
 
@@ -222,6 +229,7 @@ Public Class factura_debito
                 CHoraFinal.Text = Left(FormatDateTime(Now(), DateFormat.ShortTime), 2) & Right(FormatDateTime(Now(), DateFormat.ShortTime), 2)
 
             Catch
+                CnnBDR.Close()
                 Response.Redirect(CStr(Application("PaginaError")) & "?back=-1&err=160&ref=" & CNumEmpresa.Text & "&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Cadena))
             Finally
                 RegBDR.Close()
@@ -282,7 +290,7 @@ Public Class factura_debito
                                 & "Importe=(isnull((  Select Sum(Monto) From TMovs WHERE TipoMov = 1 AND NumEmpresa = " & CNumEmpresa.Text & " AND NumFactura = 0 And NumMov in (" & CTickets.Text & ") And NumEs > 0 AND FechaFact Between '" & CFechaInicial.Value & " " & Left(CHoraInicial.Text, 2) & ":" & Right(CHoraInicial.Text, 2) & "' AND '" & CFechaFinal.Value & " " & Left(CHoraFinal.Text, 2) & ":" & Right(CHoraFinal.Text, 2) & "'),0) " _
                                             & "-isnull((   Select Sum(Monto) From TMovs WHERE TipoMov = 0 AND NumEmpresa = " & CNumEmpresa.Text & " AND NumFactura = 0 AND NumMov in (" & CTickets.Text & ") And NumEs > 0 AND FechaFact Between '" & CFechaInicial.Value & " " & Left(CHoraInicial.Text, 2) & ":" & Right(CHoraInicial.Text, 2) & "' AND '" & CFechaFinal.Value & " " & Left(CHoraFinal.Text, 2) & ":" & Right(CHoraFinal.Text, 2) & "'),0)), " _
                                 & "ImporteDesglosado=(isnull((  Select Sum(Monto) From TMovs WHERE TipoMov = 1 AND NumEmpresa = " & CNumEmpresa.Text & " AND NumFactura = 0 And NumMov in (" & CTickets.Text & ") And NumEs > 0 AND FechaFact Between '" & CFechaInicial.Value & " " & Left(CHoraInicial.Text, 2) & ":" & Right(CHoraInicial.Text, 2) & "' AND '" & CFechaFinal.Value & " " & Left(CHoraFinal.Text, 2) & ":" & Right(CHoraFinal.Text, 2) & "'),0) " _
-                                            & "-isnull((   Select Sum(Monto) From TMovs WHERE TipoMov = 0 AND NumEmpresa = " & CNumEmpresa.Text & " AND NumFactura = 0 AND NumMov in (" & CTickets.Text & ") And NumEs > 0 AND FechaFact Between '" & CFechaInicial.Value & " " & Left(CHoraInicial.Text, 2) & ":" & Right(CHoraInicial.Text, 2) & "' AND '" & CFechaFinal.Value & " " & Left(CHoraFinal.Text, 2) & ":" & Right(CHoraFinal.Text, 2) & "'),0))/1." + CIVA.Text + " into #Temporal"
+                                            & "-isnull((   Select Sum(Monto) From TMovs WHERE TipoMov = 0 AND NumEmpresa = " & CNumEmpresa.Text & " AND NumFactura = 0 AND NumMov in (" & CTickets.Text & ") And NumEs > 0 AND FechaFact Between '" & CFechaInicial.Value & " " & Left(CHoraInicial.Text, 2) & ":" & Right(CHoraInicial.Text, 2) & "' AND '" & CFechaFinal.Value & " " & Left(CHoraFinal.Text, 2) & ":" & Right(CHoraFinal.Text, 2) & "'),0))/(1 + " + CIVA.Text + "/100.0) into #Temporal"
                 CmdBDR.CommandText = Cadena
                 CmdBDR.ExecuteNonQuery()
                 Cadena = "Select * From #Temporal Where ImporteDesglosado <> 0"
@@ -291,6 +299,7 @@ Public Class factura_debito
                 DatosFactura.DataSource = DtSetEmpresas.Tables("TMovimientos").DefaultView
                 DatosFactura.DataBind()
             Catch
+                CnnBDR.Close()
                 Response.Redirect(CStr(Application("PaginaError")) & "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Cadena))
             End Try
             MovimientosTipo = "0, 1, 3"
@@ -332,6 +341,7 @@ Public Class factura_debito
                 End If
             Next
         Catch
+            CnnBDR.Close()
             Response.Redirect(CStr(Application("PaginaError")) & "?back=-1&err=10&ref=" & CNumEmpresa.Text & "&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Cadena))
         End Try
         'Si no encuentro movimientos que facturar, mando mensaje y no deplego panelfactura
@@ -351,6 +361,7 @@ Public Class factura_debito
             NumRegistros = CInt(RegBDR.Item("Cuantos"))
             RegBDR.Close()
         Catch
+            CnnBDR.Close()
             Response.Redirect(CStr(Application("PaginaError")) & "?back=-1&err=11&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Cadena))
         End Try
 
@@ -450,6 +461,9 @@ Salir:
             'Crear Movimientos de Ajuste  Calculados/Reales
             'Actualizar la TSerieFact con el Num de la Fact.. Max + 1
             Try
+                Cadena = "Select NumFacturaSerie From TSeriesFact With (UPDLOCK) Where NumSerie = " & CNumSerie.Text
+                CmdBDR.CommandText = Cadena
+                CNumFactura.Text = CStr(CmdBDR.ExecuteScalar())
                 For i = 0 To DatosFactura.Items.Count - 1
                     If ChkComentarios.Checked = False Then
                         If Left(DatosFactura.Items(i).Cells(1).Text, 5) = "Cargo" Or Left(DatosFactura.Items(i).Cells(1).Text, 5) = "Abono" Then
@@ -478,6 +492,7 @@ Salir:
                 Next
             Catch
                 trn.Rollback("FacturaCredito")
+                CnnBD.Close()
                 Response.Redirect(CStr(Application("PaginaError")) & "?back=-1&err=131&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Cadena))
             End Try
 
@@ -495,6 +510,7 @@ Salir:
                 CmdBDR.ExecuteNonQuery()
             Catch
                 trn.Rollback("FacturaCredito")
+                CnnBD.Close()
                 Response.Redirect(CStr(Application("PaginaError")) & "?back=-1&err=404&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Cadena))
             End Try
 
@@ -507,6 +523,7 @@ Salir:
 
             Catch
                 trn.Rollback("FacturaCredito")
+                CnnBD.Close()
                 Response.Redirect(CStr(Application("PaginaError")) & "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Cadena))
             End Try
 
@@ -523,6 +540,7 @@ Salir:
 
                 Catch
                     trn.Rollback("FacturaCredito")
+                    CnnBD.Close()
                     Response.Redirect(CStr(Application("PaginaError")) & "?back=-1&err=404&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Cadena))
                 End Try
 
@@ -540,6 +558,7 @@ Salir:
                     CmdBDR.ExecuteNonQuery()
                 Catch
                     trn.Rollback("FacturaCredito")
+                    CnnBD.Close()
                     Response.Redirect(CStr(Application("PaginaError")) & "?back=-1&err=131&ref=Comentarios es el Concepto de la Factura&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Cadena))
 
                 End Try
@@ -559,6 +578,7 @@ Salir:
                 CmdBDR.ExecuteNonQuery()
             Catch
                 trn.Rollback("FacturaCredito")
+                CnnBD.Close()
                 Response.Redirect(CStr(Application("PaginaError")) & "?back=-1&err=-2&ref=222&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Cadena))
             End Try
 
@@ -571,6 +591,7 @@ Salir:
                 CmdBDR.ExecuteNonQuery()
             Catch
                 trn.Rollback("FacturaCredito")
+                CnnBD.Close()
                 Response.Redirect(CStr(Application("PaginaError")) & "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Cadena))
             End Try
 
@@ -582,6 +603,7 @@ Salir:
                 CmdBDR.ExecuteNonQuery()
             Catch
                 trn.Rollback("FacturaCredito")
+                CnnBD.Close()
                 Response.Redirect(CStr(Application("PaginaError")) & "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Cadena))
 
             End Try
@@ -598,6 +620,7 @@ Salir:
                 CmdBDR.ExecuteNonQuery()
             Catch
                 trn.Rollback("FacturaCredito")
+                CnnBD.Close()
                 Response.Redirect(CStr(Application("PaginaError")) & "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Cadena))
             End Try
 
@@ -692,6 +715,9 @@ Salir:
         LTotalPagos.Text = "0"
 
         NumMovsPagos.Text = NumerosSql(Request.Item("PagosAut"))
+        If NumMovsPagos.Text = "" Then
+            NumMovsPagos.Text = "0"
+        End If
 
 
         Try
@@ -739,7 +765,9 @@ Salir:
             CmdBDR.CommandText = Cadena
             RegBDR = CmdBDR.ExecuteReader
             RegBDR.Read()
-            CFechaPagoFactura.Text = FormatDateTime(CDate(RegBDR.Item("Fecha")), 2) & " " & FormatDateTime(CDate(RegBDR.Item("Fecha")), DateFormat.ShortTime)
+            If Not IsDBNull(RegBDR.Item("Fecha")) Then
+                CFechaPagoFactura.Text = FormatDateTime(CDate(RegBDR.Item("Fecha")), 2) & " " & FormatDateTime(CDate(RegBDR.Item("Fecha")), DateFormat.ShortTime)
+            End If
 
         Catch
             Response.Redirect(CStr(Application("PaginaError")) & "?back=-2&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Cadena))
@@ -1027,7 +1055,7 @@ Salir:
             dr(2) = ""
             dr(3) = MontoAjuste.ToString
             dr(4) = ""
-            dr(5) = FormatCurrency((MontoAjuste / CDbl("1." + CIVA.Text)).ToString, , , , )
+            dr(5) = FormatCurrency((MontoAjuste / (1 + (CDbl(CIVA.Text) / 100))).ToString, , , , )
             dr(6) = "0"
             dr(7) = "0"
             dr(8) = (dr(5) * (CDbl(CIVA.Text) / 100))
