@@ -154,6 +154,8 @@ Partial Public Class formato_factura
             dr.Close()
         Catch
             Response.Redirect("/centro/jalvero/configuracion/estaciontrabajo/alta_estacion_trabajo.aspx")
+        Finally
+            cn.Close()
         End Try
         cn.Close()
 
@@ -363,6 +365,7 @@ Partial Public Class formato_factura
             cmd.ExecuteNonQuery()
         Catch
             Trans.Rollback()
+            cn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=130&error=" + Err.Description() + "&sql=" + sqlstring)
         End Try
 
@@ -412,6 +415,7 @@ Partial Public Class formato_factura
                         cmd.ExecuteNonQuery()
                     Catch
                         Trans.Rollback()
+                        cn.Close()
                         Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description() + "&sql=" + sqlstring)
                     End Try
                 End Try
@@ -443,6 +447,7 @@ Partial Public Class formato_factura
                 cmd.ExecuteNonQuery()
             Catch
                 Trans.Rollback()
+                cn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description() + "&sql=" + sqlstring)
             End Try
         End If
@@ -459,6 +464,7 @@ Partial Public Class formato_factura
             cmd.ExecuteNonQuery()
         Catch
             Trans.Rollback()
+            cn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=118&ref=Modificacion de Formato de Factura: " + CFormatoFactura.Text + "&error=" + Err.Description() + "&sql=" + sqlstring)
         End Try
 
