@@ -716,7 +716,6 @@ Public Class remotogas_reportesremotogas_reportes_remotogas_aspx
         __w.Write(""">" & vbCrLf)
         If Session("NumUsuarioRemoto") <= 0 Then
             __w.Write(vbCrLf & vbTab & "<script>" & vbCrLf & vbTab & "location = '/centro/remotogas/movil_remotogas.aspx'" & vbCrLf & vbTab & "/*" & vbCrLf & vbTab & "var usuario_contrasena = window.showModalDialog('/centro/remotogas/comunesremotogas/validar_remoto.asp?ConexionAsp=")
-            __w.Write(Replace(CStr(Application("ConexionAsp")), "\", "\\"))
             Me.WriteUTF8ResourceString(__w, 0, 475, True)
             __w.Write(Session("Action"))
             __w.Write("&Bandera=1""" & vbCrLf & StrDup(2, vbTab) & "document.forma.submit();" & vbCrLf & vbTab & "}" & vbCrLf & vbTab & "else" & vbCrLf & vbTab & "{" & vbCrLf & StrDup(2, vbTab) & "location='/centro/comunes/salir.asp';" & vbCrLf & vbTab & "}*/" & vbCrLf & vbTab & "</script>" & vbCrLf)
@@ -823,13 +822,14 @@ Public Class remotogas_reportesremotogas_reportes_remotogas_aspx
         Dim bSuspensionUsuario
         Dim bTransDepartamento
         cnn.Open()
+        Try
         'obtiene los datos de opcionesaut y los pone una a una en variables, si un usuario tiene que ver el menu y no puede hacerlo
         'es una consecuencia de no haber cargado la aplicacion principal
         sql = "select * from Tusuarios left outer join TOpcionesAut on Tusuarios.numusuario=TopcionesAut.numusuario where identificador='" & Replace(CStr(idenvalidar), "'", "''") & "'"
         rsTemporal.Open(sql, cnn, 2, 3)
         While Not rsTemporal.EOF
             ' ver si el usuario tiene asignada la aplicacio, es decir, cuenta con la tabla TopcionesAut
-            Select Case rsTemporal("opcion").value
+            Select Case If(IsDBNull(rsTemporal("opcion").value), 0, rsTemporal("opcion").value)
                 'empresas
                 Case 11
                     bBaja = True
@@ -936,7 +936,9 @@ Public Class remotogas_reportesremotogas_reportes_remotogas_aspx
         If bProd = False And bTransDepartamento = False And bDepuracion = False Then
             bAdministracion = False
         End If
-        cnn.close()
+        Finally
+            cnn.close()
+        End Try
         Me.WriteUTF8ResourceString(__w, 8858, 3100, True)
         If bModificacion = True Then
             __w.Write(vbCrLf & "        aI(""text=Alta;url=/centro/empresas/alta_empresa.aspx;"");" & vbCrLf & "        ")
