@@ -66,9 +66,9 @@ Partial Public Class reportes_remotogas
                 LSiglasCentro.Text = Lector("Siglas")
                 LRFCCentro.Text = Lector("RFC")
             Catch
-                Response.Redirect(Application("PaginaError") + "?back=-1&err=19&ref=" + Session("adaptador") + "&error=" + Err.Description + "&sql=" + SQL)
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=19&ref=" + System.Web.HttpUtility.UrlEncode(CStr(Session("adaptador"))) + "&error=" + System.Web.HttpUtility.UrlEncode(Err.Description) + "&sql=" + System.Web.HttpUtility.UrlEncode(SQL))
             Finally
-                Lector.Close()
+                If Lector IsNot Nothing Then Lector.Close()
             End Try
 
             Try ' Datos de la Estacion
@@ -83,7 +83,7 @@ Partial Public Class reportes_remotogas
                 LRFCEs.Text = Lector("RFC")
                 LNumEs.Text = Lector("NumEs")
             Catch
-                Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=" + Session("adaptador") + "&error=" + Err.Description + "&sql=" + SQL)
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=" + System.Web.HttpUtility.UrlEncode(CStr(Session("adaptador"))) + "&error=" + System.Web.HttpUtility.UrlEncode(Err.Description) + "&sql=" + System.Web.HttpUtility.UrlEncode(SQL))
             Finally
                 Lector.Close()
                 ConConsultas.Close()
