@@ -53,6 +53,8 @@ Partial Public Class modificarmovimientos
             Session("mensaje1") = "Usuario no Encontrado"
             Session("mensaje2") = "Conecte su Identificador"
             Response.Redirect("/centro/selvoto.asp?mensaje=1")
+        Finally
+            Conn.Close()
         End Try
         Conn.Close()
 
@@ -63,9 +65,11 @@ Partial Public Class modificarmovimientos
 #Region "Buscador por numero de movimiento"
 
     Private Sub BtnBuscar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnBuscar.Click
-        ' The text is converted to Integer on this call, so non-numeric text throws here; the
-        ' TextChanged path checks IsNumeric first.
-        BuscaMov(CBusquedaMov.Text)
+        ' The text is converted to Integer on this call, so it is checked with IsNumeric first,
+        ' as on the TextChanged path.
+        If IsNumeric(CBusquedaMov.Text) Then
+            BuscaMov(CBusquedaMov.Text)
+        End If
     End Sub
 
     Private Sub BtnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnCancel.Click
@@ -115,13 +119,17 @@ Partial Public Class modificarmovimientos
 
             ' Only movements with TipoMov = 3 and NumPosCarga = 0 are found. Only Kilometraje is
             ' turned from NULL into 0; any other NULL shown below makes the Text assignment throw,
-            ' which shows PanelNo as if the movement did not exist.
+            ' which shows the error message.
             SQL = "Select NumMov, NumEs, NumEmpresa, NumPosCarga, Kilometraje=isnull(Kilometraje,0), Descripcion, FechaIni, Fecha, FechaFact, Volumen, Monto, MontoAut, Saldo, NumDepto, NumVehiculo, NumConductor, RazonSocial=(Select RazonSocial From TEmpresas Where NumEmpresa = TMovs.NumEmpresa), Siglas=(Select Siglas From TEmpresas Where NumEmpresa = TMovs.NumEmpresa), Usuario=(Select SobreNombre From TUsuarios Where NumUsuario = TMovs.NumUsuario), SecDespacho=(Select Descripcion From TTSecDespacho Where SecDespacho = TMovs.SecDespacho), Factura=LTrim(RTrim(str(NumFactura)))+(Select Descripcion From TSeriesFact Where NumSerie = TMovs.NumSerie), TipoMov=(Select Descripcion From TTipoMov Where TipoMov = TMovs.TipoMov), Producto=(Select Descripcion From TProductos Where Producto = TMovs.Producto) From TMovs Where TipoMov = 3 and NumPosCarga = 0 and NumMov = " & NumMov.ToString
             Cmd.CommandText = SQL
             myReader = Cmd.ExecuteReader()
-            ' When no row matches, Read returns False and the first column access throws into the
-            ' Catch.
-            myReader.Read()
+            ' When no row matches, Read returns False and PanelNo is shown.
+            If Not myReader.Read() Then
+                myReader.Close()
+                Panel.Visible = False
+                PanelNo.Visible = True
+                Exit Sub
+            End If
 
             lblNumMov.Text = myReader("NumMov")
             LNumEs.Text = myReader("NumEs")
@@ -156,9 +164,10 @@ Partial Public Class modificarmovimientos
             Panel.Visible = True
             PanelNo.Visible = False
 
-        Catch
+        Catch ex As Exception
             Panel.Visible = False
-            PanelNo.Visible = True
+            PanelNo.Visible = False
+            Mensaje.alert(ex.Message)
         Finally
             Conn.Close()
         End Try
@@ -286,12 +295,13 @@ Partial Public Class modificarmovimientos
             Cmd.Parameters.AddWithValue("@NumVehiculo", ddVehiculo.SelectedItem.Value.ToString)
             Cmd.Parameters.AddWithValue("@NumConductor", ddConductor.SelectedItem.Value.ToString)
             Cmd.Parameters.AddWithValue("@NumMov", lblNumMov.Text)
-            ' Any exception is swallowed: no message is shown and the panel stays visible.
+            ' Any exception shows its message and the panel stays visible.
             Cmd.ExecuteNonQuery()
             Mensaje.alert("Movimiento realizado Correctamente")
             Panel.Visible = False
 
         Catch ex As Exception
+            Mensaje.alert(ex.Message)
         Finally
             Conn.Close()
         End Try
