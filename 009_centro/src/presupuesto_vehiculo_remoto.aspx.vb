@@ -33,6 +33,7 @@ Partial Class presupuesto_vehiculo_remoto
             Cms.Parameters.AddWithValue("Depto", Request.Form("CDepto") & "")
             Cms.Parameters.AddWithValue("EmpresaVehiculo", Session("Empresa_Remoto"))
             Cn1.Open()
+			Try
 			Rs = Cms.ExecuteReader()
 
 			If Rs.Read Then
@@ -50,13 +51,15 @@ Partial Class presupuesto_vehiculo_remoto
                 CCodAccesoRem.Text = Request.Form("CCodAccesoRem")
                 CTipoSaldo.Text = Rs ("Tipo")
             End If
-			Rs.Close ()
+			Finally
+			If Rs IsNot Nothing Then Rs.Close ()
 			Cn1.Close ()
+			End Try
 
 		else
             Dim PresupuestoDis As Double
 
-            If CDbl(CPresupuestoManual.Text) <= CDbl(LCreditoMax.text) Then
+            If IsNumeric(CPresupuestoManual.Text) AndAlso CDbl(CPresupuestoManual.Text) <= CDbl(LCreditoMax.text) Then
                 PresupuestoDis = CPresupuestoManual.Text
             Else
                 PresupuestoDis = LCreditoMax.Text
