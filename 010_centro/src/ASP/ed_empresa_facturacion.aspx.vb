@@ -865,6 +865,7 @@ Partial Public Class facturacion_ed_empresa_facturacion_aspx
         ' this page runs.
         Cx.ConnectionString = Application("ConexionAsp")
         Cx.Open()
+        Try
 
         ' Single quotes in the session value are doubled so it stays inside the SQL string
         ' literal, e.g. ab'c becomes ab''c. The left outer join returns one row per option, and a
@@ -878,7 +879,7 @@ Partial Public Class facturacion_ed_empresa_facturacion_aspx
             ' Every flag starts as Nothing, and Nothing compares equal to False. A menu entry
             ' therefore stays off unless its code appears in at least one row. Codes not listed
             ' here are ignored, and a repeated code just sets the same flag again.
-            Select Case Rs("opcion").value
+            Select Case If(IsDBNull(Rs("opcion").value), 0, Rs("opcion").value)
                 Case 11
                     mBaja = True
                 Case 12
@@ -995,7 +996,9 @@ Partial Public Class facturacion_ed_empresa_facturacion_aspx
         End If
         ' The connection is closed before any menu text is written. Everything below depends only
         ' on the flags and session values already read.
-        Cx.close()
+        Finally
+            Cx.close()
+        End Try
         ' Each resource write takes an offset and a length into the page's string resource. These
         ' writes must stay in this order, interleaved with the Write calls, because together they
         ' form one script and one page.
