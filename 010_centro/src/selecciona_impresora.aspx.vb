@@ -79,6 +79,8 @@ Public Class selecciona_impresora
             CRazonSocialCentro.Text = Trim(reader("RazonSocial"))
             reader.Close()
         Catch
+            If reader IsNot Nothing Then reader.Close()
+            Conexion.Close()
             Response.Redirect(CStr(Application("PaginaError") + "?back=-1&err=19&ref=" + Session("adaptador") + "&error=" + Err.Description + "&sql=" + StrSql))
         End Try
 
