@@ -78,9 +78,10 @@ Public Class presupuesto_conductor
                 CUnidadDeSaldo.DataValueField = "UnidadDeSaldo"
                 CUnidadDeSaldo.DataBind()
             Catch
+                Conexion.Close()
                 Response.Redirect(Application.Item("PaginaError") + "?back=-2&err=26&error=" + Err.Description + "&sql=" + qry)
             Finally
-                dr.Close()
+                If Not dr Is Nothing Then dr.Close()
             End Try
 
             Try
@@ -188,6 +189,7 @@ Public Class presupuesto_conductor
             cmdX.ExecuteNonQuery()
         Catch
             trans.Rollback()
+            Conexion.Close()
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=241&ref=" + CNumConductor.Text + "&error=" + Err.Description + "&sql=" + qry)
         End Try
 
@@ -205,9 +207,10 @@ Public Class presupuesto_conductor
             dispo = CType(Math.Round(dr.Item("CreditoMax"), 2).ToString() + " " + dr.Item("DUnidadDeSaldo"),String)
         Catch
             trans.Rollback()
+            Conexion.Close()
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, qry))
         Finally
-            dr.Close()
+            If Not dr Is Nothing Then dr.Close()
         End Try
 
         Try
@@ -222,6 +225,7 @@ Public Class presupuesto_conductor
             cmdX.ExecuteNonQuery()
         Catch
             trans.Rollback()
+            Conexion.Close()
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=118&ref=Actualizacion Presupuesto Disponible Conductor: " + LNombre.Text + "&error=" + Err.Description.ToString + "&sql=" + qry)
         End Try
 
@@ -232,6 +236,7 @@ Public Class presupuesto_conductor
             Consecutivo = CType(dr.Item("ident"),Integer)
         Catch
             trans.Rollback()
+            Conexion.Close()
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, qry))
         Finally
             dr.Close()
