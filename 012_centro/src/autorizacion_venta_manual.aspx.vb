@@ -55,6 +55,7 @@ Public Class autorizacion_venta_manual
                 CSecDespacho.DataBind()
                 CSecDespacho.SelectedIndex = 1
             Catch
+                cn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=23&error=" + Err.Description + "&sql=" + SQL)
             End Try
             Try
@@ -65,6 +66,8 @@ Public Class autorizacion_venta_manual
                 CProducto.DataBind()
             Catch
                 Response.Redirect(Application("PaginaError") + "?back=-2&err=28&error=" + Err.Description + "&sql=" + SQL)
+            Finally
+                cn.Close()
             End Try
             cn.Close()
         End If
@@ -94,6 +97,7 @@ Public Class autorizacion_venta_manual
             Command.Parameters.AddWithValue("@Producto", CProducto.SelectedItem.Value.ToString())
             Command.ExecuteNonQuery()
         Catch
+            Command.Connection.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=1305&error=" + Err.Description + "&sql=" + SQL)
         End Try
         Dim NumVentaPorAutorizar As Integer
