@@ -27,7 +27,7 @@ Partial Public Class finalizar_venta_manual_remoto_real
             Session("VentasManuales") = Remoto.VentasManuales
         End If
         If Session("NumUsuarioRemoto") <= 0 Then
-
+            Response.End()
         Else
             LUsuario.Text = Session("SobreNombre")
             If Not Page.IsPostBack Then
@@ -54,7 +54,7 @@ Partial Public Class finalizar_venta_manual_remoto_real
     End Sub
 
     Private Sub BtnBuscar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnBuscar.Click
-        If CCodAut.Text <> "" Then
+        If IsNumeric(CCodAut.Text) Then
             BuscaVenta(CInt(CCodAut.Text))
         End If
     End Sub
@@ -87,6 +87,7 @@ Partial Public Class finalizar_venta_manual_remoto_real
 
             Cmd.CommandText = Var_Query
             Cmd.Parameters.AddWithValue("@CodAut", CCodAut.Text)
+            CNumVentaPendiente.Text = ""
             Dr = Cmd.ExecuteReader
             Dr.Read()
             CNumVentaPendiente.Text = Dr.Item("NumVentaPendiente")
@@ -145,6 +146,9 @@ Partial Public Class finalizar_venta_manual_remoto_real
         Dim tx As SqlClient.SqlTransaction
         Dim ConnectionString As String = Application("Conexion")
         Dim CantLtrs As Double
+        If Not IsNumeric(CMonto.Text) OrElse Not IsNumeric(LPrecio.Text) Then
+            Exit Sub
+        End If
         CantLtrs = CMonto.Text / LPrecio.Text
         If CCodAutAux.Text = CCodAut.Text Then
             Try
@@ -183,6 +187,7 @@ Partial Public Class finalizar_venta_manual_remoto_real
                     command.ExecuteNonQuery()
                 Catch
                     tx.Rollback()
+                    cn.Close()
                     Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + Var_Query)
                 End Try
 
@@ -198,6 +203,7 @@ Partial Public Class finalizar_venta_manual_remoto_real
                     command.ExecuteNonQuery()
                 Catch
                     tx.Rollback()
+                    cn.Close()
                     Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + Var_Query)
                 End Try
 
@@ -239,6 +245,7 @@ Partial Public Class finalizar_venta_manual_remoto_real
                     command.ExecuteNonQuery()
                 Catch
                     tx.Rollback()
+                    cn.Close()
                     Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + Var_Query)
                 End Try
 
@@ -256,6 +263,8 @@ Partial Public Class finalizar_venta_manual_remoto_real
                 End Try
                 CMonto.Text = ""
             Else
+                tx.Rollback()
+                cn.Close()
                 Session("mensaje1") = "ERROR AL FINALIZAR VENTA"
                 Session("mensaje2") = "Esta Venta ya fue Finalizada,"
                 Session("mensaje3") = "No se puede Finalizar 2 Veces!!!"
