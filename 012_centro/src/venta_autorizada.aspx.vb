@@ -70,6 +70,9 @@ Public Class venta_autorizada
             End If
         Catch
             Response.Write("<script>setTimeout('refrescar()',1000);</script>")
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            If SQLTotal.Connection IsNot Nothing Then SQLTotal.Connection.Close()
         End Try
         SQLTotal.Connection.Close()
 
