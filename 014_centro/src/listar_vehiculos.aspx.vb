@@ -65,6 +65,7 @@ Partial Class listar_vehiculos
                         Session("mensaje3") = "Opcion: Suspender Conductor/Vehiculo"
                         Response.Redirect("/centro/selvoto.asp?mensaje=1")
                 End Select
+                Response.Redirect("/centro/selvoto.asp?mensaje=1")
             Case 1 'Tiene Permisos
                 LUsuario.Text = Perm.SobreNombre
                 CNumUsuario.Text = Perm.NumUsuario
@@ -131,6 +132,8 @@ Partial Class listar_vehiculos
                 CSiglas.Text = drBD3("Siglas")
                 CRFC.Text = drBD3("RFC")
             Catch
+                If drBD3 IsNot Nothing Then drBD3.Close()
+                conBD3.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=160&ref=" & Request("NumEmpresa") & "&error=" & Err.Description & "&sql=" & Sql)
             End Try
             drBD3.Close()
@@ -302,6 +305,7 @@ Partial Class listar_vehiculos
         Catch
 
             tnTrans.Rollback()
+            conBD.Close()
             Response.Redirect(Application("PaginaError") & "?back=-2&err=202&ref=" & CNumVehiculo.Text.ToString & "&error=" & Err.Description & "&sql=" & sql)
 
         End Try
@@ -394,6 +398,7 @@ Partial Class listar_vehiculos
         Catch
             tnTrans.Rollback()
 
+            conBD.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=" & codeError.ToString & "&ref=" & CNumVehiculo.Text & "&error=" & Err.Description & "&sql=" & sql)
 
         End Try
