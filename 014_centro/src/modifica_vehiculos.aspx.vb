@@ -56,6 +56,7 @@ Partial Class vehiculos_modifica_vehiculos
             Dim conn As String
             conn = CType(Application("Conexion"), String)
             Try
+            Try
                 dbConn = New SqlClient.SqlConnection(conn)
                 dbConn.Open()
                 cmd.Connection = dbConn
@@ -228,6 +229,9 @@ Partial Class vehiculos_modifica_vehiculos
             End Try
             dbConn.Close()
             dbConn = Nothing
+            Finally
+                If dbConn IsNot Nothing Then dbConn.Close()
+            End Try
         End If
     End Sub
 
