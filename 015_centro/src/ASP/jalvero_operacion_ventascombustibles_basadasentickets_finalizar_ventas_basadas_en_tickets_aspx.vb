@@ -796,7 +796,7 @@ Namespace Global.ASP
             ' letters, ñ and accented vowels in both cases, digits, whitespace, and _ . - # @ + [.
             ' For example, a comma or ü fails. An empty value passes here, and RRazonSocial
             ' catches it.
-            __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            __ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
             Return __ctrl
         End Function
 
