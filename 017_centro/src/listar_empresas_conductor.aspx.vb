@@ -284,9 +284,11 @@ Partial Class listar_empresas_conductor
             Cmd.Parameters.AddWithValue("@Busqueda", CStr(Session("CBusqueda2")) & "")
             Dr = Cmd.ExecuteReader
             ' Only the first row is read, so with several matches the driver whose Nombre sorts
-            ' first is used. With no match, reading Dr("NumEmpresa") throws and the Catch shows
-            ' the not-found alert.
-            Dr.Read()
+            ' first is used. With no match, the not-found alert is shown.
+            If Not Dr.Read() Then
+                Mensaje.alert("No se Encontro Ningun Conductor")
+                Exit Try
+            End If
             Select Case Request("opcion")
                 Case "31"
                     Response.Redirect("/centro/conductores/listar_solo_conductores.aspx?opcion=31&idenvalidar=" & idenvalidar.Value.ToString() & "&NumEmpresa=" & Dr("NumEmpresa").ToString & "&NumConductor=" & Dr("NumConductor").ToString)
@@ -300,8 +302,10 @@ Partial Class listar_empresas_conductor
                     Response.Redirect("/centro/conductores/listar_solo_conductores.aspx?opcion=33&idenvalidar=" & idenvalidar.Value.ToString() & "&NumEmpresa=" & Dr("NumEmpresa").ToString & "&NumConductor=" & Dr("NumConductor").ToString)
             End Select
 
+        Catch ex As System.Threading.ThreadAbortException
+            Throw
         Catch
-            Mensaje.alert("No se Encontro Ningun Conductor")
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description() + "&sql=" + Sql)
         Finally
             ObjConn.Close()
         End Try
