@@ -366,10 +366,11 @@ Namespace Global.ASP
             Dim recordset2 = CreateObject("Adodb.recordset")
             conn.ConnectionString = Application("ConexionAsp")
             conn.Open()
+            Try
             Dim seleccion = "select * from Tusuarios left outer join TOpcionesAut on Tusuarios.numusuario=TopcionesAut.numusuario where identificador='" & Replace(CStr(usuario), "'", "''") & "'"
             recordset.Open(seleccion, conn, 2, 3)
             While Not recordset.EOF
-                    Select Case recordset("opcion").value
+                    Select Case If(IsDBNull(recordset("opcion").value), 0, recordset("opcion").value)
                         Case 11
                             op11 = True
                         Case 12
@@ -478,7 +479,9 @@ Namespace Global.ASP
             If op69 = False And op95 = False And op51 = False Then
                 verFacturacion = False
             End If
-            conn.close()
+            Finally
+                conn.close()
+            End Try
             Me.WriteUTF8ResourceString(__w, 41518, 3100, True)
             If op12 = True Then
                 __w.Write(vbCrLf & "        aI(""text=Alta;url=/centro/empresas/alta_empresa.aspx;"");" & vbCrLf & "        ")
