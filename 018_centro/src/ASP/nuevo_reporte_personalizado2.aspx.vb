@@ -357,6 +357,7 @@ Namespace Global.ASP
             Dim opcion93, opcion83, opcion59, opcion57, opcion63, sql, opcion33, opcion14, opcion43, opcion95
             conexion.ConnectionString = Application("ConexionAsp")
             conexion.Open()
+            Try
             ' The left outer join still returns one row for a user with no TOpcionesAut entries.
             ' Its opcion is null, and the Select Case below matches it to no case. Single quotes
             ' in the session value are doubled so the value stays inside the SQL string literal.
@@ -366,7 +367,7 @@ Namespace Global.ASP
             Do While Not rs.EOF
                 ' Codes not listed here are ignored. A code that appears twice just sets its flag
                 ' to True again.
-                Select Case rs("opcion").value
+                Select Case If(IsDBNull(rs("opcion").value), 0, rs("opcion").value)
                     Case 11
                         opcion11 = True
                     Case 12
@@ -482,7 +483,9 @@ Namespace Global.ASP
             End If
             ' The connection is closed before any menu script is written. From here on only the
             ' flags held in locals are used, so a new lookup would need the connection reopened.
-            conexion.close()
+            Finally
+                conexion.close()
+            End Try
             ' This resource block opens the menu script. Each If below appends aI entries to the
             ' menu that is currently open, so the order of these writes fixes where each entry
             ' appears.
