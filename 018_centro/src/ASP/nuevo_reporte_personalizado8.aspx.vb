@@ -474,6 +474,7 @@ Namespace Global.ASP
             ' before this page is requested.
             conexion.ConnectionString = Application("ConexionAsp")
             conexion.Open()
+            Try
             ' The left join yields one row per option granted to the user. Each row sets at most
             ' one flag below.
             sql = "select * from Tusuarios left outer join TOpcionesAut on Tusuarios.numusuario=TopcionesAut.numusuario where identificador='" & Replace(Convert.ToString(identificador), "'", "''") & "'"
@@ -481,7 +482,7 @@ Namespace Global.ASP
             ' Flags start as Nothing, and each granted option code sets its flag to True. A code
             ' with no matching case is ignored. A repeated code just sets the same flag again.
             Do While Not rs.EOF
-                Select Case rs("opcion").value
+                Select Case If(IsDBNull(rs("opcion").value), 0, rs("opcion").value)
                     Case 11
                         bajaempresa = True
                     Case 12
@@ -593,7 +594,9 @@ Namespace Global.ASP
             End If
             ' The connection is closed before any menu text is written. Nothing below reads the
             ' database.
-            conexion.close()
+            Finally
+                conexion.close()
+            End Try
             ' Fixed resource block that starts the menu script. The aI entries that follow go into
             ' the menu this block leaves open.
             Me.WriteUTF8ResourceString(__w, 54469, 3100, True)
