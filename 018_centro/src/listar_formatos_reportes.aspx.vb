@@ -89,6 +89,7 @@ Public Class listar_formatos_reportes
         Select Case ClaseSelvoto_.Permiso(CType(Application("Conexion"), String), _
                     CType(Session("idenvalidar"), String), 63)
             Case 0 'Error
+                Conn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=" + _
                             "Base Datos: " + Application("BD") + ", Servidor: " + _
                             Application("Servidor") + "&error=" + Codificar.QuitarCambioDeLinea(Err.Description, ""))
@@ -96,6 +97,7 @@ Public Class listar_formatos_reportes
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Formatos Archivos Texto"
                 Session("mensaje3") = "Opcion: Reportes Texto"
+                Conn.Close()
                 Response.Redirect("/radecred/selvoto_operacion.aspx?mensaje=1")
             Case 1 'Permiso de acceso a Formatos Archivos Texto
                 LUsuario.Text = ClaseSelvoto_.SobreNombre
@@ -105,6 +107,7 @@ Public Class listar_formatos_reportes
                 Session("mensaje2") = "Pongase en Contacto con"
                 Session("mensaje3") = "el Administrador del Sistema"
                 'Reporta Permiso denegado
+                Conn.Close()
                 Response.Redirect("/centro/selvoto.aspx?mensaje=1")
         End Select
 
@@ -230,6 +233,7 @@ Public Class listar_formatos_reportes
             cmdS.Parameters.AddWithValue("@NumFormato", CNumFormato.Text.ToString())
             cmdS.ExecuteNonQuery()
         Catch
+            ConnS.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=116&error=" + _
                         Codificar.QuitarCambioDeLinea(Err.Description, ComandoS))
         End Try
