@@ -75,6 +75,7 @@ Partial Class nuevo_reporte_SQL
                 CRPT.Text = Trim(DtReaderComandos("RPT"))
                 DtReaderComandos.Close()
             Catch
+                DtConexion.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + Codificar.QuitarCambioDeLinea(Err.Description, SqlString))
             End Try
             If (CProcedimiento.Text = "SP") Then
@@ -90,6 +91,7 @@ Partial Class nuevo_reporte_SQL
                         CProcedimientoDetalle.Text += DtReaderComandos("Text")
                     End While
                 Catch
+                    DtConexion.Close()
                     Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + Codificar.QuitarCambioDeLinea(Err.Description, SqlString))
                 End Try
             End If
@@ -121,6 +123,7 @@ Partial Class nuevo_reporte_SQL
             DtComandos.CommandText = SqlString
             DtComandos.ExecuteNonQuery()
         Catch
+            DtConexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + Codificar.QuitarCambioDeLinea(Err.Description, SqlString))
         End Try
 
@@ -133,6 +136,7 @@ Partial Class nuevo_reporte_SQL
             DtComandos.Parameters.AddWithValue("@NumFormatoReporte", CNumFormatoReporte.Text)
             DtComandos.ExecuteNonQuery()
         Catch
+            DtConexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + Codificar.QuitarCambioDeLinea(Err.Description, SqlString))
         End Try
 
