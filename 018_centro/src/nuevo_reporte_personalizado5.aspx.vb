@@ -76,6 +76,8 @@ Partial Class nuevo_reporte_personalizado5
 
                 Registros.Close()
             Catch
+                If Registros IsNot Nothing Then Registros.Close()
+                Conexion.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=164&ref=" & CNumUsuario.Text & "&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Consulta))
             End Try
 
@@ -133,6 +135,7 @@ Partial Class nuevo_reporte_personalizado5
                 MyComando.Parameters.AddWithValue("@NumColumnaReporte", DiasRabajo(i))
                 MyComando.ExecuteNonQuery
             Catch
+                Conexion.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Consulta))
             End Try
         Next
