@@ -1950,6 +1950,7 @@ Namespace Global.ASP
             ' The connection string comes from application state under the key ConexionAsp.
             conn.ConnectionString = Application("ConexionAsp")
             conn.Open()
+            Try
             ' The join returns one row per granted option. A user with no option rows still comes
             ' back as a single row whose opcion is null, and an unknown identifier returns no rows
             ' at all, leaving every flag unset. Single quotes are doubled before being placed in
@@ -1961,7 +1962,7 @@ Namespace Global.ASP
             Do While Not rs.EOF
                 ' Each row grants one option number. Numbers not listed here are ignored, and
                 ' repeated rows just set the same flag again, so row order does not matter.
-                Select Case rs("opcion").value
+                Select Case If(IsDBNull(rs("opcion").value), 0, rs("opcion").value)
                     Case 11
                         bajaEmpresa = True
                     Case 12
@@ -2077,7 +2078,9 @@ Namespace Global.ASP
             End If
             ' The connection is closed once both queries are read. Everything after this point
             ' only writes output from the flags and needs no database.
-            conn.close()
+            Finally
+                conn.close()
+            End Try
             ' This resource block covers offsets 3538 to 6637 and is written for every user,
             ' whatever their permissions.
             Me.WriteUTF8ResourceString(__w, 3538, 3100, True)
