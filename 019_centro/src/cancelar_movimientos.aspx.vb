@@ -58,12 +58,14 @@ Public Class cancelar_movimientos
         '********* CARGO DE EMPRESA **********  "13"
         Select Case Permisos.Permiso(Application("Conexion"), Session("idenvalidar"), 13)
             Case 0
+                Cnn1.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Codificar.QuitarCambioDeLinea(Err.Description, ""))
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Cancelacion de Movimientos"
                 Session("mensaje3") = "Opcion: Cargo y Abono a Empresa"
                 Session("mensaje4") = ""
+                Cnn1.Close()
                 Response.Redirect("/centro/selvoto.aspx?mensaje=1")
             Case 1
                 LUsuario.Text = Permisos.SobreNombre
@@ -73,6 +75,7 @@ Public Class cancelar_movimientos
                 Session("mensaje2") = "Pongase en Contacto con"
                 Session("mensaje3") = "el Administrador del Sistema"
                 Session("mensaje4") = ""
+                Cnn1.Close()
                 Response.Redirect("/centro/selvoto.aspx?mensaje=1")
         End Select
 
@@ -296,7 +299,7 @@ Public Class cancelar_movimientos
             CTipoMov.Text = Trim(Lector("TipoMov"))
             If CTipoMov.Text = "7" Or CTipoMov.Text = "8" Then
                 Cancelado = Lector("Cancelado")
-            ElseIf CNumFactura.Text = "0" Then
+            ElseIf CDbl(CNumFactura.Text) >= 0 Then
                 Cancelado = "0"
             Else
                 Cancelado = "1"
@@ -309,6 +312,7 @@ Public Class cancelar_movimientos
             CNumEs.Text = Lector("NumEs")
         Catch
             CMensaje.Text = "ERROR AL LEER BASE DE DATOS"
+            Cnn1.Close()
             Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Sql))
         Finally
             Lector.Close()
@@ -595,6 +599,7 @@ Public Class cancelar_movimientos
             Cmd.ExecuteNonQuery()
         Catch
             tran.Rollback()
+            Cnn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
 
@@ -607,6 +612,7 @@ Public Class cancelar_movimientos
             Lector.Close()
         Catch
             tran.Rollback()
+            Cnn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
 
@@ -621,6 +627,7 @@ Public Class cancelar_movimientos
                 Cmd.ExecuteNonQuery()
             Catch
                 tran.Rollback()
+                Cnn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Sql))
             End Try
         End If
