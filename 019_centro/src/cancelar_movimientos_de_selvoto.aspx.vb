@@ -215,7 +215,7 @@ Partial Class cancelar_movimientos_de_selvoto
                 SqlComm.CommandText = "Select @@IDENTITY as ident"
                 DRBuscando = SqlComm.ExecuteReader
                 DRBuscando.Read()
-                NumMov = DRBuscando.Item("ident")
+                If IsDBNull(DRBuscando.Item("ident")) Then NumMov = CInt(LNumMov) Else NumMov = DRBuscando.Item("ident")
                 DRBuscando.Close()
             Catch
                 Trans.Rollback()
