@@ -105,6 +105,8 @@ Public Class identificadores
             RBdatos.Close()
         Catch
             Response.Redirect("/centro/selvoto.asp")
+        Finally
+            Conn.Close()
         End Try
         Conn.Close()
     End Sub
@@ -177,21 +179,27 @@ Public Class identificadores
             Bdatos.Parameters.AddWithValue("@Identificador", CBusquedaIden.Text)
 
             RBdatos = Bdatos.ExecuteReader
-            ' With no row, Read returns False and the column read below throws. A null Descripcion
-            ' throws on the String assignment. Both land in the Catch and show "not found".
-            RBdatos.Read()
+            ' With no row, Read returns False and "not found" is shown. A null Descripcion
+            ' becomes an empty string. Any other error goes to the error page.
+            If Not RBdatos.Read() Then
+                RBdatos.Close()
+                Mensaje.alert("Identificador no Encontrado")
+                Panel.Visible = False
+                PanelEmpresa.Visible = False
+                ' Exit Sub skips the Conn.Close at the end, so the connection is closed here.
+                Conn.Close()
+                Exit Sub
+            End If
 
             tipo = CInt(RBdatos("TLocalizacionId")) 'trae el valor predeterminado de la columna "TLocalizacionId"
-            Tlocalizacion = RBdatos("Descripcion") 'trae el valor predeterminado de la columna "Descripcion"
+            Tlocalizacion = RBdatos("Descripcion").ToString() 'trae el valor predeterminado de la columna "Descripcion"
             RBdatos.Close()
 
-        Catch
-            Mensaje.alert("Identificador no Encontrado")
+        Catch ex As Exception
             Panel.Visible = False
             PanelEmpresa.Visible = False
-            ' Exit Sub skips the Conn.Close at the end, so the connection is closed here.
             Conn.Close()
-            Exit Sub
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(ex.Message, Sql))
         End Try
 
         ' Only location types 4 through 7 read the detail tables. Any other type just reports its
@@ -223,10 +231,10 @@ Public Class identificadores
                 LSobreNombre.Text = RBdatos("SobreNombre")
                 ' The exact comparison with "SUSPENDIDO" below depends on this Trim, in case the
                 ' description column pads the value.
-                LEstadoOper.Text = Trim(RBdatos("EstadoOper"))
-                LRazonSocial.Text = RBdatos("RazonSocial")
-                LSiglas.Text = RBdatos("Siglas")
-                LEstadoOperEmp.Text = Trim(RBdatos("EstadoOperEmp"))
+                LEstadoOper.Text = Trim(RBdatos("EstadoOper").ToString())
+                LRazonSocial.Text = RBdatos("RazonSocial").ToString()
+                LSiglas.Text = RBdatos("Siglas").ToString()
+                LEstadoOperEmp.Text = Trim(RBdatos("EstadoOperEmp").ToString())
                 PanelEmpresa.Visible = True
                 Datos.Text = "Datos del Conductor"
             Catch
@@ -251,10 +259,10 @@ Public Class identificadores
                 LIdentificador.Text = RBdatos("Identificador")
                 LNombre.Text = RBdatos("Descripcion")
                 LSobreNombre.Text = RBdatos("Placas")
-                LEstadoOper.Text = Trim(RBdatos("EstadoOper"))
-                LRazonSocial.Text = RBdatos("RazonSocial")
-                LSiglas.Text = RBdatos("Siglas")
-                LEstadoOperEmp.Text = Trim(RBdatos("EstadoOperEmp"))
+                LEstadoOper.Text = Trim(RBdatos("EstadoOper").ToString())
+                LRazonSocial.Text = RBdatos("RazonSocial").ToString()
+                LSiglas.Text = RBdatos("Siglas").ToString()
+                LEstadoOperEmp.Text = Trim(RBdatos("EstadoOperEmp").ToString())
                 ' These captions are set only for vehicles. Other types leave whatever the
                 ' captions held before.
                 SobrePlacas.Text = "No. Economico: "
