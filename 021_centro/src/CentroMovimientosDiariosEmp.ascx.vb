@@ -57,6 +57,8 @@ Partial Class movimientos_diarios_empresa
             LSiglas.Text = Dr("Siglas")
             Dr.Close()
         Catch
+        Finally
+            If Dr IsNot Nothing Then Dr.Close()
         End Try
 
         'Se obtienen los datos de la consulta
@@ -198,6 +200,8 @@ Partial Class movimientos_diarios_empresa
             LSiglas.Text = Dr("Siglas")
             Dr.Close()
         Catch
+        Finally
+            If Dr IsNot Nothing Then Dr.Close()
         End Try
 
         'Se obtienen los datos de la consulta
