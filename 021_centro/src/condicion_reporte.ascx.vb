@@ -219,6 +219,7 @@ Partial Class condicion_reporte
             Label1.Text = Label1.Text & instruccion
         Catch
             Label1.Text = Label1.Text & Err.Description & "-" & instruccion
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + QuitarCambioDeLinea(Err.Description, ""))
         Finally
             Conexion.Close()
         End Try
