@@ -44,6 +44,7 @@ Public Class relacion_credito_empresa
             LSaldo.Text = Dr("Saldo")
             Dr.Close()
         Catch
+            If Not Dr Is Nothing Then Dr.Close()
             ' Errors, together with the query text, are shown in the company name label.
             LRazonSocial.Text = Err.Description & "<br><br><br>" & Q
         End Try
@@ -75,6 +76,7 @@ Public Class relacion_credito_empresa
         ' Totals add up across every call in the session, kept under separate keys for each
         ' database. Any other database name adds nothing. CDbl reads the label text using the
         ' current culture.
+        If LSaldo.Text <> "" Then
         Select Case UCase(BD)
             Case "JALVERO"
                 Session("TotalFacturado") += CDbl(LFacturado.Text)
@@ -85,6 +87,7 @@ Public Class relacion_credito_empresa
                 Session("TotalPorFacturar2") += CDbl(LPorFacturar.Text)
                 Session("TotalSaldo2") += CDbl(LSaldo.Text)
         End Select
+        End If
     End Sub
 
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
