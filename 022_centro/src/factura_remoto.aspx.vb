@@ -53,6 +53,8 @@ Public Class factura_remoto
                 LRFCGas.Text = dr("RFC")
                 dr.Close()
             Catch ex As Exception
+                If dr IsNot Nothing Then dr.Close()
+                conn.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&error=" _
                             & Codificar.QuitarCambioDeLinea(Err.Description, Consulta))
             End Try
@@ -120,6 +122,8 @@ Public Class factura_remoto
                 LUsuarioF.Text = dr("UsuarioF")
                 dr.Close()
             Catch
+                If dr IsNot Nothing Then dr.Close()
+                conn.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=161&error=" & _
                                       Err.Description & "&sql=" & Consulta)
             End Try
