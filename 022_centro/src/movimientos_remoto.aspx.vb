@@ -81,6 +81,7 @@ Public Class movimientos_remoto
 
     Private Sub BtnBuscar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnBuscar.Click
 
+        If Not Page.IsValid Then Exit Sub
         BuscaMov(CInt(CBusquedaMov.Text))
     End Sub
 
@@ -127,7 +128,7 @@ Public Class movimientos_remoto
         Catch
             ' Redirect ends the request here, so the query below never runs without an open
             ' connection. The error text travels in the query string.
-            Response.Redirect(CStr(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description))
+            Response.Redirect(CStr(Application("PaginaError")) + "?back=-1&err=0&ref=" + Server.UrlEncode("Base Datos: " + CStr(Application("BD")) + ", Servidor: " + CStr(Application("Servidor"))) + "&error=" + Server.UrlEncode(Err.Description))
         End Try
         Try
             ' A lookup that finds no row, or a NULL column, yields DBNull, which cannot become
