@@ -62,6 +62,7 @@ Public Class mtto_facturas_remoto
                                     "&sql=" + sql)
             End Try
 
+            Try
             If Not Page.IsPostBack Then
 
                 'Datos Generales del Centro
@@ -85,7 +86,7 @@ Public Class mtto_facturas_remoto
                                 "&error=" + Err.Description + _
                                 "&sql=" + sql)
                 Finally
-                    dr.Close()
+                    If dr IsNot Nothing Then dr.Close()
                 End Try
 
 
@@ -131,6 +132,11 @@ Public Class mtto_facturas_remoto
                     CNumSerie.DataBind()
 
                 Catch
+                    Response.Redirect(Application("PaginaError") + _
+                                "?back=-1" + _
+                                "&err=-1" + _
+                                "&error=" + Err.Description + _
+                                "&sql=" + sql)
                 Finally
                     dr.Close()
                 End Try
@@ -138,8 +144,9 @@ Public Class mtto_facturas_remoto
                 BtnCambiarEmpresa.Visible = False
                 LUsuario.Text = "REMOTO"
             End If
-
-            cnn.Close()
+            Finally
+                cnn.Close()
+            End Try
         End If
     End Sub
 
@@ -233,7 +240,7 @@ Public Class mtto_facturas_remoto
         " Where NumEmpresa = " & NumeroSql(CNumEmpresa.Text) & _
         " and NumFactura Between " & NumeroSql(CFacturaInicial.Text) & " and " & NumeroSql(CFacturaFinal.Text) & _
         " and NumSerie = " & NumeroSql(CNumSerie.SelectedItem.Value) & _
-        "Order by Fecha_Real Desc"
+        " Order by Fecha_Real Desc"
 
         Session("FacturaInicial") = CFacturaInicial.Text
         Session("FacturaFinal") = CFacturaFinal.Text
