@@ -117,6 +117,7 @@ Partial Public Class alta_producto
             com.ExecuteNonQuery()
         Catch
             trans.Rollback()
+            conx.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=112&ref=" + CDescripcion.Text + "&error=" + Err.Description + "&sql=" + sql)
         End Try
 
@@ -131,6 +132,7 @@ Partial Public Class alta_producto
             read.Close()
         Catch
             trans.Rollback()
+            conx.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=1006&error=" + Err.Description + "&sql=" + sql)
         End Try
 
@@ -147,6 +149,7 @@ Partial Public Class alta_producto
             com.ExecuteNonQuery()
         Catch
             trans.Rollback()
+            conx.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=118&ref=Alta Producto: " + CDescripcion.Text + "&error=" + Err.Description + "&sql=" + sql)
         End Try
 
