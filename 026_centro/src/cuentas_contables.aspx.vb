@@ -68,12 +68,14 @@ Public Class cuentas_contables : Inherits System.Web.UI.Page
         ' Response.Redirect ends the request, so denied users never reach the code below.
         Select Case CSelvoto.Permiso(Application("Conexion"), Session("idenvalidar"), 91)
             Case 0
+                XCon2.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Codificar.QuitarCambioDeLinea(Err.Description, ""))
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Cuentas Contables"
                 Session("mensaje3") = "Opcion: Configuracion de Centro Selvoto "
                 Session("mensaje4") = ""
+                XCon2.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
             Case 1
                 LUsuario.Text = CSelvoto.SobreNombre
@@ -83,6 +85,7 @@ Public Class cuentas_contables : Inherits System.Web.UI.Page
                 Session("mensaje2") = "Pongase en Contacto con"
                 Session("mensaje3") = "el Administrador del Sistema"
                 Session("mensaje4") = ""
+                XCon2.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
         End Select
 
