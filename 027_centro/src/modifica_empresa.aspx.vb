@@ -64,6 +64,7 @@ Partial Class modifica_empresa
 
             CadenaConexion = Application("Conexion")
             Try
+            Try
                 conexion = New SqlConnection(CadenaConexion)
                 conexion.Open()
                 comando.Connection = conexion
@@ -226,7 +227,7 @@ Partial Class modifica_empresa
                 ' The reader has to be closed before this connection runs another command. Without
                 ' multiple active result sets enabled, an open reader blocks the adapter's next
                 ' Fill.
-                DataReader.Close()
+                If DataReader IsNot Nothing Then DataReader.Close()
             End Try
 
 
@@ -541,10 +542,11 @@ Partial Class modifica_empresa
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=28&error=" + Err.Description + "&sql=" & ConsultaSQL)
             End Try
 
-            ' Reached only when no step redirected, because each Catch ends the response before
-            ' this line.
-            conexion.Close()
+            Finally
+            ' Runs whether or not a step redirected, so the connection is always closed.
+            If conexion IsNot Nothing Then conexion.Close()
             conexion = Nothing
+            End Try
 
         End If
     End Sub
