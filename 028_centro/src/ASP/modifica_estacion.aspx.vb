@@ -959,6 +959,7 @@ Namespace Global.ASP
             ' The connection string is read from application state.
             iConn.ConnectionString = Application("ConexionAsp")
             iConn.Open()
+            Try
 
             ' Doubling single quotes keeps the session identifier inside one SQL string literal.
             ' The left outer join returns one row per option assigned to the user. An identifier
@@ -972,7 +973,7 @@ Namespace Global.ASP
             ' A flag is only ever set to True, never cleared. Duplicate option rows have no
             ' effect, and codes with no Case are ignored.
             While Not (icConexionQuery.EOF)
-                Select Case icConexionQuery("opcion").value
+                Select Case If(IsDBNull(icConexionQuery("opcion").value), 0, icConexionQuery("opcion").value)
                     Case 11
                         permiso_baja = True
                     Case 12
@@ -1101,7 +1102,9 @@ Namespace Global.ASP
 
             ' The connection closes before any menu script is written. Every menu decision below
             ' uses only the flags and session values read above.
+            Finally
             iConn.close()
+            End Try
             ' This resource block opens the menu script. Each If below adds one aI(...) item to
             ' the menuname block currently open, so the writes must stay in this order.
             Me.WriteUTF8ResourceString(__w, 20043, 3100, True)
