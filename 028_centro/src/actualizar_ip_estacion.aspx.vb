@@ -127,6 +127,7 @@ Public Class actualizar_ip_estacion
             cmd.ExecuteNonQuery()
         Catch
             tr.Rollback()
+            cnn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=1300&error=" + Err.Description + "&sql=" + strSql)
         End Try
 
