@@ -60,12 +60,14 @@ Partial Class consulta_centro
         ' user's nickname.
         Select Case objCheckPermiso.Permiso(Application("Conexion"), Session("idenvalidar"), 113)
             Case 0
+                MyConnection.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + _
                 Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Consulta Estacion de Servicio"
                 Session("mensaje3") = "Opcion: Consulta Estacion de Serv"
+                MyConnection.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
             Case 1
 
@@ -75,6 +77,7 @@ Partial Class consulta_centro
                 Session("mensaje1") = "Usuario Suspendido"
                 Session("mensaje2") = "Pongase en Contacto con"
                 Session("mensaje3") = "el Administrador del Sistema"
+                MyConnection.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
         End Select
 
@@ -118,6 +121,7 @@ Partial Class consulta_centro
                 MyDataReader.Close()
 
             Catch ex As Exception
+                MyConnection.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=18&ref=" + numEs + _
                     "&error=" + Err.Description + "&sql=" + sqltxt)
             End Try
