@@ -584,7 +584,7 @@ Namespace Global.ASP
             ctrl.ID = "VRazonSocial"
             ctrl.ErrorMessage = "Error"
             ctrl.ControlToValidate = "CDescripcion"
-            ctrl.ValidationExpression = "([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+            ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
             Return ctrl
         End Function
 
