@@ -1430,6 +1430,7 @@ Namespace Global.ASP
             ' The connection string is read from application state under ConexionAsp.
             conexion.ConnectionString = Application("ConexionAsp")
             conexion.Open()
+            Try
             ' Doubling single quotes keeps an identifier containing an apostrophe inside the SQL
             ' string literal.
             sql = "select * from Tusuarios left outer join TOpcionesAut on Tusuarios.numusuario=TopcionesAut.numusuario where identificador='" & Replace(CStr(identificador), "'", "''") & "'"
@@ -1442,7 +1443,7 @@ Namespace Global.ASP
                 ' repeated code just sets the same flag again, so row order does not matter. A
                 ' flag never set stays Nothing, and every later test against True or False treats
                 ' Nothing as False.
-                Select Case rsOpciones("opcion").value
+                Select Case If(IsDBNull(rsOpciones("opcion").value), 0, rsOpciones("opcion").value)
                     Case 11
                         bajaEmpresa = True
                     Case 12
@@ -1558,7 +1559,9 @@ Namespace Global.ASP
             End If
             ' All permission flags and configuration values are read before the connection closes.
             ' Nothing below touches the database.
-            conexion.close()
+            Finally
+                conexion.close()
+            End Try
             ' This slice runs from 1177 to 4277. The items written next are followed by a closing
             ' brace at the next unconditional write, so this slice has to end inside an open menu
             ' block.
