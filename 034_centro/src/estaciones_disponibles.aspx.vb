@@ -127,6 +127,8 @@ Public Class estaciones_disponibles
             reader.Close()
 
         Catch
+            If Not reader Is Nothing Then reader.Close()
+            connection.Close()
             Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, StrConsulta))
         End Try
 
