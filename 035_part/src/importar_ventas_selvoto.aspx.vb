@@ -91,8 +91,9 @@ Public Class jalvero_operacion_importarmovimientos_importar_ventas_selvoto
                 ddEstacion.DataSource = RSe
                 ddEstacion.DataBind()
             Catch
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + CadSQL)
             Finally
-                RSe.Close()
+                If RSe IsNot Nothing Then RSe.Close()
                 Cnn.Close()
             End Try
             If Session("NumEsIMP") <> "" Then
@@ -130,7 +131,7 @@ Public Class jalvero_operacion_importarmovimientos_importar_ventas_selvoto
             IPMaquinaEstacion = RSe.Item("DirIPConexion")
         Catch
         Finally
-            RSe.Close()
+            If RSe IsNot Nothing Then RSe.Close()
             Cnn.Close()
         End Try
 
@@ -138,7 +139,8 @@ Public Class jalvero_operacion_importarmovimientos_importar_ventas_selvoto
         ' Date and time text are joined and parsed by CDate under the current culture, e.g.
         ' "05/03/2024 14:30".
         Dim FechaInicialRemota As Date = CDate(CFechaInicial.Value + " " + centro.Fechas.Hora5(CHoraInicial.Text))
-        Dim FechaFinalRemota As Date = CDate(CFechaInicial.Value + " " + centro.Fechas.Hora5(CHoraInicial.Text))
+        Dim FechaFinalRemota As Date = FechaInicialRemota
+        If CFechaFinal.Value <> "" Then FechaFinalRemota = CDate(CFechaFinal.Value + " " + centro.Fechas.Hora5(CHoraFinal.Text))
     End Sub
 
     ''' <summary>
