@@ -45,7 +45,7 @@ Partial Class listar_estaciones_usuarios
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje4") = ""
-                ' An "opcion" outside 1–4 falls through without redirecting.
+                ' An "opcion" outside 1–4 also redirects, with a general message.
                 Select Case Request("opcion")
                     Case 1
                         Session("mensaje2") = "Privilegio Denegado: Baja Usuario de Estacion"
@@ -61,6 +61,10 @@ Partial Class listar_estaciones_usuarios
                         Response.Redirect("/centro/selvoto.asp?mensaje=1")
                     Case 4
                         Session("mensaje2") = "Privilegio Denegado: Suspender/Activar Usuario de Estacion"
+                        Session("mensaje3") = "Opcion: Editar Estacion de Serv"
+                        Response.Redirect("/centro/selvoto.asp?mensaje=1")
+                    Case Else
+                        Session("mensaje2") = "Privilegio Denegado"
                         Session("mensaje3") = "Opcion: Editar Estacion de Serv"
                         Response.Redirect("/centro/selvoto.asp?mensaje=1")
                 End Select
