@@ -56,6 +56,10 @@ Public Class listar_solo_usuariosestaciones
                         Session("mensaje2") = "Privilegio Denegado: Suspender/Activar Usuario de Estacion"
                         Session("mensaje3") = "Opcion: Editar Estacion de Serv"
                         Response.Redirect("/centro/selvoto.asp?mensaje=1")
+                    Case Else
+                        Session("mensaje2") = "Privilegio Denegado: Usuario de Estacion"
+                        Session("mensaje3") = "Opcion: Editar Estacion de Serv"
+                        Response.Redirect("/centro/selvoto.asp?mensaje=1")
 
                 End Select
 
@@ -85,7 +89,7 @@ Public Class listar_solo_usuariosestaciones
 
         End Select
         If Not (Me.Page.IsPostBack) Then
-            If Session("CBusqueda2") <> "2" Then
+            If Session("CBusqueda2") <> "" Then
                 Me.CBusqueda2.Text = Session("CBusqueda2")
             End If
             sql = "Select NumUsuarioRemoto, NumEs, EstadoOper, SobreNombre, Nombre, " _
@@ -266,6 +270,8 @@ Public Class listar_solo_usuariosestaciones
             comando.ExecuteNonQuery()
 
         Catch
+            myTrans.Rollback()
+            ConnectionDB.Close()
             Response.Redirect(Application("PaginaError") + "?back=-2&err=201&ref=" + CNumUsuarioRemoto.Text.ToString + "&error=" + Err.Description + "&sql=" + sql)
 
         End Try
@@ -287,6 +293,8 @@ Public Class listar_solo_usuariosestaciones
             comando.ExecuteNonQuery()
 
         Catch
+            myTrans.Rollback()
+            ConnectionDB.Close()
             Response.Redirect(Application("PaginaError") + "?back=-2&err=118&ref=Baja de Usuario Remoto: " + CNombre.Text + "&error=" + Err.Description + "&sql=" + sql)
 
         End Try
@@ -375,6 +383,7 @@ Public Class listar_solo_usuariosestaciones
 
         Catch
             myTrans.Rollback()
+            ConnectionDB.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=" + Salidabd.ToString + "&ref=" + Me.CNumUsuarioRemoto.Text + "&error=" + Err.Description + "&sql=" + sql)
 
         End Try
@@ -390,6 +399,7 @@ Public Class listar_solo_usuariosestaciones
 
         Catch
             myTrans.Rollback()
+            ConnectionDB.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=118&ref=Suspender o Activar de Usuario Remoto: " + CNombre.Text + "&error=" + Err.Description + "&sql=" + Accion)
 
         End Try
