@@ -112,6 +112,10 @@ Public Class listar_usuariosestaciones
                         Session("mensaje2") = "Privilegio Denegado: Suspender/Activar Usuario de Estacion"
                         Session("mensaje3") = "Opcion: Editar Estacion de Serv"
                         Response.Redirect("/centro/selvoto.asp?mensaje=1")
+                    Case Else
+                        Session("mensaje2") = "Privilegio Denegado: Usuario de Estacion"
+                        Session("mensaje3") = "Opcion: Editar Estacion de Serv"
+                        Response.Redirect("/centro/selvoto.asp?mensaje=1")
                 End Select
             Case 1
                 LUsuario.Text = Privilegio.SobreNombre
@@ -331,6 +335,8 @@ Public Class listar_usuariosestaciones
             CnOperacion.CommandText = LsSql
             CnOperacion.ExecuteNonQuery()
         Catch
+            LoTransaccion.Rollback()
+            CnAbrir.Close()
             Response.Redirect(Application("PaginaError") & "?back=-2&err=201&ref=" & CNumUsuarioRemoto.Text.ToString() & "&error=" & Err.Description & "&sql=" & LsSql)
         End Try
 
@@ -345,6 +351,8 @@ Public Class listar_usuariosestaciones
             CnOperacion.CommandText = LsSql
             CnOperacion.ExecuteNonQuery()
         Catch
+            LoTransaccion.Rollback()
+            CnAbrir.Close()
             Response.Redirect(Application("PaginaError") & "?back=-2&err=118&ref=Baja de Usuario Remoto: " & CNombre.Text & "&error=" & Err.Description & "&sql=" & LsSql)
         End Try
 
@@ -429,6 +437,7 @@ Public Class listar_usuariosestaciones
             Mensaje.alert(LsMensaje)
         Catch
             LoTransaccion.Rollback()
+            CnAbrir.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=" & LnCodErr.ToString & "&ref=" & CNumUsuarioRemoto.Text & "&error=" & Err.Description & "&sql=" & LsUpdate)
         End Try
 
@@ -437,6 +446,7 @@ Public Class listar_usuariosestaciones
             CnOperacion.ExecuteNonQuery()
         Catch
             LoTransaccion.Rollback()
+            CnAbrir.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=118&ref=Suspender o Activar de Usuario Remoto: " & CNombre.Text & "&error=" & Err.Description & "&sql=" & LsBitacora)
         End Try
 
