@@ -78,6 +78,7 @@ Public Class modifica_usuarioestacion
                 Me.CEstadoOper.DataSource = objds.Tables("TTEstadoOper").DefaultView
                 Me.CEstadoOper.DataBind()
             Catch
+                ConexionPuntoVenta.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=22&error=" + Err.Description + "&sql=" + sql)
             End Try
 
@@ -119,7 +120,7 @@ Public Class modifica_usuarioestacion
             Catch
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=164&ref=" + Me.CNumUsuario.Text + "&error=" + Err.Description + "&sql=" + sql)
             Finally
-                objdr.Close()
+                If Not objdr Is Nothing Then objdr.Close()
                 ConexionPuntoVenta.Close()
             End Try
         End If
@@ -182,6 +183,7 @@ Public Class modifica_usuarioestacion
             objcmd.ExecuteNonQuery()
         Catch
             Transaccion.Rollback()
+            ConexionPuntoVenta.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=1304&ref=" + Me.CNumUsuario.Text + "&error=" + Err.Description + "&sql=" + sql)
         End Try
 
@@ -201,6 +203,7 @@ Public Class modifica_usuarioestacion
             objcmd.ExecuteNonQuery()
         Catch
             Transaccion.Rollback()
+            ConexionPuntoVenta.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=118&ref=Modificar Usuario Remoto: " + Me.CNombre.Text + "&error=" + Err.Description + "&sql=" + sql)
         End Try
         Try
