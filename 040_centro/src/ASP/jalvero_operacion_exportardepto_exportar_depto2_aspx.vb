@@ -814,6 +814,7 @@ Namespace Global.ASP
             ' outlives the request.
             Conn.ConnectionString = Application("ConexionAsp")
             Conn.Open()
+            Try
             ' Single quotes in the session value are doubled so it stays inside the SQL literal,
             ' for example a'b becomes a''b. Convert.ToString turns a missing session value into an
             ' empty string, so the query still runs. No matching user then means no rows and no
@@ -825,7 +826,7 @@ Namespace Global.ASP
                 ' Each row carries one option code, and each known code sets one flag. Unknown
                 ' codes are ignored, and a repeated code just sets the same flag again. Rows can
                 ' arrive in any order because the flags only ever go from unset to True.
-                Select Case rsmm("opcion").value
+                Select Case If(IsDBNull(rsmm("opcion").value), 0, rsmm("opcion").value)
                     Case 11
                         bajaempre = True
                     Case 12
@@ -942,7 +943,9 @@ Namespace Global.ASP
                 Adm = False
             End If
             'cargar menu de superior
-            Conn.close()
+            Finally
+                Conn.close()
+            End Try
             ' Everything after the permission load is written in a fixed order: a slice of fixed
             ' text, then each menu entry whose flag is set. The flags must therefore be final
             ' before this line. A flag left unset is Nothing, and Nothing = True is False, so

@@ -20,10 +20,11 @@ Dim Conn
 	rsfacelec = CreateObject("Adodb.recordset")
 	Conn.ConnectionString = Application("ConexionAsp")
 	Conn.Open()
+	Try
 	sqlmm="select * from Tusuarios left outer join TOpcionesAut on Tusuarios.numusuario=TopcionesAut.numusuario where identificador='" & Replace(Convert.ToString(identificador), "'", "''") & "'"
 	rsmm.Open(sqlmm,conn,2,3)
 	while not (rsmm.eof)
-		select case rsmm("opcion").value
+		select case If(IsDBNull(rsmm("opcion").value), 0, rsmm("opcion").value)
 			case 11
 				bajaempre=true
 			case 12
@@ -128,7 +129,9 @@ Dim Conn
 		Adm=false
 	end if
 	'cargar menu de superior
-	conn.close
+	Finally
+		conn.close
+	End Try
 %>
 <!--#include file="../../../comunes/menu_arriba.asp"-->
 <!--#include file="../../../comunes/arriba.asp"-->
