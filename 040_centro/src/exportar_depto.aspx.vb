@@ -96,6 +96,7 @@ Public Class exportar_depto
                 Me.CNumEs.DataSource = Dr
                 Me.CNumEs.DataBind()
             Catch
+                lblMensaje.Text = "No se pudo cargar la lista de estaciones: " & Err.Description
             End Try
         End If
         Cnn.Close()
@@ -201,6 +202,8 @@ Public Class exportar_depto
             Me.DatosConductores.DataBind()
         Catch
             Response.Redirect(Application("PaginaError") & "?back=-1&err=32&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Qy))
+        Finally
+            Cnn.Close()
         End Try
         Cnn.Close()
 
@@ -232,6 +235,8 @@ Public Class exportar_depto
             Me.DatosVehiculos.DataBind()
         Catch
             Response.Redirect(Application("PaginaError") & "?back=-1&err=33&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Qy))
+        Finally
+            Cnn.Close()
         End Try
         Cnn.Close()
 
@@ -264,6 +269,7 @@ Public Class exportar_depto
         Dim archivo As String
         Dim archivo0 As String
         Dim Dr As SqlClient.SqlDataReader
+        Dim f As Object = Nothing
 
         Dim St As String = Application("Conexion")
 
@@ -310,7 +316,7 @@ Public Class exportar_depto
             fso = CreateObject("Scripting.FileSystemObject")
             ' Crea el archivo y devuelve un objeto TextStream
             ' para escribir en el archivo.
-            Dim f As Object = fso.CreateTextFile(Server.MapPath(archivo0))
+            f = fso.CreateTextFile(Server.MapPath(archivo0))
 
             'Cabecera de Archivo 
             Dim Dato As String = Me.CSiglas.Text.Trim() & "-" & Me.DeptoOrigen.SelectedItem.Text.Trim
@@ -384,7 +390,9 @@ Public Class exportar_depto
             Dr.Close()
             f.close()
         Catch
+            If Not f Is Nothing Then f.close()
             Tr.Rollback()
+            Cnn.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=1103&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Qy))
         End Try
 
@@ -403,6 +411,7 @@ Public Class exportar_depto
                 Cmd.ExecuteNonQuery()
             Catch
                 Tr.Rollback()
+                Cnn.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Qy))
             End Try
             Try
@@ -415,6 +424,7 @@ Public Class exportar_depto
                 Cmd.ExecuteNonQuery()
             Catch
                 Tr.Rollback()
+                Cnn.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=400&ref=Movimientos de los Conductores del Departamento&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Qy))
             End Try
         End If
@@ -430,6 +440,7 @@ Public Class exportar_depto
             Cmd.ExecuteNonQuery()
         Catch
             Tr.Rollback()
+            Cnn.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=118&ref=Transferencia de Departamento&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Qy))
         End Try
 
