@@ -120,7 +120,10 @@ Partial Class exportar_depto2
             cmd.Parameters.AddWithValue("@NumEmpresa", EmpresaOrigen.SelectedItem.Value)
             cmd.CommandText = strSQL
             objResultado = cmd.ExecuteReader
-            objResultado.Read()
+            If Not objResultado.Read() Then
+                objResultado.Close()
+                Exit Sub
+            End If
             CSiglas.Text = objResultado("Siglas")
             LRazonSocial.Text = objResultado("RazonSocial")
             LSiglas.Text = objResultado("Siglas")
@@ -368,6 +371,8 @@ Partial Class exportar_depto2
             tf.close()
         Catch
             miTrans.Rollback()
+            If tf IsNot Nothing Then tf.close()
+            Conn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=1103&error=" + Codificar.QuitarCambioDeLinea(Err.Description, strSQL))
         End Try
         '*********************** 2. "QUITA" LOS IDENTIFICADORES  ******************************************************************
@@ -389,6 +394,7 @@ Partial Class exportar_depto2
                 cmd.ExecuteNonQuery()
             Catch
                 miTrans.Rollback()
+                Conn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, strSQL))
             End Try
         '*********************** 3. ACTULIZA IDENTIFICADOR "00000000..." A LOS CONDUCTORES ******************************************************** 
@@ -399,6 +405,7 @@ Partial Class exportar_depto2
                 cmd.ExecuteNonQuery()
             Catch
                 miTrans.Rollback()
+                Conn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=400&ref=Movimientos de los Conductores del Departamento&error=" + Codificar.QuitarCambioDeLinea(Err.Description, strSQL))
             End Try
         End If
@@ -412,6 +419,7 @@ Partial Class exportar_depto2
             cmd.ExecuteNonQuery()
         Catch
             miTrans.Rollback()
+            Conn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=118&ref=Transferencia de Departamento&error=" + Codificar.QuitarCambioDeLinea(Err.Description, strSQL))
         End Try
         Try
