@@ -70,6 +70,8 @@ Partial Class facturacion_mantenimiento_facturas_enviar_factura_email
                 readerErp.Close()
                 System.Threading.Thread.Sleep(1000)
             Catch ex As Exception
+                connErp.Close()
+                connErp = Nothing
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + centro.Codificar.QuitarCambioDeLinea(Err.Description, strSql))
             End Try
         Loop
@@ -80,17 +82,17 @@ Continuar:
         Select Case Request("tipobusqueda")
             Case "1"
                 Response.Redirect("/centro/facturacion/mantenimiento_facturas/listar_facturas.aspx" & _
-                          "?NombreArchivoFacturaElectronica=" & NombreArchivoFacturaElectronica & _
-                          "&NumEmpresa=" & Request("NumEmpresa"))
+                          "?NombreArchivoFacturaElectronica=" & Server.UrlEncode(NombreArchivoFacturaElectronica) & _
+                          "&NumEmpresa=" & Server.UrlEncode(Request("NumEmpresa")))
             Case "2"
                 Response.Redirect("/centro/facturacion/mantenimiento_facturas/listar_solo_facturas.aspx" & _
-                          "?NombreArchivoFacturaElectronica=" & NombreArchivoFacturaElectronica & _
-                          "&FacturaInicial=" & Request("FacturaInicial") & _
-                          "&FacturaFinal=" & Request("FacturaFinal"))
+                          "?NombreArchivoFacturaElectronica=" & Server.UrlEncode(NombreArchivoFacturaElectronica) & _
+                          "&FacturaInicial=" & Server.UrlEncode(Request("FacturaInicial")) & _
+                          "&FacturaFinal=" & Server.UrlEncode(Request("FacturaFinal")))
             Case "3"
                 Response.Redirect("/centro/facturacion/mantenimiento_facturas/listar_solo_facturas_adeudo.aspx" & _
-                          "?NombreArchivoFacturaElectronica=" & NombreArchivoFacturaElectronica & _
-                          "&Adeudo=" & Request("Adeudo"))
+                          "?NombreArchivoFacturaElectronica=" & Server.UrlEncode(NombreArchivoFacturaElectronica) & _
+                          "&Adeudo=" & Server.UrlEncode(Request("Adeudo")))
         End Select
     End Sub
 End Class
