@@ -81,6 +81,7 @@ Public Class listar_facturas
         End Try
 
         Try
+        Try
             sql = "Select NumCentro From TEstacionesTrabajo Where Identificador = @Identificador"
             comando.CommandText = sql
             comando.Parameters.Clear()
@@ -90,6 +91,9 @@ Public Class listar_facturas
             CNumCentro.Text = Rs("NumCentro")
             Rs.Close()
         Catch
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + sql)
+        Finally
+            If Rs IsNot Nothing Then Rs.Close()
         End Try
 
         ''--------------------------------------------
@@ -277,7 +281,9 @@ Public Class listar_facturas
             End If
         End If
 
-        conexion.Close()
+        Finally
+            conexion.Close()
+        End Try
 
     End Sub
 
