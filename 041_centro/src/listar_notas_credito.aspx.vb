@@ -83,6 +83,7 @@ Partial Class facturacion_mantenimiento_facturas_listar_notas_credito
             CNumEs.Text = Lector("NumEs")
             Lector.Close()
         Catch
+            If Lector IsNot Nothing AndAlso Not Lector.IsClosed Then Lector.Close()
         End Try
 
         Sql = "Select Opcion, NumUsuario From TOpcionesAut " &
@@ -193,7 +194,7 @@ Partial Class facturacion_mantenimiento_facturas_listar_notas_credito
             CNumSerieNC.SelectedIndex = CNumSerieNC.Items.IndexOf(CNumSerieNC.Items.FindByValue(Session("NumSerieNC")))
         End If
 
-        If Request("ReactivarTransaccion") = "1" Then
+        If Not Page.IsPostBack AndAlso Request("ReactivarTransaccion") = "1" Then
             Dim NumFactura As Integer
             Dim NumSerie As Integer
             Dim NumTransaccion As Integer
