@@ -184,6 +184,7 @@ Partial Class listar_solo_facturas_adeudo
         End Try
 
         Try
+        Try
             '******* SE OBTIENE EL NUM DE CENTRO CON EL IDENTIFICADOR DEL AUX
             Sql = "Select NumCentro From TEstacionesTrabajo Where Identificador = @Identificador"
             dbcomm.CommandText = Sql
@@ -194,6 +195,7 @@ Partial Class listar_solo_facturas_adeudo
             CNumCentro.Text = dbreader.Item("NumCentro")
             dbreader.Close()
         Catch
+            If dbreader IsNot Nothing AndAlso Not dbreader.IsClosed Then dbreader.Close()
         End Try
 
         ' *************** FIN N . C. **************
@@ -265,7 +267,9 @@ Partial Class listar_solo_facturas_adeudo
             DoDataBind(Sql, True)
         End If
 
+        Finally
         dbconn.Close()
+        End Try
 
     End Sub
 
