@@ -1943,10 +1943,11 @@ Namespace ASP
             rsConfiguracion = CreateObject("Adodb.recordset")
             conexion.ConnectionString = Application("ConexionAsp")
             conexion.Open()
+            Try
             sql = "select * from Tusuarios left outer join TOpcionesAut on Tusuarios.numusuario=TopcionesAut.numusuario where identificador='" & Replace(CStr(identificador), "'", "''") & "'"
             rsOpciones.Open(sql, conexion, 2, 3)
             Do While Not rsOpciones.EOF
-                Select Case rsOpciones("opcion").value
+                Select Case If(IsDBNull(rsOpciones("opcion").value), 0, rsOpciones("opcion").value)
                     Case 11
                         BajaEmpresa = True
                     Case 12
@@ -2047,7 +2048,9 @@ Namespace ASP
             If ManejoProductos = False And TransferirDepto = False And Depuracion = False Then
                 Administracion = False
             End If
-            conexion.close()
+            Finally
+                conexion.close()
+            End Try
             Me.WriteUTF8ResourceString(__w, 3412, 3100, True)
             If ModificaEmpresa = True Then
                 __w.Write(vbCrLf & "        aI(""text=Alta;url=/centro/empresas/alta_empresa.aspx;"");" & vbCrLf & "        ")
