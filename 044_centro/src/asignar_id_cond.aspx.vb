@@ -49,11 +49,13 @@ Partial Class asignar_id_cond
         '32 = Asignar ID Conductores/Vehiculos
         Select Case ClsSelvoto.Permiso(Application("Conexion"), Session("idenvalidar"), 32)
             Case 0
+                ConexiónSQL.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description)
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Asignar ID a Conductores y Vehiculos"
                 Session("mensaje3") = "Opcion: Editar Conductor/Vehiculo"
+                ConexiónSQL.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
             Case 1
                 Me.LUsuario.Text = ClsSelvoto.SobreNombre
@@ -62,6 +64,7 @@ Partial Class asignar_id_cond
                 Session("mensaje1") = "Usuario Suspendido"
                 Session("mensaje2") = "Pongase en Contacto con"
                 Session("mensaje3") = "el Administrador del Sistema"
+                ConexiónSQL.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
         End Select
 
@@ -98,6 +101,8 @@ Partial Class asignar_id_cond
                 LRFC.Text = Lector("RFC")
                 Lector.Close()
             Catch
+                If Not Lector Is Nothing Then Lector.Close()
+                ConexiónSQL.Close()
                 Response.Redirect("/centro/jalvero/administracion/asignar_id_cond_vehi/listar_empresas_asignar_id_cond_vehi.aspx")
 
             End Try
@@ -151,6 +156,8 @@ Partial Class asignar_id_cond
             IdentificadorBD = Lector("Identificador")
         Catch
             Lector.Close()
+            Transacción.Rollback()
+            ConexiónSQL.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=161&ref=" & CNumConductor.Text & "&ref2=Probablemente haya sido Borrado" & "&error=" & Err.Description & "&sql=" & SQL)
         End Try
         Lector.Close()
@@ -166,6 +173,9 @@ Partial Class asignar_id_cond
                 SQL = Lector("Identificador")
                 Lector.Close()
             Catch
+                Lector.Close()
+                Transacción.Rollback()
+                ConexiónSQL.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=359&ref=" & CIdentificador.Text & "&error=" & Err.Description & "&sql=" & SQL)
             End Try
 
@@ -175,15 +185,18 @@ Partial Class asignar_id_cond
                 Comando.ExecuteNonQuery()
             Catch
                 Transacción.Rollback()
+                ConexiónSQL.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=371&ref=" & CIdentificador.Text & "&error=" & Err.Description & "&sql=" & SQL)
             End Try
 
             Try
+                Comando.Parameters("@IdentificadorAnt").Value = IdentificadorBD
                 Comando.CommandText = "Update TIdentificadores set NumProp = 0, TLocalizacionId = @Localizacion " & _
                                         "Where Identificador = @IdentificadorAnt and Identificador <> '0000000000000000'"
                 Comando.ExecuteNonQuery()
             Catch
                 Transacción.Rollback()
+                ConexiónSQL.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=374&ref=" & CIdentificadorAnt.Value & "&ref2=" & CLocalizacion.Value & "&error=" & Err.Description & "&sql=" & SQL)
             End Try
         End If
@@ -199,6 +212,7 @@ Partial Class asignar_id_cond
             Comando.ExecuteNonQuery()
         Catch
             Transacción.Rollback()
+            ConexiónSQL.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=242&ref=" & CNumConductor.Text & "&error=" & Err.Description & "&sql=" & SQL)
         End Try
 
@@ -209,6 +223,7 @@ Partial Class asignar_id_cond
             Comando.ExecuteNonQuery()
         Catch
             Transacción.Rollback()
+            ConexiónSQL.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=118&ref=error=" & Err.Description & "&sql=" & SQL)
         End Try
 
@@ -251,6 +266,7 @@ Partial Class asignar_id_cond
             Comando.Parameters.AddWithValue("@NumConductor", Me.CNumConductor.Text)
             Comando.ExecuteNonQuery()
         Catch
+            Response.Redirect(Application("PaginaError") & "?back=-1&err=242&ref=" & Me.CNumConductor.Text & "&error=" & Err.Description & "&sql=" & SQL)
         Finally
             ConexiónSQL.Close()
         End Try
