@@ -40,11 +40,13 @@ Partial Class asignar_id_vehi
         Dim objSelvoto As New ClassSelvoto
         Select Case objSelvoto.Permiso(Application("Conexion"), Session("idenvalidar"), 32)
             Case 0
+                If Cn IsNot Nothing Then Cn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Asignar ID a Conductores y Vehiculos"
                 Session("mensaje3") = "Opcion: Editar Conductor/Vehiculo"
+                If Cn IsNot Nothing Then Cn.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
             Case 1
                 LUsuario.Text = objSelvoto.SobreNombre
@@ -53,6 +55,7 @@ Partial Class asignar_id_vehi
                 Session("mensaje1") = "Usuario Suspendido"
                 Session("mensaje2") = "Pongase en Contacto con"
                 Session("mensaje3") = "el Administrador del Sistema"
+                If Cn IsNot Nothing Then Cn.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
         End Select
         If Not Page.IsPostBack Then
@@ -77,6 +80,8 @@ Partial Class asignar_id_vehi
                 LRFC.Text = dr("RFC")
                 dr.Close()
             Catch
+                If dr IsNot Nothing Then dr.Close()
+                If Cn IsNot Nothing Then Cn.Close()
                 Response.Redirect("/centro/jalvero/administracion/asignar_id_cond_vehi/listar_empresas_asignar_id_cond_vehi.aspx")
             End Try
         End If
@@ -118,6 +123,8 @@ Partial Class asignar_id_vehi
             Identificador = dr("Identificador")
         Catch
             If dr IsNot Nothing Then dr.Close()
+            trans.Rollback()
+            Cn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=162&ref=" + CNumVehiculo.Text + "&ref2=Probablemente haya sido Borrado&error=" + Err.Description + "&sql=" + Sql)
         End Try
         dr.Close()
@@ -132,6 +139,9 @@ Partial Class asignar_id_vehi
                 Sql = dr("Identificador")
                 dr.Close()
             Catch
+                If dr IsNot Nothing Then dr.Close()
+                trans.Rollback()
+                Cn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=359&ref=" + CIdentificador.Text + "&error=" + Err.Description + "&sql=" + Sql)
             End Try
             Try
@@ -142,6 +152,7 @@ Partial Class asignar_id_vehi
                 Cmd.ExecuteNonQuery()
             Catch
                 trans.Rollback()
+                Cn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=371&ref=" + CIdentificador.Text + "&error=" + Err.Description + "&sql=" + Sql)
             End Try
             Try
@@ -152,6 +163,7 @@ Partial Class asignar_id_vehi
                 Cmd.ExecuteNonQuery()
             Catch
                 trans.Rollback()
+                Cn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=374&ref=" + CIdentificadorAnt.Value + "&ref2=" + CLocalizacion.Value + "&error=" + Err.Description + "&sql=" + Sql)
             End Try
         End If
@@ -165,6 +177,7 @@ Partial Class asignar_id_vehi
             Cmd.ExecuteNonQuery()
         Catch
             trans.Rollback()
+            Cn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=242&ref=" + CNumVehiculo.Text + "&error=" + Err.Description + "&sql=" + Sql)
         End Try
         Try
@@ -178,6 +191,7 @@ Partial Class asignar_id_vehi
             Cmd.ExecuteNonQuery()
         Catch
             trans.Rollback()
+            Cn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=118&ref=error=" + Err.Description + "&sql=" + Sql)
         End Try
         Try
@@ -213,6 +227,7 @@ Partial Class asignar_id_vehi
             Cmd.Parameters.AddWithValue("@NumVehiculo", CNumVehiculo.Text)
             Cmd.ExecuteNonQuery()
         Catch
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=242&ref=" + CNumVehiculo.Text + "&error=" + Err.Description + "&sql=" + Sql)
         Finally
             Cn.Close()
         End Try
