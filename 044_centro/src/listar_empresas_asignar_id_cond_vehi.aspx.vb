@@ -28,7 +28,7 @@ Partial Class listar_empresas_asignar_id_cond_vehi
             Session("idenvalidar") = Identificador.ObtenerIdentificador(Application("Conexion"), Session("IDSession"), Session("idenvalidar"), Request("idenvalidar2"), 1)
             idenvalidar.Value = Session("idenvalidar")
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=1100&error=" + Err.Description)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=1100&error=" + Server.UrlEncode(Err.Description))
         End Try
 
         'Declaración de la Clase Permiso
@@ -38,7 +38,7 @@ Partial Class listar_empresas_asignar_id_cond_vehi
 		' loading with the user labels left empty.
 		Select Case oPermisos.Permiso(Application("Conexion"), Session("idenvalidar"), 32)
 			Case 0 ' Error de Conexión 
-				Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
+				Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Server.UrlEncode(Err.Description))
 			Case -1		'Acceso Denegado.
 				Session("mensaje1") = "Usuario no tiene Privilegios"
 				Session("mensaje2") = "Privilegio Denegado: Asignar ID a Conductores y Vehiculos"
@@ -107,7 +107,7 @@ Partial Class listar_empresas_asignar_id_cond_vehi
         Catch
             ' The redirect ends the response, so the query below never runs on a connection that
             ' failed to open.
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Server.UrlEncode(Err.Description))
         End Try
 
         'Generación y Ejecución de la Instrucción SQL
@@ -150,7 +150,7 @@ Partial Class listar_empresas_asignar_id_cond_vehi
 
         Catch
             ' Finally still closes the connection after this redirect.
-            Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&error=" + Err.Description + "&sql=" + Sql)
+            Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&error=" + Server.UrlEncode(Err.Description) + "&sql=" + Sql)
         Finally
             'Cerrar la conexión
             Conexion.Close()
