@@ -1558,10 +1558,11 @@ Namespace Global.ASP
             Dim CondVehiPresupuesto, Reimpresion, ReportesCentro, ReportesEmpresa, FormatosTexto, sqlstr, CondVehiSuspender, EmpresaSuspender, UsuarioSuspender, TransferirDepto
             Conexion.ConnectionString = Application("ConexionAsp")
             Conexion.Open()
+            Try
             sqlstr = "select * from Tusuarios left outer join TOpcionesAut on Tusuarios.numusuario=TopcionesAut.numusuario where identificador='" & Replace(Convert.ToString(IdSesion), "'", "''") & "'"
             Permisos.Open(sqlstr, Conexion, 2, 3)
             While Not Permisos.EOF
-                Select Case Permisos("opcion").value
+                Select Case IIf(IsDBNull(Permisos("opcion").value), 0, Permisos("opcion").value)
                     Case 11
                         EmpresaBaja = True
                     Case 12
@@ -1666,7 +1667,9 @@ Namespace Global.ASP
                 MenuAdministracion = False
             End If
 
-            Conexion.close()
+            Finally
+                Conexion.close()
+            End Try
             Me.WriteUTF8ResourceString(__w, 4725, 3100, True)
             If EmpresaAltaModif = True Then
                 __w.Write(vbCrLf & "        aI(""text=Alta;url=/centro/empresas/alta_empresa.aspx;"");" & vbCrLf & "        ")
