@@ -111,7 +111,7 @@ Partial Public Class finalizar_venta_manual
     Private Sub BtnBuscar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnBuscar.Click
         Dim iSql As String
         Dim Busqueda As String = CBusqueda.Text
-        iSql = "Select NumVentaPendiente, NumEs, TEmpresas.RazonSocial, NumPosCarga, Conductor=(Select SobreNombre From TConductores Where NumConductor = TVentasPendientes.NumConductor), Vehiculo=(Select Placas From TVehiculos Where NumVehiculo = TVentasPendientes.NumVehiculo) From TVentasPendientes Inner Join TEmpresas on TVentasPendientes.NumEmpresa = TEmpresas.NumEmpresa Where CodAut2 = '0' and (TEmpresas.RazonSocial Like @Busqueda or TEmpresas.Siglas Like @Busqueda"
+        iSql = "Select NumVentaPendiente, NumEs, TEmpresas.RazonSocial, NumPosCarga, Conductor=(Select SobreNombre From TConductores Where NumConductor = TVentasPendientes.NumConductor), Vehiculo=(Select Placas From TVehiculos Where NumVehiculo = TVentasPendientes.NumVehiculo) From TVentasPendientes Inner Join TEmpresas on TVentasPendientes.NumEmpresa = TEmpresas.NumEmpresa Where CodAut2 = '0' and NumVentaPorAutorizar > 0 and (TEmpresas.RazonSocial Like @Busqueda or TEmpresas.Siglas Like @Busqueda"
         If IsNumeric(Busqueda) Then
             iSql = iSql & " or NumEs = @NumEs) Order By NumEs, TEmpresas.RazonSocial"
         Else
