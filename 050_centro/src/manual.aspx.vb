@@ -86,6 +86,8 @@ Partial Class manualmente
             CRazonSocialES.Text = Trim(dtr.Item("RazonSocial"))
             dtr.Close()
         Catch
+            If Not dtr Is Nothing Then dtr.Close()
+            conexion.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=19&ref=" & Session("adaptador") & "&error=" & Codificar.QuitarCambioDeLinea(Err.Description, str))
         End Try
 
@@ -154,6 +156,7 @@ Partial Class manualmente
                     ' Response.Redirect ends the request here, so the audit insert and commit
                     ' never run after a failed close.
                     transaccion.Rollback()
+                    conexion.Close()
                     Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&error=" & Codificar.QuitarCambioDeLinea(Err.Description, str))
                 End Try
 
