@@ -582,6 +582,7 @@ Namespace Global.ASP
             ' here.
             conConexion.ConnectionString = Application("ConexionAsp")
             conConexion.Open()
+            Try
 
             Dim identificador As String = "" & idenvalidar
             ' The identifier is bound through the ? placeholder rather than joined into the SQL
@@ -603,7 +604,7 @@ Namespace Global.ASP
             ' change nothing. A code not listed in the cases sets no flag, and the order of the
             ' cases has no effect.
             While Not rsOpciones.EOF
-                Select Case rsOpciones("opcion").value
+                Select Case If(IsDBNull(rsOpciones("opcion").value), 0, rsOpciones("opcion").value)
                     Case 11
                         baja_empresa = True
                     Case 12
@@ -719,7 +720,9 @@ Namespace Global.ASP
 
             ' The connection is closed before any menu output. Everything written after this point
             ' depends only on the local flags.
-            conConexion.close()
+            Finally
+                conConexion.close()
+            End Try
 
             ' The script text before the company menu's items comes from the string resource at
             ' offset 12221, length 3100. The conditional aI calls that follow must stay between
