@@ -159,6 +159,7 @@ Partial Public Class factura_automatica
 
             loData.Close()
         Catch
+            loConexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + lcComandoSQL)
             Session("Regresar") = "/centro/facturacion/factura_automatica/factura_automatica.aspx?algo=2"
             Response.Redirect("/centro/facturacion/selecciona_serie.aspx")
@@ -175,6 +176,8 @@ Partial Public Class factura_automatica
             loData.Close()
         Catch
 
+        Finally
+            loData.Close()
         End Try
 
         If Not Page.IsPostBack Then
@@ -208,6 +211,7 @@ Partial Public Class factura_automatica
                 CTipoPago.SelectedIndex = 2
 
             Catch
+                loConexion.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=68&error=" + Codificar.QuitarCambioDeLinea(Err.Description, lcComandoSQL))
             Finally
                 loData.Close()
@@ -224,6 +228,7 @@ Partial Public Class factura_automatica
 
         CIVA.Text = Facturas.DameIVA(Application("Conexion"), CFechaEmision.Value)
         If CInt(CIVA.Text) < 0 Then
+            loConexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea("No se pudo obtener el valor del IVA", ""))
         End If
 
@@ -308,15 +313,16 @@ Partial Public Class factura_automatica
 
                 If Left(lcResultado, 2) = "01" Or Left(lcResultado, 7) = "MENSAJE" Then
                     lcMensajeFE = "MENSAJE " & Right(lcResultado, lcResultado.Length - 2)
-                    lcConstancia &= ""
+                    lcConstancia &= "<script>window.open('/centro/comunes/mensajes.asp?mensaje1=Mensaje Facturacion Electronica&Mensaje2=" & _
+                                    lcMensajeFE & "','Mensaje','scrollbars=yes,resizable=no,width=350,height=290,left=150,top=150;');</script>"
                 End If
 
                 If lcResultado <> "-1" Then
-                    lcFacturas &= lcResultado
-
-                    If liRow < DatosFacturas.Items.Count Then
+                    If lcFacturas <> "" Then
                         lcFacturas &= vbCrLf
                     End If
+
+                    lcFacturas &= lcResultado
                 End If
             End If
         Next
@@ -379,6 +385,7 @@ Partial Public Class factura_automatica
         'Obtener IVA
         CIVA.Text = Facturas.DameIVA(Application("Conexion"), CFechaEmision.Value)
         If CInt(CIVA.Text) < 0 Then
+            loConexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea("No se pudo obtener el valor del IVA", ""))
         End If
 
@@ -402,6 +409,7 @@ Partial Public Class factura_automatica
             loData.Close()
         Catch
             loTransaccion.Rollback()
+            loConexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + Codificar.QuitarCambioDeLinea(Err.Description, lcComandoSQL))
         End Try
         Try
@@ -417,6 +425,7 @@ Partial Public Class factura_automatica
             loComando.ExecuteNonQuery()
         Catch
             loTransaccion.Rollback()
+            loConexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, ""))
         End Try
 
@@ -439,7 +448,13 @@ Partial Public Class factura_automatica
                         FormatCurrency(lnCargos) & " "
 
             loComando.CommandText = lcComandoSQL
-            loComando.ExecuteNonQuery()
+            Try
+                loComando.ExecuteNonQuery()
+            Catch
+                loTransaccion.Rollback()
+                loConexion.Close()
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + lcComandoSQL)
+            End Try
 
             llHayArticulos = 1
 
@@ -461,6 +476,7 @@ Partial Public Class factura_automatica
             loComando.ExecuteNonQuery()
         Catch
             loTransaccion.Rollback()
+            loConexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=404&error=" + Err.Description + "&sql=" + lcComandoSQL)
         End Try
 
@@ -485,6 +501,7 @@ Partial Public Class factura_automatica
             loComando.ExecuteNonQuery()
         Catch
             loTransaccion.Rollback()
+            loConexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=34&ref=" + NumEmpresa.ToString + "&error=" + Err.Description + "&sql=" + lcComandoSQL)
         Finally
             loData.Close()
@@ -503,6 +520,7 @@ Partial Public Class factura_automatica
             DataGridAux.DataBind()
 
         Catch
+            loConexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=2&error=" + Err.Description + _
                     "&sql=" + lcComandoSQL)
         Finally
@@ -535,7 +553,8 @@ Partial Public Class factura_automatica
 
             Catch
                 loTransaccion.Rollback()
-
+                loConexion.Close()
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + lcComandoSQL)
             End Try
         Next
 
@@ -552,6 +571,7 @@ Partial Public Class factura_automatica
             loComando.ExecuteNonQuery()
         Catch
             loTransaccion.Rollback()
+            loConexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=404&error=" + Err.Description + "&sql=" + lcComandoSQL)
         End Try
 
@@ -588,6 +608,7 @@ Partial Public Class factura_automatica
             loComando.ExecuteNonQuery()
         Catch
             loTransaccion.Rollback()
+            loConexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=122&error=" + Err.Description + "&sql=" + lcComandoSQL)
         End Try
 
@@ -601,6 +622,8 @@ Partial Public Class factura_automatica
         Catch
 
             loTransaccion.Rollback()
+            loConexion.Close()
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + lcComandoSQL)
         End Try
 
         Try
@@ -702,6 +725,7 @@ Partial Public Class factura_automatica
             loComando.CommandText = lcComandoSQL
             loData = loComando.ExecuteReader()
         Catch
+            loConexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-921&error=" + Err.Description + "&sql=" + lcComandoSQL)
         End Try
 
@@ -749,6 +773,7 @@ Partial Public Class factura_automatica
                 loComando.CommandText = lcComandoSQL
                 loComando.ExecuteNonQuery()
             Catch
+                loConexion.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=1&error=" + Err.Description + _
                 "&sql=" + lcComandoSQL)
             End Try
@@ -761,6 +786,7 @@ Partial Public Class factura_automatica
                 loComando.CommandText = lcComandoSQL
                 loData = loComando.ExecuteReader()
             Catch
+                loConexion.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=2&error=" + Err.Description + _
                         "&sql=" + lcComandoSQL)
             End Try
