@@ -1029,7 +1029,7 @@ Namespace Global.ASP
             ctrl.CssClass = "Labels"
             ctrl.ControlToValidate = "CDescripcion2"
             ctrl.ErrorMessage = "Error"
-            ctrl.ValidationExpression = "([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+            ctrl.ValidationExpression = "[\[a-zA-Z_.ñÑáéíóúÁÉÍÓÚ#0-9\s-]*"
             Return ctrl
         End Function
 
@@ -1093,9 +1093,20 @@ Namespace Global.ASP
             ctrl.CssClass = "Labels"
             ctrl.ControlToValidate = "CHora2"
             ctrl.ErrorMessage = "*"
-            ctrl.MinimumValue = "0001"
+            ctrl.MinimumValue = "0"
             ctrl.MaximumValue = "2359"
             ctrl.Type = ValidationDataType.Integer
+            Return ctrl
+        End Function
+
+        Private Function __BuildControlREHora2Minutos() As RegularExpressionValidator
+            Dim ctrl As New RegularExpressionValidator()
+            ctrl.ApplyStyleSheetSkin(Me)
+            CType(ctrl, IAttributeAccessor).SetAttribute("style", "Z-INDEX: 0")
+            ctrl.ID = "REHora2Minutos"
+            ctrl.ControlToValidate = "CHora2"
+            ctrl.ErrorMessage = "*"
+            ctrl.ValidationExpression = "(\d{0,2}[0-5])?\d"
             Return ctrl
         End Function
 
@@ -1181,6 +1192,8 @@ Namespace Global.ASP
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & StrDup(17, vbTab)))
             Dim horaRange As RangeValidator = Me.__BuildControlRangevalidator2()
             parser.AddParsedSubObject(horaRange)
+            Dim horaMinutos As RegularExpressionValidator = Me.__BuildControlREHora2Minutos()
+            parser.AddParsedSubObject(horaMinutos)
             parser.AddParsedSubObject(New LiteralControl("</td>" & vbCrLf & StrDup(16, vbTab) & "<td align=""right"">" & vbCrLf & StrDup(17, vbTab)))
             Dim pagarButton As Button = Me.__BuildControlBtnPagarEstasFacturas()
             parser.AddParsedSubObject(pagarButton)
@@ -1236,7 +1249,7 @@ Namespace Global.ASP
             ctrl.ID = "VRazonSocial"
             ctrl.ControlToValidate = "CDescripcion"
             ctrl.ErrorMessage = "Error"
-            ctrl.ValidationExpression = "([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+            ctrl.ValidationExpression = "[\[a-zA-Z_.ñÑáéíóúÁÉÍÓÚ#0-9\s-]*"
             Return ctrl
         End Function
 
@@ -1308,9 +1321,20 @@ Namespace Global.ASP
             ctrl.ID = "REHora"
             ctrl.ControlToValidate = "CHora"
             ctrl.ErrorMessage = "*"
-            ctrl.MinimumValue = "0001"
+            ctrl.MinimumValue = "0"
             ctrl.MaximumValue = "2359"
             ctrl.Type = ValidationDataType.Integer
+            Return ctrl
+        End Function
+
+        Private Function __BuildControlREHoraMinutos() As RegularExpressionValidator
+            Dim ctrl As New RegularExpressionValidator()
+            ctrl.ApplyStyleSheetSkin(Me)
+            CType(ctrl, IAttributeAccessor).SetAttribute("style", "Z-INDEX: 0")
+            ctrl.ID = "REHoraMinutos"
+            ctrl.ControlToValidate = "CHora"
+            ctrl.ErrorMessage = "*"
+            ctrl.ValidationExpression = "(\d{0,2}[0-5])?\d"
             Return ctrl
         End Function
 
@@ -1404,6 +1428,8 @@ Namespace Global.ASP
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & StrDup(14, vbTab)))
             Dim horaRange As RangeValidator = Me.__BuildControlREHora()
             parser.AddParsedSubObject(horaRange)
+            Dim horaMinutos As RegularExpressionValidator = Me.__BuildControlREHoraMinutos()
+            parser.AddParsedSubObject(horaMinutos)
             parser.AddParsedSubObject(New LiteralControl("</td>" & vbCrLf & StrDup(12, vbTab) & "</tr>" & vbCrLf & StrDup(12, vbTab) & "<tr>" & vbCrLf & StrDup(13, vbTab) & "<td colSpan=""4"">" & vbCrLf & StrDup(14, vbTab) & "<HR>" & vbCrLf & StrDup(14, vbTab)))
             Dim fechaMayor As CompareValidator = Me.__BuildControlREFechaCaducidadMayor()
             parser.AddParsedSubObject(fechaMayor)
