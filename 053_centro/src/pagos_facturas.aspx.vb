@@ -140,6 +140,7 @@ Public Class pagos_facturas
                 End If
             Next i
         Catch
+            Con.Close()
             Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&error=" + Err.Description + "&sql=" + sSQL)
         End Try
 
@@ -228,6 +229,8 @@ Public Class pagos_facturas
             CmdPagar.Parameters.AddWithValue("@Fecha", Fecha)
             CmdPagar.ExecuteNonQuery()
         Catch
+            ConTrans.Rollback()
+            Conex.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + sSQL)
         End Try
 
@@ -239,6 +242,8 @@ Public Class pagos_facturas
             CmdPagar.Parameters.AddWithValue("@NumEmpresa", CNumEmpresa.Text)
             CmdPagar.ExecuteNonQuery()
         Catch
+            ConTrans.Rollback()
+            Conex.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=118&ref=Pago a Factura: " + LNumFactura.Text + "&error=" + Err.Description + "&sql=" + sSQL)
         End Try
 
