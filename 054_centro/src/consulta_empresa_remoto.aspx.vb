@@ -159,9 +159,10 @@ Partial Public Class consulta_empresa_remoto
                 ' HorasAut goes to the client unchanged in a hidden field.
                 VarHorasAutorizadas.Value = dts("HorasAut")
             Catch
+                cnx.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=160&ref=" + Empresa.ToString + "&error=" + Err.Description + "&sql=" + Sql)
             Finally
-                dts.Close()
+                If Not dts Is Nothing Then dts.Close()
             End Try
             Try
                 Dts2 = New DataSet
@@ -173,6 +174,7 @@ Partial Public Class consulta_empresa_remoto
                 Deptos.DataSource = Dts2.Tables("Deptos").DefaultView
                 Deptos.DataBind()
             Catch
+                cnx.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=165&ref=Numero de Empresa: " + Empresa.ToString + "&error=" + Err.Description + "&sql=" + Sql)
             End Try
             Try
@@ -188,6 +190,8 @@ Partial Public Class consulta_empresa_remoto
                 ProductosAut.DataBind()
             Catch
                 Response.Redirect(Application("PaginaError") + "?back=-2&err=166&error=" + Err.Description + "&sql=" + Sql)
+            Finally
+                cnx.Close()
             End Try
             cnx.Close()
             LSemana1.Text = "Dias Facturaci&oacute;n Semanal"
