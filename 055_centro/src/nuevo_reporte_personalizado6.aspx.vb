@@ -98,6 +98,7 @@ Partial Class nuevo_reporte_personalizado6
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Codificar.QuitarCambioDeLinea(Err.Description, ""))
             End Try
             '
+            Try
             sqlComando.Parameters.AddWithValue("@NumFormatoReporte", CNumFormatoReporte.Text)
             '
             'Obtener descripcion del reporte
@@ -217,6 +218,9 @@ Partial Class nuevo_reporte_personalizado6
                 End If
             Next
             '
+            Finally
+                Conexion.Close()
+            End Try
         End If
         '
     End Sub
@@ -247,6 +251,7 @@ Partial Class nuevo_reporte_personalizado6
             Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Codificar.QuitarCambioDeLinea(Err.Description, ""))
         End Try
         '
+        Try
         'Agrego el cambio de condicion
         '
         'Recorre Columnas Char
@@ -325,6 +330,9 @@ Partial Class nuevo_reporte_personalizado6
         Next
         Conexion.Close()
         '
+        Finally
+            Conexion.Close()
+        End Try
         ' Página 8
         Response.Redirect("/centro/reportes/reportespersonalizados/nuevo_reporte_personalizado8.aspx?NumFormatoReporte=" & CNumFormatoReporte.Text)
         '
