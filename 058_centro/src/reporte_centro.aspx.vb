@@ -31,9 +31,9 @@ Public Class reporte_centro
 
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Response.Expires = 0
-        Dim TipoReporte, TipoCargoAbono, Agrupado, AgrupadoMes, Desglosado, Detallado, AgruparFacturasPMes, NumCentro, Pos_Carga, Pos_CargaAut As Integer
+        Dim TipoReporte, TipoCargoAbono, Agrupado, AgrupadoMes, Desglosado, Detallado, AgruparFacturasPMes, NumCentro, Pos_Carga As Integer
         Dim IntervalosGraficos, AgrupadoGraficos, GraficaGraficos, NumDespachador, OrdenCartera, NumEs, PagosEstaciones, PendienteFacturar, AnoFE, MesFE, i As Integer
-        Dim NumEsEs, NumEmpresa, NumEmpresa2, NumConductor, NumConductor2, NumVehiculo1, NumVehiculo2, Usuarios As String
+        Dim NumEsEs, NumEmpresa, NumEmpresa2, NumConductor, NumConductor2, NumVehiculo1, NumVehiculo2, Usuarios, Pos_CargaAut As String
         Dim FechaHasta, EmpresaInicial, EmpresaFinal As String
         Dim ReportePath As String = ""
         Dim Suma, VentasContado, VentasEmpresas, TotalAbonos, TotalCargos, TotalCorte, Ventas As Double
@@ -65,7 +65,10 @@ Public Class reporte_centro
 
         NumDespachador = CInt(Request("NumDespachador"))
         Pos_Carga = CInt(Request("PosCarga"))
-        Pos_CargaAut = CInt(Request("PosCargaAut"))
+        Pos_CargaAut = Request("PosCargaAut")
+        If Pos_CargaAut = "" Then
+            Pos_CargaAut = "0"
+        End If
         FechaHasta = Request("FechaHasta")
         Siglas = Request("Siglas")
         EmpresaInicial = Request("EmpresaInicial")
@@ -332,11 +335,13 @@ Public Class reporte_centro
                     afile = "\centro\temporales\" + MyDataReader("Nombrearchivo")
                     MyDataReader.Close()
                 Catch ex As Exception
+                    MyConnection.Close()
                     Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(ex.Message, Countqry))
                 End Try
 
                 Dim filesystemObject As Object = CreateObject("Scripting.FileSystemObject")
                 Dim tw As Object = filesystemObject.CreateTextFile(Server.MapPath(afile))
+                Try
                 'Crear archivo
                 Try
                     Resumen("Procedimiento", "Set DateFormat dmy Exec dbo.ReporteMensualFE " & AnoFE.ToString & ", " & MesFE.ToString)
@@ -356,12 +361,14 @@ Public Class reporte_centro
                 End Try
 
 
+                Finally
                 tw.close()
                 tw = Nothing
                 filesystemObject = Nothing
                 MyDataReader = Nothing
                 MyConnection.Close()
                 MyConnection = Nothing
+                End Try
 
                 Response.Write("<script>location='/centro/radecexe/wfm.dll/Archivo?archivo=" + Replace(Server.MapPath(afile), "\", "/") & "';</script>")
         End Select
@@ -570,6 +577,7 @@ Public Class reporte_centro
         End Try
 
         Dim resultado As Double = 0
+        Try
         Select Case Codigo
             Case "VentasContado"
                 myString = "Set DateFormat dmy " & _
@@ -665,7 +673,9 @@ Public Class reporte_centro
                     MyCommand.ExecuteNonQuery()
                 End If
         End Select
+        Finally
         MyConnection.Close()
+        End Try
         MyConnection = Nothing
         If Not IsNumeric(resultado) Then
             resultado = 0
@@ -718,8 +728,11 @@ Public Class reporte_centro
             MyCommand.Parameters.AddWithValue(Nombres(j), Valores(j))
         Next
         MyCommand.CommandText = "Delete TVirtualFacturas Where NumSerie not in (" & String.Join(",", Nombres) & ")"
-        MyCommand.ExecuteNonQuery()
-        MyConnection.Close()
+        Try
+            MyCommand.ExecuteNonQuery()
+        Finally
+            MyConnection.Close()
+        End Try
         MyConnection = Nothing
     End Sub
 
