@@ -692,6 +692,7 @@ Public Class facturacion_mantenimiento_facturas_listar_empresas_mantenimiento_fa
         ' and is closed before any output depends on it.
         conexion.ConnectionString = Application("ConexionAsp")
         conexion.Open()
+        Try
         ' The join is a left outer join, so a user with no TOpcionesAut rows still yields one row,
         ' with a null opcion. An identificador that matches no user yields no rows, every flag
         ' stays unset, and only the unconditional menu items are written. Single quotes in the
@@ -703,6 +704,7 @@ Public Class facturacion_mantenimiento_facturas_listar_empresas_mantenimiento_fa
         While Not rs.EOF
             ' Any opcion code not listed here is ignored. A code repeated in several rows just
             ' sets the same flag again.
+            If Not IsDBNull(rs("opcion").value) Then
             Select Case rs("opcion").value
                 Case 11
                     opc11 = True
@@ -779,6 +781,7 @@ Public Class facturacion_mantenimiento_facturas_listar_empresas_mantenimiento_fa
                 Case 89
                     opc89 = True
             End Select
+            End If
             rs.movenext()
         End While
         rs.close()
@@ -819,7 +822,9 @@ Public Class facturacion_mantenimiento_facturas_listar_empresas_mantenimiento_fa
         End If
         ' The connection closes before any menu markup is written. Everything after this point
         ' works only from the flags already read.
-        conexion.close()
+        Finally
+            conexion.close()
+        End Try
         ' The menu script is written as fixed fragments that open and close each with(menuname)
         ' block. Each conditional aI item must stay between the fragment opening its block and the
         ' one closing it, or it lands in the wrong menu or outside any block.
