@@ -680,6 +680,7 @@ Namespace Global.ASP
             Dim presupuesto, reimpresion, reporteCentro, reporteEmpresa, formatosTexto, sql, suspendeConductor, suspendeEmpresa, suspendeUsuario, transfiereDepto As Object
             conexion.ConnectionString = Application("ConexionAsp")
             conexion.Open()
+            Try
             ' Single quotes in the identifier are doubled so the value stays inside the SQL string
             ' literal. The left join returns one row per granted option for that user.
             sql = "select * from Tusuarios left outer join TOpcionesAut on Tusuarios.numusuario=TopcionesAut.numusuario where identificador='" & Replace(CStr(identificador), "'", "''") & "'"
@@ -688,7 +689,7 @@ Namespace Global.ASP
             Do While Not rs.EOF
                 ' Each row's option number turns on one flag. Option numbers not listed are
                 ' ignored, and a repeated option just sets the same flag again.
-                Select Case rs("opcion").value
+                Select Case If(IsDBNull(rs("opcion").value), 0, rs("opcion").value)
                     Case 11
                         bajaEmpresa = True
                     Case 12
@@ -799,7 +800,9 @@ Namespace Global.ASP
             End If
             ' All database work ends here. Everything after this point only writes output from the
             ' flags.
-            conexion.close()
+            Finally
+                conexion.close()
+            End Try
             ' This resource slice opens the menu script. The conditional entries that follow must
             ' land inside the menu block it leaves open.
             Me.WriteUTF8ResourceString(__w, 25172, 3100, True)
