@@ -250,6 +250,7 @@ Partial Class cancelar_pago_facturas
             comando.Parameters.AddWithValue("@NumUsuario", CNumUsuario.Text)
             comando.ExecuteNonQuery()
         Catch
+            cnn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&ref=aqui el error de la canc&err=-1&error=" + Err.Description + "&sql=" + select_string)
         End Try
 
@@ -263,6 +264,7 @@ Partial Class cancelar_pago_facturas
             comando.Parameters.AddWithValue("@Factura", LFactura.Text)
             comando.ExecuteNonQuery()
         Catch
+            cnn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=118&ref=Cancelacion de Pago a Factura: " + LFactura.Text + "&error=" + Err.Description + "&sql=" + select_string)
         End Try
 
