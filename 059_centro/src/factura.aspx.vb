@@ -71,11 +71,13 @@ Partial Public Class factura
         Select Case Permiso.Permiso(Application("Conexion"), Session("idenvalidar"), 89)
 
             Case 0
+                Conexion.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + StrSql)
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Mantenimiento Facturas"
                 Session("mensaje3") = "Opcion: Consultar Consulta Facturas"
+                Conexion.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
             Case 1
                 LUsuario.Text = Permiso.SobreNombre
@@ -84,6 +86,7 @@ Partial Public Class factura
                 Session("mensaje1") = "Usuario Suspendido"
                 Session("mensaje2") = "Pongase en Contacto con"
                 Session("mensaje3") = "el Administrador del Sistema"
+                Conexion.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
         End Select
 
@@ -168,6 +171,8 @@ Partial Public Class factura
 
             Catch
 
+                If Not Resultados Is Nothing Then Resultados.Close()
+                Conexion.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=161&error=" + Err.Description + "&sql=" + StrSql)
 
             End Try
