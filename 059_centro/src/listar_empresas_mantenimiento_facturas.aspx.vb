@@ -96,6 +96,7 @@ Public Class listar_empresas_mantenimiento_facturas
                 CNumCentro.Text = dr("NumCentro")
                 dr.Close()
             Catch
+                cn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + sql)
             End Try
 
@@ -114,6 +115,7 @@ Public Class listar_empresas_mantenimiento_facturas
                 NumSerie = dr("NumSerie")
                 dr.Close()
             Catch
+                cn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-2&err=19&ref=" + Session("adaptador") + "&error=" + Err.Description + "&sql=" + sql)
             End Try
 
@@ -165,7 +167,7 @@ Public Class listar_empresas_mantenimiento_facturas
             da = New SqlClient.SqlDataAdapter(Sql, cn)
             ' The search text comes from Session, not from the textbox. Paging therefore keeps the
             ' text of the last search even if the box was edited.
-            da.SelectCommand.Parameters.AddWithValue("@Busqueda", CStr(Session("CBusqueda")))
+            da.SelectCommand.Parameters.AddWithValue("@Busqueda", Convert.ToString(Session("CBusqueda")))
             ds = New DataSet
             da.Fill(ds, "TEmpresas")
 
@@ -271,7 +273,10 @@ Public Class listar_empresas_mantenimiento_facturas
         Try
             cm.CommandText = sql
             dr = cm.ExecuteReader()
-            dr.Read()
+            If Not dr.Read() Then
+                Mensaje.alert("No se Encontro Ninguna Factura")
+                Return
+            End If
 
             Response.Redirect("/centro/facturacion/mantenimiento_facturas/listar_solo_facturas.aspx?adaptador=" & adaptador.Value.ToString & "&idenvalidar=" & idenvalidar.Value.ToString & "&FacturaInicial=" & CFacturaInicial.Text & "&FacturaFinal=" & CFacturaFinal.Text & "&NumSerie=" & CNumSerie.SelectedItem.Value.ToString)
         Catch
@@ -311,7 +316,10 @@ Public Class listar_empresas_mantenimiento_facturas
             ' not-found message.
             cm.Parameters.AddWithValue("@Adeudo", Decimal.Parse(CAdeudo.Text, Globalization.CultureInfo.InvariantCulture))
             dr = cm.ExecuteReader()
-            dr.Read()
+            If Not dr.Read() Then
+                Mensaje.alert("No se Encontro Ninguna Factura")
+                Return
+            End If
 
             Response.Redirect("/centro/facturacion/mantenimiento_facturas/listar_solo_facturas_adeudo.aspx?adaptador=" & adaptador.Value.ToString & "&idenvalidar=" & idenvalidar.Value.ToString & "&Adeudo=" & CAdeudo.Text)
         Catch
