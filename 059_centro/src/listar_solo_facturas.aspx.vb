@@ -39,14 +39,14 @@ Partial Class listar_solo_facturas1
             Session("idenvalidar") = Identificador.ObtenerIdentificador(Application("Conexion"), Session("IDSession"), Session("idenvalidar"), Request("idenvalidar2"), 1)
             idenvalidar.Value = Session("idenvalidar")
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=1100&error=" + Err.Description)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=1100&error=" + System.Web.HttpUtility.UrlEncode(Err.Description))
         End Try
 
         Try
             Session("adaptador") = Session("IDSession")
             adaptador.Value = Session("adaptador")
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=1100&error=" + Err.Description)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=1100&error=" + System.Web.HttpUtility.UrlEncode(Err.Description))
         End Try
 
         Dim miConexion2 As String
@@ -63,9 +63,10 @@ Partial Class listar_solo_facturas1
             Conn.Open()
             objCmdUnidades.Connection = Conn
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + CommandText)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + System.Web.HttpUtility.UrlEncode(Err.Description) + "&sql=" + System.Web.HttpUtility.UrlEncode(CommandText))
         End Try
 
+        Try
         'Leemos el Centro
         Try
             CommandText = "Select NumCentro From TEstacionesTrabajo Where Identificador = '" + Replace(CStr(Session("adaptador")), "'", "''") + "'"
@@ -73,8 +74,9 @@ Partial Class listar_solo_facturas1
             DrUnidades = objCmdUnidades.ExecuteReader
             DrUnidades.Read()
             CNumCentro.Text = DrUnidades("NumCentro")
-            DrUnidades.Close()
         Catch
+        Finally
+            If DrUnidades IsNot Nothing Then DrUnidades.Close()
         End Try
 
         CommandText = "Select Opcion From TOpcionesAut " & _
@@ -126,7 +128,7 @@ Partial Class listar_solo_facturas1
 
             DrUnidades.Close()
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + CommandText)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + System.Web.HttpUtility.UrlEncode(Err.Description) + "&sql=" + System.Web.HttpUtility.UrlEncode(CommandText))
         End Try
 
         If Not Page.IsPostBack Then
@@ -140,6 +142,7 @@ Partial Class listar_solo_facturas1
                 CNumSerie.DataBind()
 
             Catch
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + System.Web.HttpUtility.UrlEncode(Err.Description) + "&sql=" + System.Web.HttpUtility.UrlEncode(CommandText))
             Finally
                 DrUnidades.Close()
             End Try
@@ -220,7 +223,9 @@ Partial Class listar_solo_facturas1
         End If
 
 
-        Conn.Close()
+        Finally
+            Conn.Close()
+        End Try
 
 
     End Sub
@@ -258,7 +263,7 @@ Partial Class listar_solo_facturas1
             Conn = New SqlConnection(miConexion)
             Conn.Open()
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Sql)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + System.Web.HttpUtility.UrlEncode(Err.Description) + "&sql=" + System.Web.HttpUtility.UrlEncode(Sql))
         End Try
 
         Try
@@ -343,7 +348,7 @@ Partial Class listar_solo_facturas1
 
 
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + Sql)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + System.Web.HttpUtility.UrlEncode(Err.Description) + "&sql=" + System.Web.HttpUtility.UrlEncode(Sql))
         Finally
             Conn.Close()
 
