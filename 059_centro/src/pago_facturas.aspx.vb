@@ -96,11 +96,13 @@ Public Class pago_facturas
 
         Select Case Permiso.Permiso(Application("Conexion"), Session("idenvalidar"), 87)
             Case 0
+                Conn.Close
                 Response.Redirect (Application ("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description & "&sql=" & strSQL)
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Aplicar Pagos a Facturas"
                 Session("mensaje3") = "Opcion: Aplicar Pagos"
+                Conn.Close
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
             Case 1
                 LUsuario.Text = Permiso.SobreNombre
@@ -109,6 +111,7 @@ Public Class pago_facturas
                 Session("mensaje1") = "Usuario Suspendido"
                 Session("mensaje2") = "Pongase en Contacto con"
                 Session("mensaje3") = "el Administrador del Sistema"
+                Conn.Close
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
         End Select
 
@@ -158,7 +161,7 @@ Public Class pago_facturas
             REFechaCaducidadMayor.ValueToCompare = FormatDateTime(Now, DateFormat.ShortDate)
         Catch ex As Exception
         Finally
-            SqlRs.Close
+            If SqlRs IsNot Nothing Then SqlRs.Close
 		End Try
 
 
@@ -233,6 +236,7 @@ Public Class pago_facturas
 	End Sub
 
     Private Sub BtnAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAceptar.Click
+        If Not Page.IsValid Then Exit Sub
         Dim SqlCmd As New System.Data.SqlClient.SqlCommand
         Dim Conn As System.Data.SqlClient.SqlConnection
         Dim strSQL, Fecha As String
@@ -272,6 +276,7 @@ Public Class pago_facturas
             SqlCmd.Parameters.AddWithValue("@Fecha", Fecha)
             SqlCmd.ExecuteNonQuery()
         Catch
+            Conn.Close
             Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&error=" & Err.Description & "&sql=" & strSql)
         End Try
 
@@ -289,6 +294,7 @@ Public Class pago_facturas
             SqlCmd.Parameters.AddWithValue("@Descripcion", "Pago Factura: " & LFactura.Text)
             SqlCmd.ExecuteNonQuery()
         Catch
+            Conn.Close
             Response.Redirect(Application("PaginaError") & "?back=-1&err=118&ref=Pago a Factura: " & LFactura.Text & "&error=" & Err.Description & "&sql=" & strSql)
         End Try
 
