@@ -87,11 +87,15 @@ Partial Class Reporte_Rapido_Remoto
 
             comando.CommandText = consulta
             lectura = comando.ExecuteReader
-            lectura.Read()
-            saldoiniciaL = lectura("SaldoAnt")
-            LSaldoInicial.Text = saldoiniciaL.ToString
+            If lectura.Read() Then
+                saldoiniciaL = lectura("SaldoAnt")
+                LSaldoInicial.Text = saldoiniciaL.ToString
+            End If
             lectura.Close()
         Catch
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=34" +
+                                       "&error=" + Err.Description +
+                                       "&sql=" + consulta)
         End Try
 
         Try
@@ -102,11 +106,15 @@ Partial Class Reporte_Rapido_Remoto
 
             comando.CommandText = consulta
             lectura = comando.ExecuteReader
-            lectura.Read()
-            saldofinal = lectura("Saldo")
-            LSaldoFinal.Text = saldofinal.ToString
+            If lectura.Read() Then
+                saldofinal = lectura("Saldo")
+                LSaldoFinal.Text = saldofinal.ToString
+            End If
             lectura.Close()
         Catch
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=34" +
+                                       "&error=" + Err.Description +
+                                       "&sql=" + consulta)
         End Try
 
         Try
@@ -122,6 +130,9 @@ Partial Class Reporte_Rapido_Remoto
             LCargos.Text = cargos.ToString
             lectura.Close()
         Catch
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=34" +
+                                       "&error=" + Err.Description +
+                                       "&sql=" + consulta)
         End Try
 
         Try
@@ -137,6 +148,9 @@ Partial Class Reporte_Rapido_Remoto
             LAbonos.Text = abonos.ToString
             lectura.Close()
         Catch
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=34" +
+                                       "&error=" + Err.Description +
+                                       "&sql=" + consulta)
         End Try
 
         Try
@@ -152,6 +166,9 @@ Partial Class Reporte_Rapido_Remoto
             LVentas.Text = ventas.ToString
             lectura.Close()
         Catch
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=34" +
+                                       "&error=" + Err.Description +
+                                       "&sql=" + consulta)
         End Try
         conexion.Close()
 
