@@ -123,7 +123,7 @@ Public Class BD
             Lector.Close()
 
         Catch
-            Titulo.Text = Err.Description
+            Titulo.Text = Server.HtmlEncode(Err.Description)
             If Lector IsNot Nothing Then
                 Lector.Close()
             End If
