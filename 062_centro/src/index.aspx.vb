@@ -45,6 +45,7 @@ Partial Class index
             dgFavoritos.DataBind()
             dr.Close()
         Catch
+            cn.Close()
             Response.Redirect(Application.Item("PaginaError") + "?back=-2&err=-2&error=" + Codificar.QuitarCambioDeLinea(Err.Description, consultaFavoritos))
         End Try
 
