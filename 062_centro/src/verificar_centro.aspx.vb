@@ -23,7 +23,12 @@ Public Class verificar_centro
         'Introducir aquí el código de usuario para inicializar la página
 
         Dim NumCentro As Integer
-        NumCentro = Request("NumCentro")
+        Try
+            NumCentro = Request("NumCentro")
+        Catch
+            Response.Write("ERROR")
+            Return
+        End Try
         Dim cmd As New SqlCommand
         Dim dr As SqlDataReader
         Dim conn As SqlConnection, SQL As String
