@@ -35,6 +35,7 @@ Partial Class consulta_usuario
         CNumUsuario.Text = Request("NumUsuario")
         Try
             Conexion = New SqlConnection(CC)
+            AddHandler Me.Unload, Sub(s, a) Conexion.Dispose()
             Conexion.Open()
             Comando.Connection = Conexion
         Catch
