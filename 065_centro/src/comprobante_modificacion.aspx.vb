@@ -46,8 +46,8 @@ Partial Public Class comprobante_modificacion
         Conexion = Application("Conexion")
 
         'OBTENIENDO PARAMETROS 
-        NumConductor = Request("NumConductor")
-        NumVehiculo = Request("NumVehiculo")
+        If IsNumeric(Request("NumConductor")) Then NumConductor = Request("NumConductor")
+        If IsNumeric(Request("NumVehiculo")) Then NumVehiculo = Request("NumVehiculo")
         NumUsuario = Request("NumUsuario")
 
         LFecha.Text = Fechas.FechaHora(Now)
@@ -176,9 +176,10 @@ Partial Public Class comprobante_modificacion
             Me.LFax.Text = "Fax.:" & Trim(readerDatos.Item("Fax"))
         Catch
             ' The failing query is passed along with the error text.
+            bdConexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Query))
         Finally
-            readerDatos.Close()
+            If readerDatos IsNot Nothing Then readerDatos.Close()
         End Try
 
 
@@ -215,7 +216,7 @@ Partial Public Class comprobante_modificacion
             readerDatos = Cmd.ExecuteReader
             readerDatos.Read()
 
-            If NumConductor > 0 Then
+            If NumConductor > 0 AndAlso NumVehiculo <= 0 Then
                 Me.LNombre.Text = "Nombre: " + readerDatos.Item("Nombre")
                 Me.LPlacas.Text = "Sobre Nombre: " + readerDatos.Item("SobreNombre")
             Else
