@@ -74,7 +74,7 @@ Public Class comprobante_presupuesto
                 LUsuario.Text = CStr(Dr("SobreNombre"))
             Catch
             Finally
-                Dr.Close()
+                If Not Dr Is Nothing Then Dr.Close()
             End Try
         End If
 
@@ -131,9 +131,10 @@ Public Class comprobante_presupuesto
             NumConductor = CInt(Dr("NumConductor"))
             NumVehiculo = CInt(Dr("NumVehiculo"))
         Catch
+            Conn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Sql))
         Finally
-            Dr.Close()
+            If Not Dr Is Nothing Then Dr.Close()
         End Try
 
         If NumConductor > 0 Then
