@@ -158,6 +158,7 @@ Public Class listar_empresas1
         ' A new search can have fewer pages; the DataGrid throws if the current index is past the
         ' last page.
         DatosEmpresa.CurrentPageIndex = 0
+        Session("PageEmpresas") = 0
         DoDataBind(Sql)
     End Sub
 
