@@ -51,6 +51,7 @@ Partial Public Class reportes_empresa
             Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description & "&sql=")
         End Try
 
+        Try
         'Validar Acceso a la Página
         Dim x As New ClassSelvoto
         Select Case x.Permiso(Application("Conexion"), Session("idenvalidar"), 57)
@@ -113,7 +114,7 @@ Partial Public Class reportes_empresa
             Catch
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=160&ref=" & CNumEmpresa.Text & "&error=" & Err.Description & "&sql=" & Sqlstr)
             Finally
-                dr.Close()
+                If dr IsNot Nothing Then dr.Close()
             End Try
 
             'NumCentro del adaptador
@@ -154,6 +155,9 @@ Partial Public Class reportes_empresa
             CBusqueda2.Attributes.Add("onkeypress", "javascript: submitbuscar('BtnBuscar');")
 
         End If
+        Finally
+            If Coneccion IsNot Nothing Then Coneccion.Close()
+        End Try
         Coneccion.Close()
 
     End Sub
