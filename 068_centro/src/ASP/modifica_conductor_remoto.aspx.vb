@@ -1962,7 +1962,6 @@ Namespace Global.ASP
             ' the script block.
             If Session("Depto_Remoto") <= 0 Then
                 __w.Write(vbCrLf & vbTab & "<script>" & vbCrLf & vbTab & "location='/centro/remoto/movil_depto.aspx';" & vbCrLf & vbTab & "/*" & vbCrLf & vbTab & "var usuario_contrasena = window.showModalDialog('/centro/remoto/comunesremoto/validar_remoto_depto.asp?ConexionAsp=")
-                __w.Write(Replace(CStr(Application("ConexionAsp")), "\", "\\"))
                 __w.Write("&NumEmpresa=")
                 __w.Write(Session("Empresa_Remoto"))
                 Me.WriteUTF8ResourceString(__w, 694, 563, True)
