@@ -376,7 +376,6 @@ Public Class remoto_conductoresremoto_presupuesto_conductor_remoto_aspx
         __w.Write(""">" & vbCrLf)
         If Session("Depto_Remoto") <= 0 Then
             __w.Write(vbCrLf & vbTab & "<script>" & vbCrLf & vbTab & "location='/centro/remoto/movil_depto.aspx';" & vbCrLf & vbTab & "/*" & vbCrLf & vbTab & "var usuario_contrasena = window.showModalDialog('/centro/remoto/comunesremoto/validar_remoto_depto.asp?ConexionAsp=")
-            __w.Write(Replace(CStr(Application("ConexionAsp")), "\", "\\"))
             __w.Write("&NumEmpresa=")
             __w.Write(Session("Empresa_Remoto"))
             Me.WriteUTF8ResourceString(__w, 18334, 563, True)
