@@ -41,6 +41,8 @@ Partial Class listar_conductores_remoto
             Session("Depto_Remoto") = oRemoto.ValidarDepto(Application("Conexion"), Request("CDepto"), Request("CCodAccesoRemDepto"))
         End If
         If Not IsNumeric(Session("Empresa_Remoto")) Then Exit Sub
+        CNumEmpresa.Text = Session("Empresa_Remoto")
+        CNumDepto.Text = Session("Depto_Remoto")
 
         
         If (Request("opcion") = 32 Or Request("opcion") = 33 Or Request("opcion") = 93) And Not IsNumeric(Session("Depto_Remoto")) Then Exit Sub
@@ -77,7 +79,7 @@ Partial Class listar_conductores_remoto
             Try
                 If Request("Pagina") = "1" Then Me.DatosConductor.CurrentPageIndex = Session("IndexDataGridConductores")
             Catch
-                Session("IndexDataGridVehiculos") = 0
+                Session("IndexDataGridConductores") = 0
             End Try
 
             DoDataBind(Sql)
@@ -112,6 +114,8 @@ Partial Class listar_conductores_remoto
             CSiglas.Text = DR.Item("Siglas")
             CRFC.Text = DR.Item("RFC")
         Catch
+            If DR IsNot Nothing Then DR.Close()
+            Conn.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=160&ref=" & Request("NumEmpresa") & "&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
         DR.Close()
@@ -271,7 +275,7 @@ Partial Class listar_conductores_remoto
             Mensaje.alert(msg)
         Catch
             Tran.Rollback()
-
+            Conn.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=" & numError.ToString & "&ref=" & Me.CNumConductor.Text & "&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
         Try
@@ -279,7 +283,7 @@ Partial Class listar_conductores_remoto
             Cmd.ExecuteNonQuery()
         Catch
             Tran.Rollback()
-
+            Conn.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=118&ref=Suspender o Activar de Conductor&error=" & Codificar.QuitarCambioDeLinea(Err.Description, sqlBitacora))
         End Try
         Try
