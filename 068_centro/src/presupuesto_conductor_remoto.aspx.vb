@@ -62,9 +62,10 @@ Public Class presupuesto_conductor_remoto
                     CUnidadDeSaldo.DataValueField = "UnidadDeSaldo"
                     CUnidadDeSaldo.DataBind()
                 Catch
+                    DAConductor.Close()
                     Response.Redirect(Application("PaginaError") & "?back=-2&err=26&error=" & Err.Description & "&sql=" & SQL)
                 Finally
-                    DRConductor.Close()
+                    If Not DRConductor Is Nothing Then DRConductor.Close()
                 End Try
 
                 'Llenando los datos del Control
@@ -141,6 +142,8 @@ Public Class presupuesto_conductor_remoto
 
         Dim Comm As New SqlCommand
 
+        If Not Page.IsValid Then Exit Sub
+        If Not IsNumeric(Session("Depto_Remoto")) Or Not IsNumeric(Session("Empresa_Remoto")) Then Exit Sub
         Conexion = Application("Conexion")
         If ChkImprimir.Checked Then
             Session("ImprimirComprobante") = "1"
@@ -173,6 +176,7 @@ Public Class presupuesto_conductor_remoto
             Comm.ExecuteNonQuery()
         Catch
             Transaccion.Rollback()
+            DAConductor.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=241&ref=" & CNumConductor.Text & "&error=" & Err.Description & "&sql=" & SQL)
 		End Try
 
@@ -185,9 +189,10 @@ Public Class presupuesto_conductor_remoto
             ConductorString = Math.Round(DRConductor.Item("CreditoMax"), 2).ToString & " " & DRConductor.Item("DUnidadDeSaldo")
 		Catch
 			Transaccion.Rollback()
+			DAConductor.Close()
 			Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&error=" & Codificar.QuitarCambioDeLinea(Err.Description, SQL))
 		Finally
-			DRConductor.Close()
+			If Not DRConductor Is Nothing Then DRConductor.Close()
         End Try
 
         Try
@@ -197,6 +202,7 @@ Public Class presupuesto_conductor_remoto
             Comm.ExecuteNonQuery()
         Catch
             Transaccion.Rollback()
+            DAConductor.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=118&ref=Actualizacion Presupuesto Disponible Conductor: " & LNombre.Text & "&error=" & Err.Description.ToString & "&sql=" & SQL)
         End Try
 
@@ -208,6 +214,7 @@ Public Class presupuesto_conductor_remoto
             ConductorFolio = DRConductor.Item("ident")
         Catch
             Transaccion.Rollback()
+            DAConductor.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&error=" & Codificar.QuitarCambioDeLinea(Err.Description, SQL))
         Finally
             DRConductor.Close()
