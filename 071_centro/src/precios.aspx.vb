@@ -74,6 +74,7 @@ Public Class precios
         Catch
             Session("mensaje1") = "Usuario no Encontrado"
             Session("mensaje2") = "Conecte su Identificador"
+            con.Close()
             Response.Redirect("/centro/selvoto.asp?mensaje=1")
         End Try
         '(Fin) Obteniendo los datos del usuario
@@ -90,6 +91,8 @@ Public Class precios
             DatosProductos.DataBind()
         Catch
             Response.Redirect(Application("PaginaError") & "?back=-1&err=28&error=" & Err.Description)
+        Finally
+            con.Close()
         End Try
         con.Close()
         '(Fin) Obteniendo los datos
