@@ -123,6 +123,7 @@ Public Class remotogas_selvoto_remotogas_aspx
         Dim presupuesto, reimpresion, repCentro, repEmpresa, formatosTexto, sql, suspConductor, suspEmpresa, suspUsuario, transferirDepto As Object
         conexion.ConnectionString = Application("ConexionAsp")
         conexion.Open()
+        Try
         ' Single quotes are doubled so the identifier stays one SQL literal. For example, O'Neil
         ' becomes O''Neil.
         sql = "select * from Tusuarios left outer join TOpcionesAut on Tusuarios.numusuario=TopcionesAut.numusuario where identificador='" & Replace(CStr(identificador), "'", "''") & "'"
@@ -132,7 +133,7 @@ Public Class remotogas_selvoto_remotogas_aspx
         ' rows just set the same flag again. A user with no matching identifier gets no rows, and
         ' every flag stays Nothing.
         While Not rsOpciones.EOF
-            Select Case rsOpciones("opcion").value
+            Select Case If(IsDBNull(rsOpciones("opcion").value), 0, rsOpciones("opcion").value)
                 Case 11
                     bajaEmpresa = True
                 Case 12
@@ -245,6 +246,10 @@ Public Class remotogas_selvoto_remotogas_aspx
         ' All database reads happen before this point. Menu writing below uses only the flags, so
         ' a new permission must be read in the loop above.
         conexion.close()
+        Catch
+            conexion.close()
+            Throw
+        End Try
         Me.WriteUTF8ResourceString(__w, 7370, 3100, True)
         ' Alta is gated by the modify permission (option 12); there is no separate create option.
         If modificaEmpresa = True Then
@@ -470,7 +475,6 @@ Public Class remotogas_selvoto_remotogas_aspx
         ' is sent to movil_remotogas.aspx.
         If Session("NumUsuarioRemoto") <= 0 Then
             __w.Write(vbCrLf & vbTab & "<script>" & vbCrLf & vbTab & "location = '/centro/remotogas/movil_remotogas.aspx'" & vbCrLf & vbTab & "/*" & vbCrLf & vbTab & "var usuario_contrasena = window.showModalDialog('/centro/remotogas/comunesremotogas/validar_remoto.asp?ConexionAsp=")
-            __w.Write(Replace(CStr(Application("ConexionAsp")), "\", "\\"))
             Me.WriteUTF8ResourceString(__w, 15505, 475, True)
             __w.Write(Session("Action"))
             __w.Write("&Bandera=1""" & vbCrLf & vbTab & vbTab & "document.forma.submit();" & vbCrLf & vbTab & "}" & vbCrLf & vbTab & "else" & vbCrLf & vbTab & "{" & vbCrLf & vbTab & vbTab & "location='/centro/comunes/salir.asp';" & vbCrLf & vbTab & "}*/" & vbCrLf & vbTab & "</script>" & vbCrLf)
