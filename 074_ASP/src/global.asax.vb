@@ -26,12 +26,13 @@ Public Class global_asax
     ''' </summary>
     Sub Session_Start(ByVal sender As Object, ByVal e As EventArgs)
         ' Code that runs when a new session is started
-        Application("BD") = Leer("BaseDatosC")
+        Dim BD As String = Leer("BaseDatosC")
         ' Leer returns Nothing or an empty string when BaseDatosC is missing, and both compare
         ' equal to "", so BaseDatos is used instead.
-        If Application("BD") = "" Then
-            Application("BD") = Leer("BaseDatos")
+        If BD = "" Then
+            BD = Leer("BaseDatos")
         End If
+        Application("BD") = BD
         ' Both connection strings use the same database, so ConexionFEC matches Conexion.
         Application("BD_FEC") = Application("BD")
         Application("Usuario") = "SQLAdmin"
@@ -56,14 +57,14 @@ Public Class global_asax
     End Sub
 
     Public Function Leer(ByVal NombreClave As String) As String
-        Dim Clave As RegistryKey
-        Clave = Registry.LocalMachine.OpenSubKey("SOFTWARE\VELLARO\VELLARO\")
         Dim Valor As String = ""
-        If Not Clave Is Nothing Then
-            ' A missing value gives Nothing. A non-string value, such as a DWORD, makes DirectCast
-            ' throw.
-            Valor = DirectCast(Clave.GetValue(NombreClave), String)
-        End If
+        Using Clave As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\VELLARO\VELLARO\")
+            If Not Clave Is Nothing Then
+                ' A missing value gives Nothing. A non-string value, such as a DWORD, makes DirectCast
+                ' throw.
+                Valor = DirectCast(Clave.GetValue(NombreClave), String)
+            End If
+        End Using
         Return Valor
     End Function
 
