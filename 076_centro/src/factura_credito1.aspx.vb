@@ -70,6 +70,7 @@ Partial Class factura_credito1
                 Session("mensaje2") = "Privilegio Denegado: Factura Credito"
                 Session("mensaje3") = "Opcion: Facturacion Credito"
                 Session("mensaje4") = ""
+                Conexion.Close()
                 Response.Redirect("/centro/selvoto.aspx?mensaje=1")
             Case 1
                 Me.LUsuario.Text = ClassSelvoto.SobreNombre
@@ -79,6 +80,7 @@ Partial Class factura_credito1
                 Session("mensaje2") = "Pongase en Contacto con"
                 Session("mensaje3") = "el Administrador del Sistema"
                 Session("mensaje4") = ""
+                Conexion.Close()
                 Response.Redirect("/centro/selvoto.aspx?mensaje=1")
         End Select
 
@@ -350,6 +352,7 @@ Partial Class factura_credito1
             Comando.CommandText = Sql
             Comando.ExecuteNonQuery()
         Catch
+            Conexion.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&error=" & Codificar.QuitarCambioDeLinea(Err.Description))
         End Try
 
@@ -360,7 +363,7 @@ Partial Class factura_credito1
             Try
                 Me.LinkReporte.NavigateUrl = Me.LinkReporte.NavigateUrl & "&CargosAbonos=1"
 
-                Comando.Parameters.AddWithValue("@DivisorIVA", Decimal.Parse("1." + Me.CIVA.Text, System.Globalization.CultureInfo.InvariantCulture))
+                Comando.Parameters.AddWithValue("@DivisorIVA", 1D + Decimal.Parse(Me.CIVA.Text, System.Globalization.CultureInfo.InvariantCulture) / 100D)
                 Sql = "Set DateFormat dmy " + _
                     "Select Volumen=' ', IEPS = 0.00000, TotalIVA = 0.00000, TotalIEPS = 0.00000, Descripcion='Cargos', Precio=' ', PrecioDesglosado=' ', " + _
                     "Importe=(isnull((  Select Sum(Monto) From TMovsEmpresa " + _
@@ -380,6 +383,7 @@ Partial Class factura_credito1
                 Me.DatosFactura.DataSource = Dataset1.Tables("TMovimientos").DefaultView
                 Me.DatosFactura.DataBind()
             Catch
+                Conexion.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Sql))
             End Try
 
@@ -423,6 +427,7 @@ Partial Class factura_credito1
                 Total = Total + CDbl(Me.DatosFactura.Items(i).Cells(5).Text) - CDbl(Me.DatosFactura.Items(i).Cells(7).Text)
             Next i
         Catch
+            Conexion.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=" & Me.CNumEmpresa.Text & "&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
 
@@ -464,6 +469,7 @@ Partial Class factura_credito1
             Reader.Close()
 
         Catch
+            Conexion.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
 
@@ -582,23 +588,24 @@ CerrarConexion:
                     'Cuando es el Registro de Cargos
                     If Me.DatosFactura.Items(i).Cells(1).Text = "Cargos" Then
                         Sql = "Insert Into TArticulosFactura (NumFactura, NumSerie, Descripcion, Monto, TotalIVA) " + _
-                                "Values (@NumFactura, @NumSerie,'" & Me.DatosFactura.Items(i).Cells(1).Text & "'," & Me.DatosFactura.Items(i).Cells(3).Text & ", " & Me.DatosFactura.Items(i).Cells(8).Text & ")"
+                                "Values (@NumFactura, @NumSerie," & ParametroArticulo(ComandoDos, "Descripcion", i, Me.DatosFactura.Items(i).Cells(1).Text) & "," & ParametroArticulo(ComandoDos, "Monto", i, CDec(Me.DatosFactura.Items(i).Cells(3).Text)) & ", " & ParametroArticulo(ComandoDos, "TotalIVA", i, CDec(Me.DatosFactura.Items(i).Cells(8).Text)) & ")"
 
                         'A Sabiendas que Son solo Clientes Especiales, los Cargos incluyen el Cobro del IVA
                         Detalle = Detalle + " Cargos " + FormatCurrency(Me.DatosFactura.Items(i).Cells(3).Text) + " "
                     ElseIf Me.DatosFactura.Items(i).Cells(1).Text = "-" Then
 
                         Detalle = Detalle + " + 1%"
+                        Dim MontoCargo As String = ParametroArticulo(ComandoDos, "Monto", i, CDec(Me.DatosFactura.Items(i).Cells(3).Text))
                         Sql = "Set DateFormat dmy " + _
-                            "Exec dbo.CargoEmpresa 0, @NumEmpresa, @NumUsuario, '" & Fechas.FechaHora(Now) & "', " & Me.DatosFactura.Items(i).Cells(3).Text & ", @ConceptoCargo " + _
+                            "Exec dbo.CargoEmpresa 0, @NumEmpresa, @NumUsuario, '" & Fechas.FechaHora(Now) & "', " & MontoCargo & ", @ConceptoCargo " + _
                             "Declare @NumMov as int " + _
                             "Select @NumMov = @@IDENTITY " + _
                             "Update TMovs Set NumFactura = @NumFactura, NumSerie = @NumSerie Where NumMov = @NumMov " + _
                             "Insert Into TArticulosFactura (NumFactura, NumSerie, Descripcion, Monto, TotalIVA) " + _
-                                "Values (@NumFactura, @NumSerie, '" & "-" & "', " & Me.DatosFactura.Items(i).Cells(3).Text & ", " & Me.DatosFactura.Items(i).Cells(3).Text & ")"
+                                "Values (@NumFactura, @NumSerie, '" & "-" & "', " & MontoCargo & ", " & MontoCargo & ")"
                     Else
                         Sql = "Insert Into TArticulosFactura (NumFactura, NumSerie, Volumen, Descripcion, Precio, Monto, IEPS, TotalIEPS, TotalIVA) " + _
-                            "Values (@NumFactura, @NumSerie," + Replace(Me.DatosFactura.Items(i).Cells(0).Text, ",", "") + ",'" & Me.DatosFactura.Items(i).Cells(1).Text & "'," & Me.DatosFactura.Items(i).Cells(2).Text & "," & Me.DatosFactura.Items(i).Cells(3).Text & ", " & Me.DatosFactura.Items(i).Cells(6).Text + ", " & Me.DatosFactura.Items(i).Cells(7).Text + ", " & Me.DatosFactura.Items(i).Cells(8).Text & ")"
+                            "Values (@NumFactura, @NumSerie," & ParametroArticulo(ComandoDos, "Volumen", i, CDec(Replace(Me.DatosFactura.Items(i).Cells(0).Text, ",", ""))) & "," & ParametroArticulo(ComandoDos, "Descripcion", i, Me.DatosFactura.Items(i).Cells(1).Text) & "," & ParametroArticulo(ComandoDos, "Precio", i, CDec(Me.DatosFactura.Items(i).Cells(2).Text)) & "," & ParametroArticulo(ComandoDos, "Monto", i, CDec(Me.DatosFactura.Items(i).Cells(3).Text)) & ", " & ParametroArticulo(ComandoDos, "IEPS", i, CDec(Me.DatosFactura.Items(i).Cells(6).Text)) & ", " & ParametroArticulo(ComandoDos, "TotalIEPS", i, CDec(Me.DatosFactura.Items(i).Cells(7).Text)) & ", " & ParametroArticulo(ComandoDos, "TotalIVA", i, CDec(Me.DatosFactura.Items(i).Cells(8).Text)) & ")"
 
                         Detalle = Detalle + Me.DatosFactura.Items(i).Cells(0).Text + " Litros de " + Trim(Me.DatosFactura.Items(i).Cells(1).Text) + " (" + Me.DatosFactura.Items(i).Cells(2).Text + ") "
                     End If
@@ -613,6 +620,7 @@ CerrarConexion:
 
         Catch
             TransDos.Rollback("FacturaCredito")
+            ConexionDos.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=131&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
 
@@ -625,6 +633,7 @@ CerrarConexion:
             ComandoDos.ExecuteNonQuery()
         Catch
             TransDos.Rollback("FacturaCredito")
+            ConexionDos.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=404&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
 
@@ -638,6 +647,7 @@ CerrarConexion:
                 ComandoDos.ExecuteNonQuery()
             Catch
                 TransDos.Rollback("FacturaCredito")
+                ConexionDos.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=404&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Sql))
             End Try
         End If
@@ -654,6 +664,7 @@ CerrarConexion:
                 ComandoDos.ExecuteNonQuery()
             Catch
                 TransDos.Rollback("FacturaCredito")
+                ConexionDos.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=131&ref=Comentarios es el Concepto de la Factura&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Sql))
             End Try
         End If
@@ -679,6 +690,7 @@ CerrarConexion:
             ComandoDos.ExecuteNonQuery()
         Catch
             TransDos.Rollback("FacturaCredito")
+            ConexionDos.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=122&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
 
@@ -690,6 +702,7 @@ CerrarConexion:
             ComandoDos.ExecuteNonQuery()
         Catch
             TransDos.Rollback("FacturaCredito")
+            ConexionDos.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=122&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
 
@@ -746,7 +759,7 @@ CerrarConexion:
                     End If
 
                     If Left(Dir2, 2) = "01" Or Left(Dir2, 7) = "MENSAJE" Then
-                        NombreArchivoFacturaElectronica = "MENSAJE " & Right(Dir2, Dir2.Length - 2)
+                        NombreArchivoFacturaElectronica = "MENSAJE " & Right(Dir2, Dir2.Length - If(Left(Dir2, 7) = "MENSAJE", 7, 2))
                     End If
                     Facturas.GenerarArchivoFactura(CarpetaEnFE_PDF, Trim(Me.CDescripcionSerie.Text), Dir2, Request.ServerVariables("REMOTE_ADDR"))
             End Select
@@ -795,7 +808,7 @@ CerrarConexion:
     Private Shared Function ParametrosLista(ByVal Comando As SqlClient.SqlCommand, ByVal Prefijo As String, ByVal Lista As String) As String
         Dim Nombres As String = ""
         If Lista = "" Then
-            Return Nombres
+            Return "NULL"
         End If
         Dim Valores() As String = Lista.Split(","c)
         For k As Integer = 0 To Valores.Length - 1
@@ -807,6 +820,12 @@ CerrarConexion:
             Nombres = Nombres & Nombre
         Next
         Return Nombres
+    End Function
+
+    Private Shared Function ParametroArticulo(ByVal Comando As SqlClient.SqlCommand, ByVal Nombre As String, ByVal Fila As Integer, ByVal Valor As Object) As String
+        Dim NombreParametro As String = "@Art" & Nombre & Fila.ToString
+        Comando.Parameters.AddWithValue(NombreParametro, Valor)
+        Return NombreParametro
     End Function
 
 
