@@ -235,6 +235,28 @@ Public Class FacturasDepositoDebitoTests
         Assert.Equal("230.00", Valor("Select Str(Monto, 6, 2) From TFacturas Where NumEmpresa = @p0", num).Trim())
     End Sub
 
+    ' With an IVA of 8 the charges and the adjustment are shown without it, divided by 1.08.
+    <Fact>
+    Public Sub DebitoConIvaDeOchoDesglosaCargosYAjuste()
+        Dim clave = S.NuevoId()
+        Dim num = Empresa(clave)
+        Mov(num, 3, 200, 60, volumen:=10)
+        Mov(num, 1, 54, 40)
+        Dim centro = S.Valor("Select Top 1 NumCentro From TCentrosSelvoto Where NumCentro > 0 and Siglas <> 'BORRADO.' Order By NumCentro")
+        Dim iva = S.Valor("Select IVA From TCentrosSelvoto Where NumCentro = @p0", centro)
+        S.Valor("Update TCentrosSelvoto Set IVA = 8 Where NumCentro = @p0", centro)
+        Try
+            Dim b = Debito(clave, num)
+            b.Publicar(New Dictionary(Of String, String) From {{"PagosAut", Mov(num, 11, 362, 30).ToString}}, "BtnBuscarPagos")
+            b.Publicar(New Dictionary(Of String, String) From {{"ChkCargosAbonos", "on"}}, "ChkCargosAbonos", evento:=True)
+            b.Publicar(Nothing, "BtnAceptar")
+            Assert.Matches("<td>Cargos</td><td>\s*</td><td>54.0000</td><td>\s*</td><td>50(\.0+)?</td>", b.Html)
+            Assert.Contains("<td>Cargo de Ajuste para esta Factura</td><td>&nbsp;</td><td>108</td><td>&nbsp;</td><td>$100.00</td>", b.Html)
+        Finally
+            S.Valor("Update TCentrosSelvoto Set IVA = @p0 Where NumCentro = @p1", iva, centro)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub DebitoSinVentasAvisaYCancelarVuelveALaLista()
         Dim clave = S.NuevoId()

@@ -92,6 +92,16 @@ Public Class VehiculosRemotoTests
     End Sub
 
     <Fact>
+    Public Sub PresupuestoVacioLlevaAlCredito()
+        Dim e = NuevaEmpresa()
+        NuevoPresupuesto(e)
+        Dim b = Entrar(e)
+        AbrirPresupuesto(b, e)
+        b.Publicar(New Dictionary(Of String, String) From {{"CPresupuestoManual", ""}}, "BtnAceptar")
+        Assert.Contains("&PresMaximo=300&", b.Redireccion)
+    End Sub
+
+    <Fact>
     Public Sub ModificaMuestraElVehiculo()
         Dim e = NuevaEmpresa()
         S.Valor("Insert TProductosAut(TipoRegistro, NumRegistro, Producto) Values('v', @p0, 2)", e.Vehiculo)
