@@ -159,6 +159,28 @@ Public Class VentasManualesRemotoTests
     End Sub
 
     <Fact>
+    Public Sub UnCodigoSinVentaTrasOtraBusquedaNoMuestraLaAnterior()
+        Dim es As Integer
+        Dim b = Entrar("finalizar_venta_manual_remoto_real.aspx", es)
+        Dim cod = NuevaVenta(es)
+        b.Publicar(New Dictionary(Of String, String) From {{"CCodAut", cod}}, "BtnBuscar")
+        Assert.Equal("EMPRESA MANUAL", b.Texto("LRazonSocial"))
+        b.Publicar(New Dictionary(Of String, String) From {{"CCodAut", "0"}}, "BtnBuscar")
+        Assert.Contains("No existe una venta con ese Codigo de Autorizacion", b.Texto("PanelNo"))
+        Assert.Null(b.Texto("PanelDatos"))
+    End Sub
+
+    <Fact>
+    Public Sub UnCodigoConLetrasNoBuscaNiFalla()
+        Dim es As Integer
+        Dim b = Entrar("finalizar_venta_manual_remoto_real.aspx", es)
+        b.Publicar(New Dictionary(Of String, String) From {{"CCodAut", "12A"}}, "BtnBuscar")
+        Assert.Null(b.Redireccion)
+        Assert.Contains("name=""BtnBuscar""", b.Html)
+        Assert.Null(b.Texto("PanelDatos"))
+    End Sub
+
+    <Fact>
     Public Sub ListaYBuscaLasVentasFinalizadas()
         Dim es As Integer
         Dim b = Entrar("finalizar_venta_manual_remoto.aspx", es)
