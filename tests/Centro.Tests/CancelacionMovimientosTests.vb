@@ -133,9 +133,9 @@ Public Class CancelacionMovimientosTests
     <Fact>
     Public Sub MovimientoYaCanceladoOFacturadoNoSeMuestra()
         Dim num = Empresa("CANCELADA " & S.NuevoId())
-        For Each mov In {Movimiento(num, 0, 10, factura:=-100), Movimiento(num, 1, 10, factura:=7)}
-            Dim b = Folio(mov)
-            Assert.Contains("alert(""Este Movimiento ya fue cancelado anteriormente"")", b.Html)
+        For Each par In {(Movimiento(num, 0, 10, factura:=-100), "ya fue cancelado anteriormente"), (Movimiento(num, 1, 10, factura:=7), "Esta Facturado y no puede ser Cancelado")}
+            Dim b = Folio(par.Item1)
+            Assert.Contains("alert(""Este Movimiento " & par.Item2 & """)", b.Html)
             Assert.Null(b.Texto("PanelNota"))
         Next
     End Sub

@@ -42,6 +42,16 @@ Public Class IdentificadoresTests
         Assert.Matches("<span id=""LEstadoOperEmp"" style=""color:Red;"">SUSPENDIDO</span>", b.Html)
     End Sub
 
+    ' A driver whose company row is missing is still shown as a driver.
+    <Fact>
+    Public Sub ConductorSinEmpresaSeMuestraComoConductor()
+        Dim tag = Etiqueta(5)
+        S.Valor("Insert TConductores(NumEmpresa, Identificador, Nombre, SobreNombre, EstadoOper) Values(-1, @p0, 'SIN EMPRESA', 'SE', 1)", tag)
+        Dim b = Buscar(tag)
+        Assert.Equal("Datos del Conductor", b.Texto("Datos"))
+        Assert.Equal("SIN EMPRESA|ACTIVO", b.Texto("LNombre") & "|" & b.Texto("LEstadoOper"))
+    End Sub
+
     <Fact>
     Public Sub LeerTomaLaEtiquetaDeLaTerminalYBuscaElVehiculo()
         Dim tag = Etiqueta(6)
