@@ -73,6 +73,15 @@ Public Class FacturasMovimientosRemotoTests
         Assert.Null(b.Texto("LRazonSocial"))
     End Sub
 
+    ' Buscar with the movement box empty (the browser's check not run) shows the page again with the mark.
+    <Fact>
+    Public Sub BuscarSinMovimientoMarcaElCampo()
+        Dim e = Empresa("VACIO " & S.NuevoId())
+        Dim b = Entrar("movimientos_remoto.aspx", e)
+        b.Publicar(New Dictionary(Of String, String) From {{"CBusquedaMov", ""}}, "BtnBuscar")
+        Assert.Equal("*", b.Texto("RequiredFieldValidator1"))
+    End Sub
+
     <Fact>
     Public Sub ListaDeFacturasDeLaEmpresa()
         Dim e = Empresa("LISTA " & S.NuevoId()), otra = Empresa("OTRA " & S.NuevoId())
