@@ -52,6 +52,18 @@ Public Class FinalizarVentaManualTests
     End Sub
 
     <Fact>
+    Public Sub BuscarSoloListaLasVentasPorFinalizar()
+        Dim razon = "BUSCA " & S.NuevoId()
+        Dim num = NuevaVentaPendiente(razon, 999999)
+        Dim sinAutorizar = NuevaVentaPendiente(razon, 0)
+        Dim b = Sesion(13)
+        b.Abrir(Pagina)
+        b.Publicar(New Dictionary(Of String, String) From {{"CBusqueda", razon}}, "BtnBuscar")
+        Assert.Matches("<tr>\s*<td>" & num & "</td>", b.Html)
+        Assert.DoesNotMatch("<tr>\s*<td>" & sinAutorizar & "</td>", b.Html)
+    End Sub
+
+    <Fact>
     Public Sub SinPrivilegioVuelveAlMenu()
         Dim b = Sesion()
         b.Abrir(Pagina)

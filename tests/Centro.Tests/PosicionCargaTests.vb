@@ -67,4 +67,16 @@ Public Class PosicionCargaTests
         b.Abrir(Pagina & "?NumEs=" & p.Es & "&NumPosCarga=" & p.Pos)
         Assert.Equal("/centro/selvoto.asp?mensaje=1", b.Redireccion)
     End Sub
+
+    ' A user with no option left: the menu's outer join gives one row with no option, which sets no flag.
+    <Fact>
+    Public Sub UsuarioSinOpcionesVeLaPosicion()
+        Dim p = NuevaPosicion(False)
+        Dim id = S.NuevoUsuario(91)
+        Dim b = New Navegador(S).Entrar(S.NuevoId("81"), id)
+        S.Valor("Delete From TOpcionesAut Where NumUsuario = (Select NumUsuario From TUsuarios Where Identificador = @p0)", id)
+        b.Abrir(Pagina & "?NumEs=" & p.Es & "&NumPosCarga=" & p.Pos)
+        Assert.Null(b.Redireccion)
+        Assert.Equal("EST", b.Texto("LEstacion"))
+    End Sub
 End Class
