@@ -250,6 +250,7 @@ Public Class MantenimientoFacturasTests
     <Fact>
     Public Sub ListarEmpresasBuscaFacturasPorNumeroYAdeudo()
         Dim serie = NuevaSerie()
+        Factura(serie, 5, NuevaEmpresa("BUSCA"), 1234.5D)
         Dim b = ListaEmpresas(serie)
         b.Publicar(Campos("CFacturaInicial", "3", "CFacturaFinal", "9"), "BtnBuscarFactura")
         Assert.Matches("listar_solo_facturas.aspx\?adaptador=\w+&idenvalidar=\w+&FacturaInicial=3&FacturaFinal=9&NumSerie=" & serie & "$", b.Redireccion)
@@ -258,6 +259,19 @@ Public Class MantenimientoFacturasTests
         Assert.Matches("listar_solo_facturas_adeudo.aspx\?adaptador=\w+&idenvalidar=\w+&Adeudo=1234.50$", b.Redireccion)
         b.Abrir(Ruta & "listar_empresas_mantenimiento_facturas.aspx")
         b.Publicar(Campos("CAdeudo", "mil"), "BtnBuscarFacturaAdeudo")
+        Assert.Contains("alert(""No se Encontro Ninguna Factura"")", b.Html)
+    End Sub
+
+    ' A range or an amount that no invoice has: the page stays and says so.
+    <Fact>
+    Public Sub ListarEmpresasSinFacturasLoAvisa()
+        Dim b = ListaEmpresas(NuevaSerie())
+        b.Publicar(Campos("CFacturaInicial", "3", "CFacturaFinal", "9"), "BtnBuscarFactura")
+        Assert.Null(b.Redireccion)
+        Assert.Contains("alert(""No se Encontro Ninguna Factura"")", b.Html)
+        b.Abrir(Ruta & "listar_empresas_mantenimiento_facturas.aspx")
+        b.Publicar(Campos("CAdeudo", "987654.32"), "BtnBuscarFacturaAdeudo")
+        Assert.Null(b.Redireccion)
         Assert.Contains("alert(""No se Encontro Ninguna Factura"")", b.Html)
     End Sub
 

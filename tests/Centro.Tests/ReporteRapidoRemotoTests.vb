@@ -74,6 +74,16 @@ Public Class ReporteRapidoRemotoTests
         Assert.DoesNotContain("DE OTRA", b.Html)
     End Sub
 
+    ' A period without movements: the totals are zero and the balances stay blank.
+    <Fact>
+    Public Sub PeriodoSinMovimientosDaTotalesEnCero()
+        Dim empresa = NuevaEmpresa("VACIA " & S.NuevoId())
+        NuevoMov(empresa, 0, "28/02/2024 10:00", "ANTES", 500, 0)
+        Dim b = Abrir(empresa)
+        Assert.Equal({"", "0.0000", "0.0000", "0.0000", "$0.00", "$0.00", ""},
+                     {b.Texto("LSaldoInicial"), b.Texto("LAbonos"), b.Texto("LCargos"), b.Texto("LVentas"), b.Texto("LConsumos"), b.Texto("LMovimientos"), b.Texto("LSaldoFinal")})
+    End Sub
+
     <Fact>
     Public Sub EmpresaInexistenteVaALaPaginaDeError()
         Dim b As New Navegador(S)

@@ -87,6 +87,15 @@ Public Class ReportesCentroTests
         Assert.Matches("NumEs.*" & numEs, b.Html)
     End Sub
 
+    ' Resumen de posición de carga (type 10): each position of the list is a value of Pos_Carga.
+    <Fact>
+    Public Sub ResumenPosicionDeCargaRecibeCadaPosicion()
+        Dim b = Abrir(59, 91)
+        b.Abrir("reportes/repcentro/reporte_centro.aspx?FechaInicial=10/12/2026%2000:00&FechaFinal=10/12/2026%2023:59&PosCargaAut=1,2&NumCentro=1&TipoReporte=10")
+        Assert.Contains("reportescentro/repgen_pos.rpt", b.Html)
+        Assert.Contains("<th>Pos_Carga</th><td>1, 2</td>", b.Html)
+    End Sub
+
     <Fact>
     Public Sub SinTipoDeEmpresaNoAbreElReporte()
         Dim b = Abrir(59, 91)
