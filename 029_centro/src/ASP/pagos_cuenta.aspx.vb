@@ -534,7 +534,7 @@ Namespace Global.ASP
             ctrl.ControlToValidate = "CDescripcion"
             ctrl.ErrorMessage = "Error"
             ' The pattern has to match the whole value, not just part of it.
-            ctrl.ValidationExpression = "([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+            ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
             Return ctrl
         End Function
 
