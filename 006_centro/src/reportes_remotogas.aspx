@@ -538,14 +538,14 @@
 																		<td>
 																			<asp:TextBox id="CEmpresaInicial" runat="server"></asp:TextBox></td>
 																		<td>
-																			<asp:RegularExpressionValidator id="REEmpresaInicial" runat="server" ControlToValidate="CEmpresaInicial" ErrorMessage="Error" ValidationExpression="([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"></asp:RegularExpressionValidator></td>
+																			<asp:RegularExpressionValidator id="REEmpresaInicial" runat="server" ControlToValidate="CEmpresaInicial" ErrorMessage="Error" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"></asp:RegularExpressionValidator></td>
 																	</tr>
 																	<tr>
 																		<td>Empresa Final</td>
 																		<td>
 																			<asp:TextBox id="CEmpresaFinal" runat="server"></asp:TextBox></td>
 																		<td>
-																			<asp:RegularExpressionValidator id="REEmpresaFinal" runat="server" ControlToValidate="CEmpresaFinal" ErrorMessage="Error" ValidationExpression="([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"></asp:RegularExpressionValidator></td>
+																			<asp:RegularExpressionValidator id="REEmpresaFinal" runat="server" ControlToValidate="CEmpresaFinal" ErrorMessage="Error" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"></asp:RegularExpressionValidator></td>
 																	</tr>
 																</TABLE>
 															</asp:Panel></td>

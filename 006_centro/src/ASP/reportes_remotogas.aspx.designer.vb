@@ -445,7 +445,7 @@ Public Class remotogas_reportesremotogas_reportes_remotogas_aspx
         __ctrl.ID = "REEmpresaInicial"
         __ctrl.ControlToValidate = "CEmpresaInicial"
         __ctrl.ErrorMessage = "Error"
-        __ctrl.ValidationExpression = "([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+        __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
         Return __ctrl
     End Function
 
@@ -468,7 +468,7 @@ Public Class remotogas_reportesremotogas_reportes_remotogas_aspx
         __ctrl.ID = "REEmpresaFinal"
         __ctrl.ControlToValidate = "CEmpresaFinal"
         __ctrl.ErrorMessage = "Error"
-        __ctrl.ValidationExpression = "([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+        __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
         Return __ctrl
     End Function
 

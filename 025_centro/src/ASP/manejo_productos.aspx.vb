@@ -337,7 +337,7 @@ Namespace Global.ASP
             ctrl.ControlToValidate = "CDescripcion"
             ' MaxLength 60 bounds the description. An empty entry is caught by VDescripcion, not
             ' by this expression.
-            ctrl.ValidationExpression = "([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+            ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
             Return ctrl
         End Function
 

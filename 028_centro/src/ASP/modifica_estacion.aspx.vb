@@ -212,7 +212,7 @@ Namespace Global.ASP
             control.ID = "VRazonSocial"
             control.ErrorMessage = "Error"
             control.ControlToValidate = "CRazonSocial"
-            control.ValidationExpression = "([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+            control.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
             Return control
         End Function
 
@@ -245,7 +245,7 @@ Namespace Global.ASP
             control.ID = "VSiglas"
             control.ErrorMessage = "Error"
             control.ControlToValidate = "CSiglas"
-            control.ValidationExpression = "([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+            control.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
             Return control
         End Function
 
@@ -279,7 +279,7 @@ Namespace Global.ASP
             control.ID = "VDireccion"
             control.ErrorMessage = "Error"
             control.ControlToValidate = "CDireccion"
-            control.ValidationExpression = "([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+            control.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
             Return control
         End Function
 
@@ -312,7 +312,7 @@ Namespace Global.ASP
             control.ID = "VCiudad"
             control.ErrorMessage = "Error"
             control.ControlToValidate = "CCiudad"
-            control.ValidationExpression = "([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+            control.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
             Return control
         End Function
 
@@ -346,7 +346,7 @@ Namespace Global.ASP
             control.ID = "VColonia"
             control.ErrorMessage = "Error"
             control.ControlToValidate = "CColonia"
-            control.ValidationExpression = "([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+            control.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
             Return control
         End Function
 
@@ -539,7 +539,7 @@ Namespace Global.ASP
             control.ID = "REIP"
             control.ErrorMessage = "Error"
             control.ControlToValidate = "CDireccionIP"
-            control.ValidationExpression = "([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+            control.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
             Return control
         End Function
 
@@ -606,7 +606,7 @@ Namespace Global.ASP
             control.ID = "Regularexpressionvalidator1"
             control.ControlToValidate = "CDirIPConexion"
             control.ErrorMessage = "Error"
-            control.ValidationExpression = "([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+            control.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
             Return control
         End Function
 

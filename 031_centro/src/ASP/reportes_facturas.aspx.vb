@@ -893,7 +893,7 @@ Namespace Global.ASP
             __ctrl.ControlToValidate = "CEmpresaInicial"
             ' Neither company field has a required check, and this validator skips empty text, so
             ' both fields may be left blank.
-            __ctrl.ValidationExpression = "([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*\-*)*"
+            __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*\-*)*"
             Return __ctrl
         End Function
 
@@ -916,7 +916,7 @@ Namespace Global.ASP
             __ctrl.ID = "REEmpresaFinal"
             __ctrl.ErrorMessage = "Error"
             __ctrl.ControlToValidate = "CEmpresaFinal"
-            __ctrl.ValidationExpression = "([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*\-*)*"
+            __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*\-*)*"
             Return __ctrl
         End Function
 

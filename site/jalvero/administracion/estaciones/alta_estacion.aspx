@@ -15,19 +15,19 @@
 <asp:RegularExpressionValidator id="RENumEs" runat="server" ControlToValidate="CNumEs" ValidationExpression="\d*" ErrorMessage="Error" /></td></tr>
 <tr><td>Razon Social</td><td><asp:TextBox id="CRazonSocial" runat="server" MaxLength="60" />
 <asp:RequiredFieldValidator id="RRazonSocial" runat="server" ControlToValidate="CRazonSocial" ErrorMessage="*" />
-<asp:RegularExpressionValidator id="VRazonSocial" runat="server" ControlToValidate="CRazonSocial" ValidationExpression="([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></td></tr>
+<asp:RegularExpressionValidator id="VRazonSocial" runat="server" ControlToValidate="CRazonSocial" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></td></tr>
 <tr><td>Siglas</td><td><asp:TextBox id="CSiglas" runat="server" MaxLength="10" />
 <asp:RequiredFieldValidator id="RSiglas" runat="server" ControlToValidate="CSiglas" ErrorMessage="*" />
-<asp:RegularExpressionValidator id="VSiglas" runat="server" ControlToValidate="CSiglas" ValidationExpression="([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></td></tr>
+<asp:RegularExpressionValidator id="VSiglas" runat="server" ControlToValidate="CSiglas" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></td></tr>
 <tr><td>Direccion</td><td><asp:TextBox id="CDireccion" runat="server" MaxLength="50" />
 <asp:RequiredFieldValidator id="RDireccion" runat="server" ControlToValidate="CDireccion" ErrorMessage="*" />
-<asp:RegularExpressionValidator id="VDireccion" runat="server" ControlToValidate="CDireccion" ValidationExpression="([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></td></tr>
+<asp:RegularExpressionValidator id="VDireccion" runat="server" ControlToValidate="CDireccion" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></td></tr>
 <tr><td>Colonia</td><td><asp:TextBox id="CColonia" runat="server" MaxLength="40" />
 <asp:RequiredFieldValidator id="RColonia" runat="server" ControlToValidate="CColonia" ErrorMessage="*" />
-<asp:RegularExpressionValidator id="VColonia" runat="server" ControlToValidate="CColonia" ValidationExpression="([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></td></tr>
+<asp:RegularExpressionValidator id="VColonia" runat="server" ControlToValidate="CColonia" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></td></tr>
 <tr><td>Ciudad</td><td><asp:TextBox id="CCiudad" runat="server" MaxLength="20" />
 <asp:RequiredFieldValidator id="RCiudad" runat="server" ControlToValidate="CCiudad" ErrorMessage="*" />
-<asp:RegularExpressionValidator id="VCiudad" runat="server" ControlToValidate="CCiudad" ValidationExpression="([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></td></tr>
+<asp:RegularExpressionValidator id="VCiudad" runat="server" ControlToValidate="CCiudad" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></td></tr>
 <tr><td>Estado</td><td><asp:DropDownList id="CEstado" runat="server" />
 <asp:RequiredFieldValidator id="REstado" runat="server" ControlToValidate="CEstado" InitialValue=" " ErrorMessage="*" /></td></tr>
 <tr><td>Codigo Postal</td><td><asp:TextBox id="CCodigoPostal" runat="server" MaxLength="5" />
@@ -44,13 +44,13 @@
 <asp:RegularExpressionValidator id="VFax" runat="server" ControlToValidate="CFax" ValidationExpression="((-)*\d*)*" ErrorMessage="555-000-00-00" /></td></tr>
 <tr><td>Direccion IP</td><td><asp:TextBox id="CDireccionIP" runat="server" MaxLength="30" />
 <asp:RequiredFieldValidator id="VIP" runat="server" ControlToValidate="CDireccionIP" ErrorMessage="*" />
-<asp:RegularExpressionValidator id="REIP" runat="server" ControlToValidate="CDireccionIP" ValidationExpression="([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></td></tr>
+<asp:RegularExpressionValidator id="REIP" runat="server" ControlToValidate="CDireccionIP" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></td></tr>
 <tr><td>Puerto</td><td><asp:TextBox id="CPuerto" runat="server" MaxLength="5" />
 <asp:RequiredFieldValidator id="VPuerto" runat="server" ControlToValidate="CPuerto" ErrorMessage="*" />
 <asp:RegularExpressionValidator id="REPuerto" runat="server" ControlToValidate="CPuerto" ValidationExpression="\d*" ErrorMessage="Error" /></td></tr>
 <tr><td>IP de Conexion</td><td><asp:TextBox id="CDirIPConexion" runat="server" MaxLength="30" />
 <asp:RequiredFieldValidator id="Requiredfieldvalidator1" runat="server" ControlToValidate="CDirIPConexion" ErrorMessage="*" />
-<asp:RegularExpressionValidator id="Regularexpressionvalidator1" runat="server" ControlToValidate="CDirIPConexion" ValidationExpression="([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></td></tr>
+<asp:RegularExpressionValidator id="Regularexpressionvalidator1" runat="server" ControlToValidate="CDirIPConexion" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></td></tr>
 </table>
 <asp:Button id="BtnAceptar" runat="server" Text="Aceptar" /> <asp:Button id="BtnCancelar" runat="server" Text="Cancelar" CausesValidation="false" />
 </form>

@@ -452,7 +452,7 @@ End While
 											<td><asp:textbox id="CDescripcion" runat="server" Columns="20" MaxLength="60"></asp:textbox>
 												<asp:requiredfieldvalidator id="VDescripcion" runat="server" ControlToValidate="CDescripcion" ErrorMessage="*"></asp:requiredfieldvalidator>
 												<asp:regularexpressionvalidator id="REDescripcion" runat="server" ControlToValidate="CDescripcion" ErrorMessage="Error"
-													ValidationExpression="([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"></asp:regularexpressionvalidator></td>
+													ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"></asp:regularexpressionvalidator></td>
 											<td>
 												Precio Facturacion</td>
 											<td><asp:textbox id="CPrecioFact" runat="server" Columns="13" MaxLength="10"></asp:textbox>

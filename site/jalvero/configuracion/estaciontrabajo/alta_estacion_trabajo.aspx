@@ -15,7 +15,7 @@
 <asp:Button id="BtnLeer" runat="server" Text="Leer" CausesValidation="false" /></td></tr>
 <tr><td>Descripcion</td><td><asp:TextBox id="CDescripcion" runat="server" MaxLength="50" />
 <asp:RequiredFieldValidator id="VDescripcion" runat="server" ControlToValidate="CDescripcion" ErrorMessage="*" />
-<asp:RegularExpressionValidator id="REDescripcion" runat="server" ControlToValidate="CDescripcion" ValidationExpression="([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></td></tr>
+<asp:RegularExpressionValidator id="REDescripcion" runat="server" ControlToValidate="CDescripcion" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></td></tr>
 <tr><td>Centro</td><td><asp:DropDownList id="CNumCentro" runat="server" AutoPostBack="true" /></td></tr>
 <tr><td>Serie 1</td><td><asp:DropDownList id="CSerie1" runat="server" AutoPostBack="true" /></td></tr>
 <tr><td>Serie 2</td><td><asp:DropDownList id="CSerie2" runat="server" AutoPostBack="true" /></td></tr>

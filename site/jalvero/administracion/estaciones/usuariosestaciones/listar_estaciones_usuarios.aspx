@@ -12,9 +12,9 @@
 <h3><asp:Label id="Titulo" runat="server" /></h3>
 <p><asp:Label id="LUsuario" runat="server" /></p>
 <p>Estacion: <asp:TextBox id="CBusqueda" runat="server" /> <asp:Button id="BtnBuscar" runat="server" Text="Buscar" />
-<asp:RegularExpressionValidator id="RERazonSocial" runat="server" ControlToValidate="CBusqueda" ValidationExpression="([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></p>
+<asp:RegularExpressionValidator id="RERazonSocial" runat="server" ControlToValidate="CBusqueda" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></p>
 <p>Usuario: <asp:TextBox id="CBusqueda2" runat="server" /> <asp:Button id="BtnBuscarUsuario" runat="server" Text="Buscar Usuario" />
-<asp:RegularExpressionValidator id="REBusqueda2" runat="server" ControlToValidate="CBusqueda2" ValidationExpression="([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></p>
+<asp:RegularExpressionValidator id="REBusqueda2" runat="server" ControlToValidate="CBusqueda2" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></p>
 <asp:DataGrid id="DatosEstacion" runat="server" AutoGenerateColumns="false" AllowPaging="true" PageSize="20">
 <Columns>
 <asp:BoundColumn DataField="NumEs" HeaderText="No. ES" />

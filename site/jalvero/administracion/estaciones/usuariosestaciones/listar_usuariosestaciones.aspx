@@ -24,7 +24,7 @@ function submitbuscar(boton) {
 <p>Estacion: <asp:Label id="CRazonSocial" runat="server" /> <asp:Label id="CSiglas" runat="server" /> RFC: <asp:Label id="CRFC" runat="server" />
 <input type="button" id="BtnCambiarEstacion" runat="server" value="Cambiar Estacion" /></p>
 <p>Usuario: <asp:TextBox id="CBusqueda2" runat="server" /> <asp:Button id="BtnBuscarUsuario" runat="server" Text="Buscar" /> <asp:Button id="BtnAlta" runat="server" Text="Alta" CausesValidation="false" />
-<asp:RegularExpressionValidator id="REBusqueda2" runat="server" ControlToValidate="CBusqueda2" ValidationExpression="([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></p>
+<asp:RegularExpressionValidator id="REBusqueda2" runat="server" ControlToValidate="CBusqueda2" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></p>
 <asp:DataGrid id="DatosUsuario" runat="server" AutoGenerateColumns="false" AllowPaging="true" PageSize="20">
 <Columns>
 <asp:BoundColumn DataField="NumUsuarioRemoto" HeaderText="No." />

@@ -13,11 +13,11 @@
 <table>
 <tr><td>Nombre</td><td><asp:TextBox id="CNombre" runat="server" MaxLength="60" />
 <asp:RequiredFieldValidator id="VNombre" runat="server" ControlToValidate="CNombre" ErrorMessage="*" />
-<asp:RegularExpressionValidator id="RENombre" runat="server" ControlToValidate="CNombre" ValidationExpression="([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></td></tr>
+<asp:RegularExpressionValidator id="RENombre" runat="server" ControlToValidate="CNombre" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></td></tr>
 <tr><td>Estacion</td><td><asp:DropDownList id="CNumEs" runat="server" DataTextField="Siglas" DataValueField="NumEs" /></td></tr>
 <tr><td>Sobrenombre</td><td><asp:TextBox id="CSobreNombre" runat="server" MaxLength="20" />
 <asp:RequiredFieldValidator id="VSobreNombre" runat="server" ControlToValidate="CSobreNombre" ErrorMessage="*" />
-<asp:RegularExpressionValidator id="RESobreNombre" runat="server" ControlToValidate="CSobreNombre" ValidationExpression="([[a-zA-Z_.-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></td></tr>
+<asp:RegularExpressionValidator id="RESobreNombre" runat="server" ControlToValidate="CSobreNombre" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" ErrorMessage="Error" /></td></tr>
 <tr><td>Estado</td><td><asp:DropDownList id="CEstadoOper" runat="server" DataTextField="Descripcion" DataValueField="EstadoOper" /></td></tr>
 <tr><td>Codigo de Acceso</td><td><asp:TextBox id="CCodAccesoRem" runat="server" MaxLength="20" />
 <asp:RequiredFieldValidator id="RCodAccesoRem" runat="server" ControlToValidate="CCodAccesoRem" ErrorMessage="*" />
