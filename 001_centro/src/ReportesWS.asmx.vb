@@ -71,15 +71,18 @@ Public Class ReportesWS
         DA = New SqlDataAdapter(SQLCmd)
         DA.SelectCommand.CommandType = CommandType.StoredProcedure
 
-        For i = 0 To Parametros.Length - 1
-            agregarParametroDA(Parametros(i).Nombre, Parametros(i).Valor, Parametros(i).Tipo, Param, DA)
-        Next
-
         Try
+            If Not Parametros Is Nothing Then
+                For i = 0 To Parametros.Length - 1
+                    agregarParametroDA(Parametros(i).Nombre, Parametros(i).Valor, Parametros(i).Tipo, Param, DA)
+                Next
+            End If
+
             DA.Fill(DS)
         Catch ex As Exception
             R.DS = DS
             R.Respuesta = ex.Message
+            SQLCon.Close()
             Return R
         End Try
 
