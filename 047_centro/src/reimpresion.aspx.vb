@@ -528,11 +528,11 @@ Public Class reimpresion_facturas
             ' Each new invoice is printed from its own number in the current series.
             ' ImprimirFactura receives the connection string, not the closed connection.
             Salida = Facturas.ImprimirFactura(BD, CInt(Array_Facturas(I).ToString()), CInt(CNumSerie.Text), CDbl(CIVA.Text), CDate(Fecha_Capturada), True, Application("BD_FEC"), False, False)
-            SalidaP &= Salida
-
-            If I < DatosFacturas.Items.Count Then
+            If SalidaP <> "" Then
                 SalidaP &= vbCrLf & vbCrLf
             End If
+
+            SalidaP &= Salida
 
             ' A result starting with "00" carries either a text starting with MENSAJE, shown in a
             ' message window, or a file name opened from /FE-PDF/. "%0d" sequences are replaced by
@@ -548,7 +548,8 @@ Public Class reimpresion_facturas
 
             If Left(Salida, 2) = "01" Or Left(Salida, 7) = "MENSAJE" Then
                 SalidaAux = "MENSAJE " & Right(Salida, Salida.Length() - 2)
-                FacturaElectronica &= ""
+                FacturaElectronica &= "<script>window.open('/centro/comunes/mensajes.asp?mensaje1=Mensaje Facturacion Electronica&Mensaje2=" & _
+                                      SalidaAux & "','Mensaje','scrollbars=yes,resizable=no,width=350,height=290,left=150,top=150;');</script>"
             End If
         Next
 
@@ -643,7 +644,8 @@ Public Class reimpresion_facturas
                 End If
                 If Left(Resultado, 2) = "01" Or Left(Resultado, 7) = "MENSAJE" Then
                     SalidaAux = "MENSAJE " & Right(Resultado, Resultado.Length() - 2)
-                    FacturaElectronica &= ""
+                    FacturaElectronica &= "<script>window.open('/centro/comunes/mensajes.asp?mensaje1=Mensaje Facturacion Electronica&Mensaje2=" & _
+                                          SalidaAux & "','Mensaje','scrollbars=yes,resizable=no,width=350,height=290,left=150,top=150;');</script>"
                 End If
 
                 Try
