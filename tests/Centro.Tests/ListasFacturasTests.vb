@@ -146,7 +146,7 @@ Public Class ListasFacturasTests
         Dim b = Sesion(ns)
         Servicio("NumSerie = @p0 and Operacion = 'EnviarCFD'", "Estado = 2, Respuesta = 'EMAIL ENVIADO A e41@ejemplo.mx'", ns)
         b.Abrir(Ruta & "enviar_factura_email.aspx?NumFactura=40&NumSerie=" & ns & "&tipobusqueda=1&NumEmpresa=" & emp)
-        Assert.Equal("/centro/facturacion/mantenimiento_facturas/listar_facturas.aspx?NombreArchivoFacturaElectronica=MENSAJE EMAIL ENVIADO A e41@ejemplo.mx&NumEmpresa=" & emp, b.Redireccion)
+        Assert.Equal("/centro/facturacion/mantenimiento_facturas/listar_facturas.aspx?NombreArchivoFacturaElectronica=MENSAJE+EMAIL+ENVIADO+A+e41%40ejemplo.mx&NumEmpresa=" & emp, b.Redireccion)
         Assert.Equal(1, CInt(S.Valor("Select Count(*) From TTransaccionesFacturaElectronica Where NumSerie = @p0 and NumFactura = 40 and Operacion = 'EnviarCFD' and Sistema = 'JALVERO' " &
                                      "and MetodoFacturacionE = 'BUZONFISCAL' and EnviarCorreo = 1 and CrearRemision = 0", ns)))
     End Sub
@@ -156,7 +156,7 @@ Public Class ListasFacturasTests
         Dim clave = S.NuevoId(), ns = Serie(clave)
         Dim b = Sesion(ns)
         b.Abrir(Ruta & "enviar_factura_email.aspx?NumFactura=41&NumSerie=" & ns & "&tipobusqueda=3&Adeudo=100")
-        Assert.StartsWith("/centro/facturacion/mantenimiento_facturas/listar_solo_facturas_adeudo.aspx?NombreArchivoFacturaElectronica=MENSAJE No HUBO RESPUESTA DEL PROGRAMA DE FACTURACION ELECTRONICA", b.Redireccion)
+        Assert.StartsWith("/centro/facturacion/mantenimiento_facturas/listar_solo_facturas_adeudo.aspx?NombreArchivoFacturaElectronica=MENSAJE+No+HUBO+RESPUESTA+DEL+PROGRAMA+DE+FACTURACION+ELECTRONICA", b.Redireccion)
         Assert.EndsWith("&Adeudo=100", b.Redireccion)
     End Sub
 
