@@ -248,4 +248,15 @@ Public Class ExportarDeptoTests
         Assert.Equal(c1, CStr(S.Valor("Select Identificador From TConductores Where NumDepto=@p0", depto)))
         Assert.Equal(0, Cuenta("Select count(*) From TBitacora Where NumEmpresa=@p0", empresa))
     End Sub
+
+    <Fact>
+    Public Sub ExportarEmpresaVolverALaOpcionEnBlancoNoEsError()
+        Dim clave = S.NuevoId()
+        Dim empresa = NuevaEmpresa(clave), depto = NuevoDepto(empresa, "REPARTO")
+        Nuevo("c", empresa, depto, "JUAN PEREZ", "JUANITO")
+        Dim b = Empresa2(empresa)
+        b.Publicar(New Dictionary(Of String, String) From {{"EmpresaOrigen", ""}}, "EmpresaOrigen", evento:=True)
+        Assert.Null(b.Redireccion)
+        Assert.Matches("<option selected=""selected"" value=""""></option>", b.Html)
+    End Sub
 End Class

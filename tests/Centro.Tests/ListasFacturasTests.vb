@@ -239,4 +239,16 @@ Public Class ListasFacturasTests
         b.Publicar(Nothing, destino, evento:=True)
         Assert.Equal("/centro/facturacion/mantenimiento_facturas/listar_facturas.aspx?NumEmpresa=" & emp, b.Redireccion)
     End Sub
+
+    <Fact>
+    Public Sub FacturasPorAdeudoSinCentroEnLaEstacionMuestraLaLista()
+        Dim clave = S.NuevoId(), ns = Serie(clave), emp = Empresa(clave)
+        Dim adeudo = 5000 + CInt(clave.Substring(6, 4)) Mod 1000
+        Factura(62, ns, emp, adeudo, 0, 0, "T" & clave)
+        Dim b = Sesion(ns, 89)
+        S.Valor("Update TEstacionesTrabajo Set NumCentro = NULL Where NumSerie1 = @p0", ns)
+        b.Abrir(Ruta & "listar_solo_facturas_adeudo.aspx?Adeudo=" & adeudo)
+        Assert.Null(b.Redireccion)
+        Assert.True(Hay(b, "62", ns))
+    End Sub
 End Class

@@ -237,4 +237,18 @@ Public Class UsuariosEstacionesTests
         Assert.Equal("DESPUES|" & es2 & "|0|1|1", CStr(S.Valor("Select Nombre + '|' + LTRIM(STR(NumEs)) + '|' + LTRIM(STR(EstadoOper)) + '|' + LTRIM(STR(Reportes)) + '|' + LTRIM(STR(VentasManuales)) From TUsuariosRemoto Where NumUsuarioRemoto = @p0", num)))
         Assert.Equal("Modif de Usuario Remoto: DESPUES", Bitacora(num))
     End Sub
+
+    <Fact>
+    Public Sub ListaPorNombreVuelveConLaBusquedaDos()
+        Dim es = NuevaEstacion("BUSCA DOS")
+        Dim con = NuevoUsuarioRemoto(es, "AAA CON 2")
+        Dim sin = NuevoUsuarioRemoto(es, "AAA SIN DOS")
+        Dim b = Sesion(112)
+        b.Abrir(Carpeta & "listar_solo_usuariosestaciones.aspx?opcion=2")
+        b.Publicar(New Dictionary(Of String, String) From {{"CBusqueda2", "2"}}, "BtnBuscarUsuario")
+        b.Abrir(Carpeta & "listar_solo_usuariosestaciones.aspx?opcion=2")
+        Assert.Contains("value=""2""", b.Html)
+        Assert.Matches("<tr[^>]*>\s*<td>" & con & "</td>", b.Html)
+        Assert.DoesNotMatch("<tr[^>]*>\s*<td>" & sin & "</td>", b.Html)
+    End Sub
 End Class
