@@ -109,6 +109,18 @@ Public Class ComprobantesTests
     End Sub
 
     <Fact>
+    Public Sub ConConductorYVehiculoElComprobanteEtiquetaAlVehiculo()
+        Dim empresa = NuevaEmpresa("EMPRESA AMBOS")
+        Dim conductor = S.Valor("Insert TConductores(NumEmpresa, Nombre, SobreNombre) Values(@p0, 'LUIS DIAZ', 'LUISD') Select @@IDENTITY", empresa)
+        Dim vehiculo = S.Valor("Insert TVehiculos(NumEmpresa, Descripcion, Placas, TipoSaldo, FechaCaducidad, DiasAutSem, DiasAut) Values(@p0, 'PIPA', 'PQR456', 3, '2027-02-01', '1111111', '0000000000000000000000000000000') Select @@IDENTITY", empresa)
+        Dim b As New Navegador(S)
+        b.Abrir("comunes/comprobante_modificacion.aspx?NumConductor=" & conductor & "&NumVehiculo=" & vehiculo & "&CreditoMaxAnt=0&Bitacora=x&NumUsuario=-1")
+        Assert.Equal("Datos de el Vehiculo", b.Texto("LDatos"))
+        Assert.Equal("Descripcion: PIPA", b.Texto("LNombre"))
+        Assert.Equal("Placas: PQR456", b.Texto("LPlacas"))
+    End Sub
+
+    <Fact>
     Public Sub SinRegistroLosComprobantesVanALaPaginaDeError()
         Dim b As New Navegador(S)
         b.Abrir("comunes/comprobante_cargo_abono.aspx?NumMov=999999")

@@ -30,11 +30,11 @@ Public Class FacturaCreditoUnoPorCientoTests
     End Function
 
     ' An unbilled movement of the company at station 76, minutos ago: a sale (3) of MAGNA at 20 with IEPS 0.5, a charge (1), a payment (0).
-    Private Function Mov(empresa As Integer, tipo As Integer, monto As Decimal, minutos As Integer, Optional volumen As Double = 0, Optional depto As String = "NORTE") As Integer
+    Private Function Mov(empresa As Integer, tipo As Integer, monto As Decimal, minutos As Integer, Optional volumen As Double = 0, Optional depto As String = "NORTE", Optional producto As Integer = 1) As Integer
         Dim numDepto = S.Valor("Select NumDepto From TDeptos Where NumEmpresa = @p0 and Descripcion = @p1", empresa, depto)
         Return CInt(S.Valor("Insert TMovs(NumEs, TipoMov, Fecha, FechaFact, Descripcion, Producto, Volumen, Precio, IEPS, Monto, NumEmpresa, NumDepto, NumFactura) " &
                             "Values(76, @p0, DATEADD(minute, -@p1, GETDATE()), DATEADD(minute, -@p1, GETDATE()), 'MOV', @p2, @p3, 20, @p4, @p5, @p6, @p7, 0) Select @@IDENTITY",
-                            tipo, minutos, If(tipo = 3, 1, 0), volumen, If(tipo = 3, 0.5, 0), monto, empresa, numDepto))
+                            tipo, minutos, If(tipo = 3, producto, 0), volumen, If(tipo = 3, 0.5, 0), monto, empresa, numDepto))
     End Function
 
     ' Signs in on a new workstation whose series are the given ones and opens the page, through selecciona_serie.
@@ -158,6 +158,33 @@ Public Class FacturaCreditoUnoPorCientoTests
         servicio.Wait()
         Assert.Equal("1|1|CFDI", Valor("Select Str(SerieElectronica, 1) + '|' + Str(EnviarCorreo, 1) + '|' + RTrim(MetodoFacturacionE) From TFacturas, TTransaccionesFacturaElectronica T Where TFacturas.NumFactura = 10 and TFacturas.NumSerie = @p0 and T.NumSerie = @p0 and T.NumFactura = 10", serie))
         Assert.StartsWith("/centro/facturacion/listar_empresas_factura.aspx?CarpetaEnFE_PDF=" & Now.ToString("yyyyMM") & "&NombreArchivoFacturaElectronica= FE" & Right(clave, 6) & ".pdf&EC=SU FACTURA FUE PASADA A LA BANDEJA DE SALIDA DEL CORREO&opcion=10", Uri.UnescapeDataString(b.Redireccion))
+    End Sub
+
+    <Fact>
+    Public Sub CargosConIVADeUnDigitoSeDesglosanConEseIVA()
+        Dim clave = S.NuevoId()
+        Dim num = Empresa(clave)
+        Mov(num, 3, 200, 60, volumen:=10)
+        Mov(num, 1, 54, 40)
+        Dim b = Abrir(num, NuevaSerie("C" & Right(clave, 6)))
+        b.Publicar(Marcar("ChkCargosAbonos"), "ChkCargosAbonos", evento:=True)
+        b.Publicar(New Dictionary(Of String, String) From {{"CIVA", "8"}}, "BtnAceptar")
+        Assert.Matches("<td>\s*</td><td>Cargos</td><td>\s*</td><td>54.0000</td><td>\s*</td><td>50.0+</td>", b.Html)
+    End Sub
+
+    <Fact>
+    Public Sub UnProductoConApostrofoSeFactura()
+        Dim clave = S.NuevoId()
+        Dim num = Empresa(clave)
+        Dim aceite = CInt(S.Valor("Insert TProductos(Descripcion) Values('ACEITE O''BRIEN') Select @@IDENTITY"))
+        Dim venta = Mov(num, 3, 200, 60, volumen:=10, producto:=aceite)
+        Dim serie = NuevaSerie("C" & Right(clave, 6))
+        Dim b = Abrir(num, serie)
+        b.Publicar(Nothing, "BtnAceptar")
+        b.Publicar(Nothing, "BtnRealizarFactura")
+        Assert.StartsWith("/centro/facturacion/listar_empresas_factura.aspx?", b.Redireccion)
+        Assert.Equal("ACEITE O'BRIEN|200.00", Valor("Select Descripcion + '|' + Str(Monto, 6, 2) From TArticulosFactura Where NumFactura = 10 and NumSerie = @p0", serie))
+        Assert.Equal("10", Valor("Select NumFactura From TMovs Where NumMov = @p0", venta))
     End Sub
 
     <Fact>
