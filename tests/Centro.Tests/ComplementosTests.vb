@@ -27,6 +27,18 @@ Public Class ComplementosTests
         Assert.DoesNotContain("listar_empresas.aspx?opcion=11", b.Html)
     End Sub
 
+    ' A user with no option left: the menu's outer join gives one row with no option, which sets no flag.
+    <Fact>
+    Public Sub ElMenuSeArmaSinOpciones()
+        Dim id = S.NuevoUsuario(91)
+        Dim b = New Navegador(S).Entrar(S.NuevoId("81"), id)
+        b.Abrir("BD.aspx")
+        S.Valor("Delete From TOpcionesAut Where NumUsuario = (Select NumUsuario From TUsuarios Where Identificador = @p0)", id)
+        b.Abrir("remotogas/reportesremotogas/reportes_remotogas.aspx")
+        Assert.Contains("/centro/design/radeccentro2.gif", b.Html)
+        Assert.DoesNotContain("listar_usuarios.aspx?opcion=41", b.Html)
+    End Sub
+
     <Fact>
     Public Sub ExportarIdEscribeElArchivo()
         Dim empresa = S.Valor("Insert TEmpresas(RazonSocial, Siglas, RFC) Values('EXPORTA', 'EXP', 'EXP010101AAA') Select @@IDENTITY")
