@@ -123,16 +123,16 @@ Partial Class nuevo_reporte_personalizado5
         End Try
 
      
-        Dim DiasRabajo() = Split(Request("ColumnasAut"), ",")
+        Dim Columnas() = Split(Request("ColumnasAut"), ",")
         Dim i As Integer
-        For i = 0 To UBound(DiasRabajo)
+        For i = 0 To UBound(Columnas)
             Try
                 Consulta = "Update TFormatosReportesColumnas " & _
                 "Set Ordenado = " & (i + 1).ToString & _
                 " Where NumColumnaReporte = @NumColumnaReporte"
                 MyComando.CommandText = Consulta
                 MyComando.Parameters.Clear()
-                MyComando.Parameters.AddWithValue("@NumColumnaReporte", DiasRabajo(i))
+                MyComando.Parameters.AddWithValue("@NumColumnaReporte", Columnas(i))
                 MyComando.ExecuteNonQuery
             Catch
                 Conexion.Close()
