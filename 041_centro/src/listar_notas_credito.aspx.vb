@@ -373,7 +373,7 @@ Partial Class facturacion_mantenimiento_facturas_listar_notas_credito
         '--------- FIN DE LA OBTENCION DE DATOS --------------       
 
         'Agrega las Opciones al Combo
-        Dim Obira As String
+        Dim FolioFacturaCombo As String
 
         For I = 0 To DatosNotasCredito.Items.Count - 1
             For J = 0 To Combo.Items.Count - 1
@@ -386,13 +386,13 @@ Partial Class facturacion_mantenimiento_facturas_listar_notas_credito
 
             'Para Buscar la Serie+"-"+NumFactura
 
-            Obira = CType(DatosNotasCredito.Items(I).FindControl("lblFactura"), Label).Text
+            FolioFacturaCombo = CType(DatosNotasCredito.Items(I).FindControl("lblFactura"), Label).Text
 
             'Asigna los valores que seran enviados por la funcion "direccionar"
 
             CType(DatosNotasCredito.Items(I).FindControl("COpcion"), DropDownList).Attributes("onchange") = "combo(this," & _
             DatosNotasCredito.Items(I).Cells(0).Text & "," & DatosNotasCredito.Items(I).Cells(1).Text & "," & _
-            DatosNotasCredito.Items(I).Cells(10).Text & ",2,'" & Obira & "'," & _
+            DatosNotasCredito.Items(I).Cells(10).Text & ",2,'" & FolioFacturaCombo & "'," & _
             DatosNotasCredito.Items(I).Cells(11).Text & "," & _
             DatosNotasCredito.CurrentPageIndex.ToString & "," & _
             CNumEs.Text & " );"
