@@ -70,7 +70,7 @@ Public Class listar_facturas
 
         Dim conString As String = Application("Conexion")
         comando = New System.Data.SqlClient.SqlCommand
-        Dim listeten As New System.Web.UI.WebControls.ListItem
+        Dim Li As New System.Web.UI.WebControls.ListItem
 
         Try
             conexion = New System.Data.SqlClient.SqlConnection(conString)
@@ -109,28 +109,28 @@ Public Class listar_facturas
             comando.Parameters.AddWithValue("@Identificador", Convert.ToString(Session("idenvalidar")))
             Rs = comando.ExecuteReader
             Combo.Items.Clear()
-            listeten = New System.Web.UI.WebControls.ListItem("-Elige una Opcion-", -1)
-            Combo.Items.Add(listeten)
+            Li = New System.Web.UI.WebControls.ListItem("-Elige una Opcion-", -1)
+            Combo.Items.Add(Li)
 
             While Rs.Read()
                 Select Case Rs("Opcion")
                     Case 81
-                        listeten = New System.Web.UI.WebControls.ListItem("Cancelar", 81)
-                        Combo.Items.Add(listeten)
-                        listeten = New System.Web.UI.WebControls.ListItem("Cancelar Especial", 90)
-                        Combo.Items.Add(listeten)
+                        Li = New System.Web.UI.WebControls.ListItem("Cancelar", 81)
+                        Combo.Items.Add(Li)
+                        Li = New System.Web.UI.WebControls.ListItem("Cancelar Especial", 90)
+                        Combo.Items.Add(Li)
                     Case 83
-                        listeten = New System.Web.UI.WebControls.ListItem("ReImprimir", 83)
-                        Combo.Items.Add(listeten)
+                        Li = New System.Web.UI.WebControls.ListItem("ReImprimir", 83)
+                        Combo.Items.Add(Li)
                     Case 85
-                        listeten = New System.Web.UI.WebControls.ListItem("Cancelar Pago", 85)
-                        Combo.Items.Add(listeten)
+                        Li = New System.Web.UI.WebControls.ListItem("Cancelar Pago", 85)
+                        Combo.Items.Add(Li)
                     Case 87
-                        listeten = New System.Web.UI.WebControls.ListItem("Aplicar Pago", 87)
-                        Combo.Items.Add(listeten)
+                        Li = New System.Web.UI.WebControls.ListItem("Aplicar Pago", 87)
+                        Combo.Items.Add(Li)
                     Case 89
-                        listeten = New System.Web.UI.WebControls.ListItem("Consultar", 89)
-                        Combo.Items.Add(listeten)
+                        Li = New System.Web.UI.WebControls.ListItem("Consultar", 89)
+                        Combo.Items.Add(Li)
                 End Select
             End While
             Rs.Close()
@@ -303,7 +303,7 @@ Public Class listar_facturas
         DatosFacturas.CurrentPageIndex = Session("CurrentPageIndex")
 
         Dim conString As String = Application("Conexion")
-        Dim listeten As New System.Web.UI.WebControls.ListItem
+        Dim Li As New System.Web.UI.WebControls.ListItem
 
         Try
             conexion = New System.Data.SqlClient.SqlConnection(conString)
@@ -420,21 +420,21 @@ Public Class listar_facturas
             If DatosFacturas.Items(ContEstaciones).Cells(8).Text <> "0" Then
 
                 CType(DatosFacturas.Items(ContEstaciones).FindControl("COpcion"), DropDownList).Items.Clear()
-                listeten = New System.Web.UI.WebControls.ListItem("-Elige una Opcion-", -1)
-                CType(DatosFacturas.Items(ContEstaciones).FindControl("COpcion"), DropDownList).Items.Add(listeten)
-                listeten = New System.Web.UI.WebControls.ListItem("Consultar", 89)
-                CType(DatosFacturas.Items(ContEstaciones).FindControl("COpcion"), DropDownList).Items.Add(listeten)
+                Li = New System.Web.UI.WebControls.ListItem("-Elige una Opcion-", -1)
+                CType(DatosFacturas.Items(ContEstaciones).FindControl("COpcion"), DropDownList).Items.Add(Li)
+                Li = New System.Web.UI.WebControls.ListItem("Consultar", 89)
+                CType(DatosFacturas.Items(ContEstaciones).FindControl("COpcion"), DropDownList).Items.Add(Li)
 
             Else
 
-                listeten = New System.Web.UI.WebControls.ListItem("Movs de la Factura", 86)
-                CType(DatosFacturas.Items(ContEstaciones).FindControl("COpcion"), DropDownList).Items.Add(listeten)
-                listeten = New System.Web.UI.WebControls.ListItem("Desglose de Factura", 88)
-                CType(DatosFacturas.Items(ContEstaciones).FindControl("COpcion"), DropDownList).Items.Add(listeten)
+                Li = New System.Web.UI.WebControls.ListItem("Movs de la Factura", 86)
+                CType(DatosFacturas.Items(ContEstaciones).FindControl("COpcion"), DropDownList).Items.Add(Li)
+                Li = New System.Web.UI.WebControls.ListItem("Desglose de Factura", 88)
+                CType(DatosFacturas.Items(ContEstaciones).FindControl("COpcion"), DropDownList).Items.Add(Li)
 
                 If DatosFacturas.Items(ContEstaciones).Cells(10).Text = "1" Then
-                    listeten = New System.Web.UI.WebControls.ListItem("Enviar por Email", 91)
-                    CType(DatosFacturas.Items(ContEstaciones).FindControl("COpcion"), DropDownList).Items.Add(listeten)
+                    Li = New System.Web.UI.WebControls.ListItem("Enviar por Email", 91)
+                    CType(DatosFacturas.Items(ContEstaciones).FindControl("COpcion"), DropDownList).Items.Add(Li)
                 End If
 
             End If
