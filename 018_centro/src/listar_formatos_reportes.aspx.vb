@@ -52,7 +52,6 @@ Public Class listar_formatos_reportes
 
         Try
             Session("CadenaLID") = Identificador.ObtenerCadenaLID(Request.ServerVariables("REMOTE_ADDR"))
-            'Bug 595
             Session("idenvalidar") = Identificador.ObtenerIdentificador( _
                 CType(Application("Conexion"), String), CType(Session("IDSession"), String), _
                 CType(Session("idenvalidar"), String), CType(Request("idenvalidar2"), String), 1)
