@@ -1531,17 +1531,17 @@ namespace ASP {
             // null. So identificador.Length below never throws, even when the session holds no
             // identifier.
             string identificador = System.Convert.ToString(this.Session["idenvalidar"]);
-            object cuentas = Microsoft.VisualBasic.Interaction.CreateObject("Adodb.connection");
+            object conexion = Microsoft.VisualBasic.Interaction.CreateObject("Adodb.connection");
             // The recordset is created up front but opened only after the permission query has
             // finished. It shares the same connection, which must still be open at that point.
-            object rconsumo = Microsoft.VisualBasic.Interaction.CreateObject("Adodb.recordset");
+            object rsFacElec = Microsoft.VisualBasic.Interaction.CreateObject("Adodb.recordset");
             // The connection string comes from application state. If that entry is missing, Open
             // fails and the page cannot render its menu.
-            LateSet(cuentas, "ConnectionString", this.Application["ConexionAsp"]);
-            LateCall(cuentas, "Open");
+            LateSet(conexion, "ConnectionString", this.Application["ConexionAsp"]);
+            LateCall(conexion, "Open");
             
             object comando = Microsoft.VisualBasic.Interaction.CreateObject("Adodb.command");
-            LateSet(comando, "ActiveConnection", cuentas);
+            LateSet(comando, "ActiveConnection", conexion);
             // The left outer join returns one row per granted option. A user with no rows in
             // TOpcionesAut still comes back as a single row whose opcion is NULL. That is why the
             // loop below checks for DBNull before converting.
@@ -1620,9 +1620,9 @@ namespace ASP {
             // the loop runs at most once. The arguments 2 and 3 are the ADO cursor type
             // adOpenDynamic and lock type adLockOptimistic. The open uses the connection above, so
             // it must run before that connection is closed.
-            LateCall(rconsumo, "Open", "Select Top 1 FE     = SUBSTRING(Valor ,13, 1) From TConfiguracion Where Variable = 'CodigoProducto'", cuentas, 2, 3);
-            while (!Microsoft.VisualBasic.CompilerServices.Conversions.ToBoolean(LateGet(rconsumo, "EOF"))) {
-                string fe = System.Convert.ToString(Campo(rconsumo, "FE", "Value"));
+            LateCall(rsFacElec, "Open", "Select Top 1 FE     = SUBSTRING(Valor ,13, 1) From TConfiguracion Where Variable = 'CodigoProducto'", conexion, 2, 3);
+            while (!Microsoft.VisualBasic.CompilerServices.Conversions.ToBoolean(LateGet(rsFacElec, "EOF"))) {
+                string fe = System.Convert.ToString(Campo(rsFacElec, "FE", "Value"));
                 // Only "1" and "2" turn electronic invoicing on. "1" additionally selects
                 // BUZONFISCAL as the method, and "2" stores an empty method. Any other character,
                 // including an empty one, turns it off and clears the method.
@@ -1637,23 +1637,23 @@ namespace ASP {
                     this.Session["FacturacionElectronica"] = "0";
                     this.Session["MetodoFacturacionE"] = "";
                 }
-                LateCall(rconsumo, "movenext");
+                LateCall(rsFacElec, "movenext");
             }
-            LateCall(rconsumo, "close");
+            LateCall(rsFacElec, "close");
             
             // The Administracion entry in the "centro" menu depends only on these three
             // permissions. A user who holds, for example, only corteCredito or exportarId still
             // gets those items written into the administracion submenu, but this entry for it is
             // omitted.
-            bool adio = true;
+            bool administracion = true;
             if (!productos && !transfiereEmpresa && !depuracion) {
-                adio = false;
+                administracion = false;
             }
             
             // The connection is closed only after both recordsets have been read and closed. From
             // here on the menu is written purely from the boolean flags, so no database access may
             // be added below this point.
-            LateCall(cuentas, "close");
+            LateCall(conexion, "close");
             
             // The resource blocks and Write calls from here on form one continuous client-side
             // script that defines the menus. Each "with(milonic=new menuname(...)){" opened in one
@@ -1748,7 +1748,7 @@ namespace ASP {
                 @__w.Write("\r\n        aI(\"text=Suspender;url=/centro/usuarios/listar_usuarios.aspx?opcion=43;\");\r\n        ");
             }
             @__w.Write("\r\n        }\r\n    \r\n    with(milonic=new menuname(\"centro\")){\r\n        margin=3;\r\n        style=vertStyle;\r\n        top=\"offset=2\";\r\n        ");
-            if (adio) {
+            if (administracion) {
                 @__w.Write("\r\n        aI(\"showmenu=administracion;text=Administracion;\");\r\n        ");
             }
             // Consultas is written for every user, whatever their permissions.
