@@ -176,8 +176,8 @@ Public Class finalizar_ventas_manuales3
 
                 dr.Read()
                 Dim FechaCadMovs As Date = dr("FechaCadMovs")
-                Dim Diasd As Long = DateDiff(DateInterval.Minute, CDate("28-01-1979"), FechaCadMovs)
-                REFechaCaducidadMenor.ValueToCompare = Fechas.Fecha(DateAdd(DateInterval.Minute, -Diasd, Now()))
+                Dim Minutos As Long = DateDiff(DateInterval.Minute, CDate("28-01-1979"), FechaCadMovs)
+                REFechaCaducidadMenor.ValueToCompare = Fechas.Fecha(DateAdd(DateInterval.Minute, -Minutos, Now()))
             Catch
             Finally
                 dr.Close()
