@@ -1404,7 +1404,7 @@ SaltoAPU:
     ''' </summary>
     Private Function xintoletras(ByVal numero As Double) As String
 
-        Dim miles, millones, strCent As Double
+        Dim miles, millones, centenas As Double
 
         Dim ValorLetra2 As String = ""
 
@@ -1420,7 +1420,7 @@ SaltoAPU:
 
             millones = numero \ 1000000
             miles = (numero - (millones * 1000000)) \ 1000
-            strCent = numero - ((millones * 1000000) + (miles * 1000))
+            centenas = numero - ((millones * 1000000) + (miles * 1000))
 
             If millones = 1 Then
                 ValorLetra2 = ValorLetra2 & " UN MILLON "
@@ -1435,8 +1435,8 @@ SaltoAPU:
                 ValorLetra2 = ValorLetra2 & xxintoletras(miles) & " MIL "
             End If
 
-            If strCent > 0 Then
-                ValorLetra2 = ValorLetra2 & xxintoletras(strCent)
+            If centenas > 0 Then
+                ValorLetra2 = ValorLetra2 & xxintoletras(centenas)
             End If
 
         End If
