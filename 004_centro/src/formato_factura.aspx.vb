@@ -153,9 +153,8 @@ Partial Public Class formato_factura
             CNumCentro.Text = dr("NumCentro")
             dr.Close()
         Catch
-            Response.Redirect("/centro/jalvero/configuracion/estaciontrabajo/alta_estacion_trabajo.aspx")
-        Finally
             cn.Close()
+            Response.Redirect("/centro/jalvero/configuracion/estaciontrabajo/alta_estacion_trabajo.aspx")
         End Try
         cn.Close()
 

@@ -52,9 +52,8 @@ Partial Public Class modificarmovimientos
         Catch
             Session("mensaje1") = "Usuario no Encontrado"
             Session("mensaje2") = "Conecte su Identificador"
-            Response.Redirect("/centro/selvoto.asp?mensaje=1")
-        Finally
             Conn.Close()
+            Response.Redirect("/centro/selvoto.asp?mensaje=1")
         End Try
         Conn.Close()
 

@@ -65,9 +65,8 @@ Public Class autorizacion_venta_manual
                 CProducto.DataSource = DataSet.Tables("TProductos").DefaultView
                 CProducto.DataBind()
             Catch
-                Response.Redirect(Application("PaginaError") + "?back=-2&err=28&error=" + Err.Description + "&sql=" + SQL)
-            Finally
                 cn.Close()
+                Response.Redirect(Application("PaginaError") + "?back=-2&err=28&error=" + Err.Description + "&sql=" + SQL)
             End Try
             cn.Close()
         End If

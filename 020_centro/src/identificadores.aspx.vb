@@ -104,9 +104,8 @@ Public Class identificadores
             LUsuario.Text = RBdatos("SobreNombre") 'trae el valor predeterminado de la columna "SobreNombre"
             RBdatos.Close()
         Catch
-            Response.Redirect("/centro/selvoto.asp")
-        Finally
             Conn.Close()
+            Response.Redirect("/centro/selvoto.asp")
         End Try
         Conn.Close()
     End Sub

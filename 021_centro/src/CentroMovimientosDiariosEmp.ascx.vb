@@ -57,7 +57,6 @@ Partial Class movimientos_diarios_empresa
             LSiglas.Text = Dr("Siglas")
             Dr.Close()
         Catch
-        Finally
             If Dr IsNot Nothing Then Dr.Close()
         End Try
 
@@ -200,7 +199,6 @@ Partial Class movimientos_diarios_empresa
             LSiglas.Text = Dr("Siglas")
             Dr.Close()
         Catch
-        Finally
             If Dr IsNot Nothing Then Dr.Close()
         End Try
 

@@ -201,9 +201,8 @@ Public Class exportar_depto
             Me.DatosConductores.DataSource = Dts.Tables("TConductores").DefaultView
             Me.DatosConductores.DataBind()
         Catch
-            Response.Redirect(Application("PaginaError") & "?back=-1&err=32&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Qy))
-        Finally
             Cnn.Close()
+            Response.Redirect(Application("PaginaError") & "?back=-1&err=32&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Qy))
         End Try
         Cnn.Close()
 
@@ -234,9 +233,8 @@ Public Class exportar_depto
             Me.DatosVehiculos.DataSource = Dts.Tables("TVehiculos").DefaultView
             Me.DatosVehiculos.DataBind()
         Catch
-            Response.Redirect(Application("PaginaError") & "?back=-1&err=33&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Qy))
-        Finally
             Cnn.Close()
+            Response.Redirect(Application("PaginaError") & "?back=-1&err=33&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Qy))
         End Try
         Cnn.Close()
 

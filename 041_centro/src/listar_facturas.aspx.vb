@@ -92,8 +92,6 @@ Public Class listar_facturas
             Rs.Close()
         Catch
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + sql)
-        Finally
-            If Rs IsNot Nothing Then Rs.Close()
         End Try
 
         ''--------------------------------------------

@@ -176,7 +176,6 @@ Partial Public Class factura_automatica
             loData.Close()
         Catch
 
-        Finally
             loData.Close()
         End Try
 

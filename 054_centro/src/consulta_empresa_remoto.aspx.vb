@@ -189,9 +189,8 @@ Partial Public Class consulta_empresa_remoto
                 ProductosAut.DataSource = DtsProductos.Tables("Productos").DefaultView
                 ProductosAut.DataBind()
             Catch
-                Response.Redirect(Application("PaginaError") + "?back=-2&err=166&error=" + Err.Description + "&sql=" + Sql)
-            Finally
                 cnx.Close()
+                Response.Redirect(Application("PaginaError") + "?back=-2&err=166&error=" + Err.Description + "&sql=" + Sql)
             End Try
             cnx.Close()
             LSemana1.Text = "Dias Facturaci&oacute;n Semanal"

@@ -90,9 +90,8 @@ Public Class precios
             DatosProductos.DataSource = dset.Tables("TProductos").DefaultView
             DatosProductos.DataBind()
         Catch
-            Response.Redirect(Application("PaginaError") & "?back=-1&err=28&error=" & Err.Description)
-        Finally
             con.Close()
+            Response.Redirect(Application("PaginaError") & "?back=-1&err=28&error=" & Err.Description)
         End Try
         con.Close()
         '(Fin) Obteniendo los datos
