@@ -129,22 +129,6 @@ Public Class ReportesCentroTests
         Assert.Equal("$1,600.00", b.Texto("LTotalFacturado3"))
     End Sub
 
-    ' A company with no name (RazonSocial NULL) still has its invoice listed and the page opens.
-    <Fact>
-    Public Sub RelacionDeCreditoDeEmpresaSinNombre()
-        Dim siglas As String = Nothing, numEs As Integer
-        Dim emp = NuevaEmpresa(siglas, numEs)
-        S.Valor("Update TEmpresas Set RazonSocial = NULL Where NumEmpresa = @p0", emp)
-        Dim b = Abrir(59, 91)
-        Tipo(b, "4")
-        Dim campos = Periodo()
-        campos("CEmpresaInicial") = siglas
-        campos("CEmpresaFinal") = siglas
-        Dim url = Aceptar(b, campos)
-        Dim html = Regex.Replace(Regex.Replace(b.Abrir(url.Replace(" ", "%20")), "<[^>]*>", " "), "\s+", " ")
-        Assert.Matches("S" & siglas & " 7 2026-11-05 2026-11-20 800\.00", html)
-    End Sub
-
     ' Cortes día a día (type 32): movimientos_diarios.aspx lists the company's movements at the chosen station.
     <Fact>
     Public Sub MovimientosDiariosMuestraLosMovimientosYTotales()
@@ -165,19 +149,23 @@ Public Class ReportesCentroTests
         Assert.Equal("-$200.00", b.Texto("LTotalMovimientos"))
     End Sub
 
-    ' A company with no name (RazonSocial NULL) still gets its movements and totals.
+    ' A company with no name (RazonSocial NULL): Relación de Crédito (type 4) still lists its invoice,
+    ' and Movimientos diarios (type 32) still gets its movements and totals.
     <Fact>
-    Public Sub MovimientosDiariosDeEmpresaSinNombre()
+    Public Sub EmpresaSinNombreSeReportaIgual()
         Dim siglas As String = Nothing, numEs As Integer
         Dim emp = NuevaEmpresa(siglas, numEs)
         S.Valor("Update TEmpresas Set RazonSocial = NULL Where NumEmpresa = @p0", emp)
         Dim b = Abrir(59, 91)
-        Tipo(b, "32")
+        Tipo(b, "4")
         Dim campos = Periodo()
         campos("CEmpresaInicial") = siglas
         campos("CEmpresaFinal") = siglas
-        Dim url = Aceptar(b, campos)
-        Dim html = Regex.Replace(Regex.Replace(b.Abrir(url.Replace(" ", "%20")), "<[^>]*>|&nbsp;", " "), "\s+", " ")
+        Dim html = Regex.Replace(Regex.Replace(b.Abrir(Aceptar(b, campos).Replace(" ", "%20")), "<[^>]*>", " "), "\s+", " ")
+        Assert.Matches("S" & siglas & " 7 2026-11-05 2026-11-20 800\.00", html)
+        b = Abrir(59, 91)
+        Tipo(b, "32")
+        html = Regex.Replace(Regex.Replace(b.Abrir(Aceptar(b, campos).Replace(" ", "%20")), "<[^>]*>|&nbsp;", " "), "\s+", " ")
         Assert.Matches("E" & numEs & " VE MA\s+2026-12-10 09:00 10\.00 300\.00", html)
         Assert.Equal("$300.00", b.Texto("LTotalCargos"))
     End Sub
