@@ -42,6 +42,9 @@ Public Class WS_ReportesPersonalizados
         Dim R As New RespuestaWS
         Dim Permitido As Boolean = False
         Dim PregSeguridad As Boolean = False
+        ' The keys are the settings ClaveReportes and ClaveReportesExterno (HKLM\SOFTWARE\VELLARO\VELLARO).
+        Dim ClaveVellaro As String = Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\VELLARO\VELLARO", "ClaveReportes", "")
+        Dim ClaveExterno As String = Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\VELLARO\VELLARO", "ClaveReportesExterno", "")
 
         Try
             SQLCon = New SqlConnection(SqlConexion)
@@ -53,9 +56,9 @@ Public Class WS_ReportesPersonalizados
             Return R
         End Try
 
-        If Clave = "CLAVE_OFICIAL_PLACEHOLDER" Then ' Con clave de vellaro, No hay modificaciones
+        If Clave <> "" And Clave = ClaveVellaro Then ' Con clave de vellaro, No hay modificaciones
             Permitido = True
-        ElseIf Clave = "Externo" Then
+        ElseIf Clave <> "" And Clave = ClaveExterno Then
             Try
                 SQL = "Exec sp_helptext @objname"
                 SQLCmd.CommandText = SQL
