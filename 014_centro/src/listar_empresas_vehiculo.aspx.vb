@@ -90,6 +90,7 @@ Public Class listar_empresas_vehiculo
 
 
                 End Select
+                Response.Redirect("/centro/selvoto.asp?mensaje=1")
 
             Case 1
 

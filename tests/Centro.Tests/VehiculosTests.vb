@@ -211,6 +211,13 @@ Public Class VehiculosTests
     End Sub
 
     <Fact>
+    Public Sub ListaDeEmpresasConOtraOpcionSinPrivilegioVuelveAlMenu()
+        Dim b = Sesion(91, 34)
+        b.Abrir("vehiculos/listar_empresas_vehiculo.aspx?opcion=5")
+        Assert.Equal("/centro/selvoto.asp?mensaje=1", b.Redireccion)
+    End Sub
+
+    <Fact>
     Public Sub VehiculosDeTodasLasEmpresasConLaBusqueda()
         Dim clave = S.NuevoId()
         Dim una = Empresa("UNA"), otra = Empresa("OTRA")
