@@ -123,9 +123,9 @@ Partial Class listar_solo_vehiculos
         Else
             If Request.Form("hid_f") = "1" Then
                 Request.Form("hid_f").Replace("1", "0")
-                If hdnOperacion.Value = "B" Then
+                If hdnOperacion.Value = "B" AndAlso Request("opcion") = 31 Then
                     BajaVehiculo()
-                ElseIf hdnOperacion.Value = "O" Then
+                ElseIf hdnOperacion.Value = "O" AndAlso Request("opcion") = 33 Then
                     CambiaModo()
                 End If
             End If

@@ -270,6 +270,15 @@ Public Class VehiculosTests
         Assert.Equal(2, CInt(S.Valor("Select Count(*) From TBitacora Where NumVehiculo = @p0 and Descripcion in (@p1, @p2)", susp, "Susp de Vehiculo: SUSP " & clave, "Activar Vehiculo: SUSP " & clave)))
     End Sub
 
+    <Fact>
+    Public Sub ConsultaDesdeTodasLasEmpresasNoDaDeBaja()
+        Dim clave = S.NuevoId()
+        Dim veh = Vehiculo(Empresa("CONSULTA"), "CONSULTA " & clave)
+        Dim b = SoloVehiculos(34, clave)
+        b.Publicar(New Dictionary(Of String, String) From {{"hdnOperacion", "B"}, {"CNumVehiculo", CStr(veh)}, {"hid_f", "1"}})
+        Assert.Equal(1, CInt(S.Valor("Select Count(*) From TVehiculos Where NumVehiculo = @p0", veh)))
+    End Sub
+
     ' The mass change page of a company whose vehicle defaults are set, with one authorised product.
     Private Function Masiva(ByRef num As Integer, ByRef producto As Integer) As Navegador
         num = Empresa("MASIVA")
