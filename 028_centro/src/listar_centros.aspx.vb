@@ -99,7 +99,7 @@ Partial Public Class listar_centros
             DoDataBind(Sql)
             CBusqueda.Attributes.Add("onkeypress", "javascript: submitbuscar('BtnBuscar');")
         Else
-            If Request.Form("hid_f") = "1" Then
+            If Request.Form("hid_f") = "1" AndAlso Request("opcion") = 111 Then
                 Request.Form("hid_f").Replace("1", "0")
                 BajaEstacion()
             End If

@@ -88,6 +88,17 @@ Public Class EstacionesServicioTests
     End Sub
 
     <Fact>
+    Public Sub BajaSoloConLaOpcionDeBaja()
+        Dim num = NuevaEstacion("SIN BAJA", New DateTime(2020, 1, 1))
+        Dim b = Sesion(113)
+        b.Abrir(Carpeta & "listar_estaciones.aspx?opcion=91")
+        b.Publicar(New Dictionary(Of String, String) From {{"CBusqueda", "SIN BAJA"}}, "BtnBuscar")
+        b.Publicar(Nothing, Fila(b, num), evento:=True)
+        b.Publicar(New Dictionary(Of String, String) From {{"hid_f", "1"}})
+        Assert.NotNull(S.Valor("Select NumEs From TEstaciones Where NumEs = @p0", num))
+    End Sub
+
+    <Fact>
     Public Sub ListaLlevaAConsultaModificacionYAlta()
         Dim num = NuevaEstacion("LISTA IR")
         Dim b = Sesion(112, 113)
