@@ -66,6 +66,7 @@ Partial Public Class listar_centros
                         Session("mensaje3") = "Opcion: Editar Estacion de Serv"
                         Response.Redirect("/centro/selvoto.asp?mensaje=1")
                 End Select
+                Response.Redirect("/centro/selvoto.asp?mensaje=1")
                 '*** FIN SIN permisos ***
 
                 '*** INICIO permisos ***

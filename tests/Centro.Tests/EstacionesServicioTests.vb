@@ -88,6 +88,13 @@ Public Class EstacionesServicioTests
     End Sub
 
     <Fact>
+    Public Sub ListaConOtraOpcionSinPrivilegioVuelveAlMenu()
+        Dim b = Sesion(113)
+        b.Abrir(Carpeta & "listar_estaciones.aspx?opcion=5")
+        Assert.Equal("/centro/selvoto.asp?mensaje=1", b.Redireccion)
+    End Sub
+
+    <Fact>
     Public Sub BajaSoloConLaOpcionDeBaja()
         Dim num = NuevaEstacion("SIN BAJA", New DateTime(2020, 1, 1))
         Dim b = Sesion(113)
