@@ -216,7 +216,7 @@ Partial Public Class listados
             LSaldo.Text = e.Item.Cells(4).Text
             LRFC.Text = e.Item.Cells(5).Text
 
-            Dim s As String = "/centro/reportes/listados/listado.aspx?NumCentro=" + CNumCentro.Text
+            Dim s As String = "/centro/reportes/listados/listado.aspx?NumCentro=" + System.Web.HttpUtility.JavaScriptStringEncode(CNumCentro.Text)
             Select Case TipoReporte.SelectedItem.Value
                 Case CStr(6)
                     s = s + "&NumEmpresa=" + CNumEmpresa.Text
@@ -236,7 +236,7 @@ Partial Public Class listados
     End Sub
 
     Private Sub BtnAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAceptar.Click
-        Dim s As String = "/centro/reportes/listados/listado.aspx?NumCentro=" + CNumCentro.Text
+        Dim s As String = "/centro/reportes/listados/listado.aspx?NumCentro=" + System.Web.HttpUtility.JavaScriptStringEncode(CNumCentro.Text)
         Select Case TipoReporte.SelectedItem.Value
             Case CStr(0)
                 Return
@@ -251,9 +251,9 @@ Partial Public Class listados
             Case CStr(5)
                 Return
             Case CStr(6)
-                s = s + "&NumEmpresa=" + CNumEmpresa.Text
+                s = s + "&NumEmpresa=" + System.Web.HttpUtility.JavaScriptStringEncode(CNumEmpresa.Text)
             Case CStr(7)
-                s = s + "&NumEmpresa=" + CNumEmpresa.Text
+                s = s + "&NumEmpresa=" + System.Web.HttpUtility.JavaScriptStringEncode(CNumEmpresa.Text)
             Case CStr(8) 'Es el numero de Reportes para Listados
                 Return
             Case CStr(9)   'Es el numero de Reportes para Listados

@@ -106,6 +106,17 @@ Public Class ListadosTests
     End Sub
 
     <Fact>
+    Public Sub AceptarLlevaElNumeroTecleadoComoTextoDelScript()
+        Dim clave = S.NuevoId()
+        Dim num = Empresa("CONDUCTORES " & clave, 1)
+        Dim b = Empresas(6, clave)
+        Elegir(b, num)
+        ' the key beside the 0 leaves an apostrophe after the number typed in the box
+        b.Publicar(New Dictionary(Of String, String) From {{"CNumEmpresa", num & "'"}}, "BtnAceptar")
+        Assert.Contains(Ventana("NumCentro=1&NumEmpresa=" & num & "\u0027&TipoReporte=6"), b.Html)
+    End Sub
+
+    <Fact>
     Public Sub AceptarNoAbreLosListadosGenerales()
         Dim b = Listados()
         b.Publicar(Nothing, "BtnAceptar")
