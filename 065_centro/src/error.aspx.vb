@@ -61,10 +61,10 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "Raz&oacute;n Social ya Existe"
-                Label2.Text = "Raz&oacute;n Social: " + dr("RazonSocial")
+                Label2.Text = "Raz&oacute;n Social: " + Server.HtmlEncode(dr("RazonSocial").ToString)
                 Label2.Font.Bold = True
-                Label3.Text = "Siglas: " + dr("Siglas")
-                Label4.Text = "RFC: " + dr("RFC")
+                Label3.Text = "Siglas: " + Server.HtmlEncode(dr("Siglas").ToString)
+                Label4.Text = "RFC: " + Server.HtmlEncode(dr("RFC").ToString)
             Case 2  'Empresas mismo NombreCorto (Siglas)
                 Dim sql As String = "Select RazonSocial, Siglas, RFC From TEmpresas Where NumEmpresa = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -74,10 +74,10 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "Nombre Corto ya Existe"
-                Label2.Text = "Raz&oacute;n Social: " + dr("RazonSocial")
-                Label3.Text = "Siglas: " + dr("Siglas")
+                Label2.Text = "Raz&oacute;n Social: " + Server.HtmlEncode(dr("RazonSocial").ToString)
+                Label3.Text = "Siglas: " + Server.HtmlEncode(dr("Siglas").ToString)
                 Label3.Font.Bold = True
-                Label4.Text = "RFC: " + dr("RFC")
+                Label4.Text = "RFC: " + Server.HtmlEncode(dr("RFC").ToString)
             Case 3  'Empresas mismo RFC
                 Dim sql As String = "Select RazonSocial, Siglas, RFC From TEmpresas Where NumEmpresa = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -87,9 +87,9 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "RFC ya Existe"
-                Label2.Text = "Raz&oacute;n Social: " + dr("RazonSocial")
-                Label3.Text = "Siglas: " + dr("Siglas")
-                Label4.Text = "RFC: " + dr("RFC")
+                Label2.Text = "Raz&oacute;n Social: " + Server.HtmlEncode(dr("RazonSocial").ToString)
+                Label3.Text = "Siglas: " + Server.HtmlEncode(dr("Siglas").ToString)
+                Label4.Text = "RFC: " + Server.HtmlEncode(dr("RFC").ToString)
                 Label4.Font.Bold = True
             Case 18
                 Label1.Text = "No se Encontraron los Datos de la Estacion de Servicio"
@@ -216,9 +216,9 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Insertar el Abono a Empresa"
-                Label2.Text = "Raz&oacute;n Social: " + dr("RazonSocial")
-                Label3.Text = "Siglas: " + dr("Siglas")
-                Label4.Text = "RFC: " + dr("RFC")
+                Label2.Text = "Raz&oacute;n Social: " + Server.HtmlEncode(dr("RazonSocial").ToString)
+                Label3.Text = "Siglas: " + Server.HtmlEncode(dr("Siglas").ToString)
+                Label4.Text = "RFC: " + Server.HtmlEncode(dr("RFC").ToString)
             Case 108
                 Dim sql As String = "Select RazonSocial, Siglas, RFC From TEmpresas Where NumEmpresa = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -228,9 +228,9 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Insertar el Cargo a Empresa"
-                Label2.Text = "Raz&oacute;n Social: " + dr("RazonSocial")
-                Label3.Text = "Siglas: " + dr("Siglas")
-                Label4.Text = "RFC: " + dr("RFC")
+                Label2.Text = "Raz&oacute;n Social: " + Server.HtmlEncode(dr("RazonSocial").ToString)
+                Label3.Text = "Siglas: " + Server.HtmlEncode(dr("Siglas").ToString)
+                Label4.Text = "RFC: " + Server.HtmlEncode(dr("RFC").ToString)
             Case 112
                 Label1.Text = "No se pudo Insertar el Producto"
                 Label2.Text = Server.HtmlEncode(ref)
@@ -246,7 +246,7 @@ Partial Public Class _error
                 Label2.Text = "Productos: "
                 Do While dr.Read
                     If Label2.Text <> "Productos: " Then Label2.Text = Label2.Text & ","
-                    Label2.Text = Label2.Text + dr("Descripcion")
+                    Label2.Text = Label2.Text + Server.HtmlEncode(dr("Descripcion").ToString)
                 Loop
                 Label1.Text = "No se pudo Insertar Producto Autorizado a la Empresa"
             Case 118
@@ -262,7 +262,7 @@ Partial Public Class _error
                 Label2.Text = "Productos: "
                 Do While dr.Read
                     If Label2.Text <> "Productos: " Then Label2.Text = Label2.Text & ","
-                    Label2.Text = Label2.Text + dr("Descripcion")
+                    Label2.Text = Label2.Text + Server.HtmlEncode(dr("Descripcion").ToString)
                 Loop
                 Label1.Text = "No se pudo Insertar Producto Autorizado al Conductor/Vehiculo"
             Case 11900
@@ -275,7 +275,7 @@ Partial Public Class _error
                 Label2.Text = "Opciones: "
                 Do While dr.Read
                     If Label2.Text <> "Opciones: " Then Label2.Text = Label2.Text & ","
-                    Label2.Text = Label2.Text + dr("Descripcion")
+                    Label2.Text = Label2.Text + Server.HtmlEncode(dr("Descripcion").ToString)
                 Loop
                 Label1.Text = "No se pudo Insertar la Opcion Autorizada al Usuario"
             Case 120
@@ -369,9 +369,9 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Eliminar la Empresa"
-                Label2.Text = "Raz&oacute;n Social: " + dr("RazonSocial")
-                Label3.Text = "Siglas: " + dr("Siglas")
-                Label4.Text = "RFC: " + dr("RFC") + "<br><br><br>Probablemente Tenga Conductores o Vehiculos"
+                Label2.Text = "Raz&oacute;n Social: " + Server.HtmlEncode(dr("RazonSocial").ToString)
+                Label3.Text = "Siglas: " + Server.HtmlEncode(dr("Siglas").ToString)
+                Label4.Text = "RFC: " + Server.HtmlEncode(dr("RFC").ToString) + "<br><br><br>Probablemente Tenga Conductores o Vehiculos"
             Case 201
                 Dim sql As String = "Select Nombre, SobreNombre From TConductores Where NumConductor = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -381,8 +381,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Eliminar el Conductor"
-                Label2.Text = "Nombre: " + dr("Nombre")
-                Label3.Text = "Sobre Nombre: " + dr("SobreNombre")
+                Label2.Text = "Nombre: " + Server.HtmlEncode(dr("Nombre").ToString)
+                Label3.Text = "Sobre Nombre: " + Server.HtmlEncode(dr("SobreNombre").ToString)
             Case 202
                 Dim sql As String = "Select Descripcion, Placas From TVehiculos Where NumVehiculo = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -392,8 +392,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Eliminar el Vehiculo"
-                Label2.Text = "Descripcion: " + dr("Descripcion")
-                Label3.Text = "No. Economico: " + dr("Placas")
+                Label2.Text = "Descripcion: " + Server.HtmlEncode(dr("Descripcion").ToString)
+                Label3.Text = "No. Economico: " + Server.HtmlEncode(dr("Placas").ToString)
             Case 204
                 Dim sql As String = "Select Nombre, SobreNombre From TUsuarios Where NumUsuario = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -403,8 +403,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Eliminar el Usuario"
-                Label2.Text = "Nombre: " + dr("Nombre")
-                Label3.Text = "Sobre Nombre: " + dr("SobreNombre")
+                Label2.Text = "Nombre: " + Server.HtmlEncode(dr("Nombre").ToString)
+                Label3.Text = "Sobre Nombre: " + Server.HtmlEncode(dr("SobreNombre").ToString)
             Case 206
                 Dim sql As String = "Select Descripcion From TProductos Where Producto not in (0," + ListaParametros(ref) + ") and Producto in (Select Producto From TProductosAut Where TipoRegistro = 'e' and NumRegistro = @ref2)"
                 cnn = New SqlConnection(cnn2)
@@ -416,7 +416,7 @@ Partial Public Class _error
                 Label2.Text = "Productos: "
                 Do While dr.Read
                     If Label2.Text <> "Productos: " Then Label2.Text = Label2.Text + ","
-                    Label2.Text = Label2.Text + dr("Descripcion")
+                    Label2.Text = Label2.Text + Server.HtmlEncode(dr("Descripcion").ToString)
                 Loop
                 Label1.Text = "No se pudo Eliminar el Producto Autorizado a Empresa"
             Case 207
@@ -430,7 +430,7 @@ Partial Public Class _error
                 Label2.Text = "Productos: "
                 Do While dr.Read
                     If Label2.Text <> "Productos: " Then Label2.Text = Label2.Text + ","
-                    Label2.Text = Label2.Text + dr("Descripcion")
+                    Label2.Text = Label2.Text + Server.HtmlEncode(dr("Descripcion").ToString)
                 Loop
                 Label1.Text = "No se pudo Eliminar el Producto Autorizado a Conductor"
             Case 208
@@ -444,7 +444,7 @@ Partial Public Class _error
                 Label2.Text = "Productos: "
                 Do While dr.Read
                     If Label2.Text <> "Productos: " Then Label2.Text = Label2.Text + ","
-                    Label2.Text = Label2.Text + dr("Descripcion")
+                    Label2.Text = Label2.Text + Server.HtmlEncode(dr("Descripcion").ToString)
                 Loop
                 Label1.Text = "No se pudo Eliminar el Producto Autorizado a Vehiculo"
             Case 210
@@ -460,7 +460,7 @@ Partial Public Class _error
                 Label2.Text = "Productos: "
                 Do While dr.Read
                     If Label2.Text <> "Productos: " Then Label2.Text = Label2.Text & ","
-                    Label2.Text = Label2.Text + dr("Descripcion")
+                    Label2.Text = Label2.Text + Server.HtmlEncode(dr("Descripcion").ToString)
                 Loop
                 Label1.Text = "No se pudo Eliminar la Opcion Autorizada al Usuario"
             Case 212
@@ -486,9 +486,9 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Terminar la Transaccion de Eliminar Empresa"
-                Label2.Text = "Raz&oacute;n Social: " + dr("RazonSocial")
-                Label3.Text = "Siglas: " + dr("Siglas")
-                Label4.Text = "RFC: " + dr("RFC") + "<br><br><br>Probablemente Tenga Conductores o Vehiculos"
+                Label2.Text = "Raz&oacute;n Social: " + Server.HtmlEncode(dr("RazonSocial").ToString)
+                Label3.Text = "Siglas: " + Server.HtmlEncode(dr("Siglas").ToString)
+                Label4.Text = "RFC: " + Server.HtmlEncode(dr("RFC").ToString) + "<br><br><br>Probablemente Tenga Conductores o Vehiculos"
             Case 221
                 Dim sql As String = "Select Nombre, SobreNombre From TConductores Where NumConductor = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -498,8 +498,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Terminar la Transaccion de Eliminar Conductor"
-                Label2.Text = "Nombre: " + dr("Nombre")
-                Label3.Text = "Sobre Nombre: " + dr("SobreNombre")
+                Label2.Text = "Nombre: " + Server.HtmlEncode(dr("Nombre").ToString)
+                Label3.Text = "Sobre Nombre: " + Server.HtmlEncode(dr("SobreNombre").ToString)
             Case 222
                 Dim sql As String = "Select Descripcion, Placas From TVehiculos Where NumVehiculo= @ref"
                 cnn = New SqlConnection(cnn2)
@@ -509,8 +509,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Terminar la Transaccion de Eliminar Vehiculo"
-                Label2.Text = "Descripcion: " + dr("Descripcion")
-                Label3.Text = "No. Economico: " + dr("Placas")
+                Label2.Text = "Descripcion: " + Server.HtmlEncode(dr("Descripcion").ToString)
+                Label3.Text = "No. Economico: " + Server.HtmlEncode(dr("Placas").ToString)
             Case 224
                 Dim sql As String = "Select Nombre, SobreNombre From TUsuarios Where NumUsuario = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -520,8 +520,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Terminar la Transaccion de Eliminar Usuario"
-                Label2.Text = "Nombre: " + dr("Nombre")
-                Label3.Text = "Sobre Nombre: " + dr("SobreNombre")
+                Label2.Text = "Nombre: " + Server.HtmlEncode(dr("Nombre").ToString)
+                Label3.Text = "Sobre Nombre: " + Server.HtmlEncode(dr("SobreNombre").ToString)
             Case 225
                 Label1.Text = "No se pudo Terminar la Transaccion de Eliminar Cambio de Precio"
 
@@ -535,9 +535,9 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Modificar la Empresa"
-                Label2.Text = "Raz&oacute;n Social: " + dr("RazonSocial")
-                Label3.Text = "Siglas: " + dr("Siglas")
-                Label4.Text = "RFC: " + dr("RFC")
+                Label2.Text = "Raz&oacute;n Social: " + Server.HtmlEncode(dr("RazonSocial").ToString)
+                Label3.Text = "Siglas: " + Server.HtmlEncode(dr("Siglas").ToString)
+                Label4.Text = "RFC: " + Server.HtmlEncode(dr("RFC").ToString)
             Case 241
                 Dim sql As String = "Select Nombre, SobreNombre From TConductores Where NumConductor = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -547,8 +547,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Modificar el Conductor"
-                Label2.Text = "Nombre: " + dr("Nombre")
-                Label3.Text = "Nombre Corto: " + dr("SobreNombre")
+                Label2.Text = "Nombre: " + Server.HtmlEncode(dr("Nombre").ToString)
+                Label3.Text = "Nombre Corto: " + Server.HtmlEncode(dr("SobreNombre").ToString)
             Case 242
                 Dim sql As String = "Select Descripcion, Placas From TVehiculos Where NumVehiculo = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -558,8 +558,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Modificar el Vehiculo"
-                Label2.Text = "Descripcion: " + dr("Descripcion")
-                Label3.Text = "No. Economico: " + dr("Placas")
+                Label2.Text = "Descripcion: " + Server.HtmlEncode(dr("Descripcion").ToString)
+                Label3.Text = "No. Economico: " + Server.HtmlEncode(dr("Placas").ToString)
             Case 244
                 Dim sql As String = "Select Nombre, SobreNombre From TUsuarios Where NumUsuario= @ref"
                 cnn = New SqlConnection(cnn2)
@@ -569,8 +569,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Modificar el Usuario"
-                Label2.Text = "Nombre: " + dr("Nombre")
-                Label3.Text = "Nombre Corto: " + dr("SobreNombre")
+                Label2.Text = "Nombre: " + Server.HtmlEncode(dr("Nombre").ToString)
+                Label3.Text = "Nombre Corto: " + Server.HtmlEncode(dr("SobreNombre").ToString)
             Case 245
                 Label1.Text = "No se pudo Modificar el Departamento"
                 Label2.Text = "Departamento: " & Server.HtmlEncode(ref)
@@ -591,9 +591,9 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Suspender la Empresa"
-                Label2.Text = "Raz&oacute;n Social: " + dr("RazonSocial")
-                Label3.Text = "Siglas: " + dr("Siglas")
-                Label4.Text = "RFC: " + dr("RFC")
+                Label2.Text = "Raz&oacute;n Social: " + Server.HtmlEncode(dr("RazonSocial").ToString)
+                Label3.Text = "Siglas: " + Server.HtmlEncode(dr("Siglas").ToString)
+                Label4.Text = "RFC: " + Server.HtmlEncode(dr("RFC").ToString)
             Case 271
                 Dim sql As String = "Select RazonSocial, Siglas, RFC From TEmpresas Where NumEmpresa = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -603,9 +603,9 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Activar la Empresa"
-                Label2.Text = "Raz&oacute;n Social: " + dr("RazonSocial")
-                Label3.Text = "Siglas: " + dr("Siglas")
-                Label4.Text = "RFC: " + dr("RFC")
+                Label2.Text = "Raz&oacute;n Social: " + Server.HtmlEncode(dr("RazonSocial").ToString)
+                Label3.Text = "Siglas: " + Server.HtmlEncode(dr("Siglas").ToString)
+                Label4.Text = "RFC: " + Server.HtmlEncode(dr("RFC").ToString)
             Case 272
                 Dim sql As String = "Select RazonSocial, Siglas, RFC From TEmpresas Where NumEmpresa = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -615,9 +615,9 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo terminar la Transaccion de Suspender la Empresa"
-                Label2.Text = "Raz&oacute;n Social: " + dr("RazonSocial")
-                Label3.Text = "Siglas: " + dr("Siglas")
-                Label4.Text = "RFC: " + dr("RFC")
+                Label2.Text = "Raz&oacute;n Social: " + Server.HtmlEncode(dr("RazonSocial").ToString)
+                Label3.Text = "Siglas: " + Server.HtmlEncode(dr("Siglas").ToString)
+                Label4.Text = "RFC: " + Server.HtmlEncode(dr("RFC").ToString)
             Case 273
                 Dim sql As String = "Select RazonSocial, Siglas, RFC From TEmpresas Where NumEmpresa = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -627,9 +627,9 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo terminar la Transaccion de Activar la Empresa"
-                Label2.Text = "Raz&oacute;n Social: " + dr("RazonSocial")
-                Label3.Text = "Siglas: " + dr("Siglas")
-                Label4.Text = "RFC: " + dr("RFC")
+                Label2.Text = "Raz&oacute;n Social: " + Server.HtmlEncode(dr("RazonSocial").ToString)
+                Label3.Text = "Siglas: " + Server.HtmlEncode(dr("Siglas").ToString)
+                Label4.Text = "RFC: " + Server.HtmlEncode(dr("RFC").ToString)
             Case 274
                 Dim sql As String = "Select Nombre, SobreNombre From TConductores Where NumConductor = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -639,8 +639,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Suspender el Conductor"
-                Label2.Text = "Nombre: " + dr("Nombre")
-                Label3.Text = "Nombre Corto: " + dr("SobreNombre")
+                Label2.Text = "Nombre: " + Server.HtmlEncode(dr("Nombre").ToString)
+                Label3.Text = "Nombre Corto: " + Server.HtmlEncode(dr("SobreNombre").ToString)
             Case 275
                 Dim sql As String = "Select Nombre, SobreNombre From TConductores Where NumConductor = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -650,8 +650,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Activar el Conductor"
-                Label2.Text = "Nombre: " + dr("Nombre")
-                Label3.Text = "Nombre Corto: " + dr("SobreNombre")
+                Label2.Text = "Nombre: " + Server.HtmlEncode(dr("Nombre").ToString)
+                Label3.Text = "Nombre Corto: " + Server.HtmlEncode(dr("SobreNombre").ToString)
             Case 276
                 Dim sql As String = "Select Nombre, SobreNombre From TConductores Where NumConductor = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -661,8 +661,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo terminar la Transaccion de Suspender el Conductor"
-                Label2.Text = "Nombre: " + dr("Nombre")
-                Label3.Text = "Nombre Corto: " + dr("SobreNombre")
+                Label2.Text = "Nombre: " + Server.HtmlEncode(dr("Nombre").ToString)
+                Label3.Text = "Nombre Corto: " + Server.HtmlEncode(dr("SobreNombre").ToString)
             Case 277
                 Dim sql As String = "Select Nombre, SobreNombre From TConductores Where NumConductor = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -672,8 +672,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo terminar la Transaccion de Activar el Conductor"
-                Label2.Text = "Nombre: " + dr("Nombre")
-                Label3.Text = "Nombre Corto: " + dr("SobreNombre")
+                Label2.Text = "Nombre: " + Server.HtmlEncode(dr("Nombre").ToString)
+                Label3.Text = "Nombre Corto: " + Server.HtmlEncode(dr("SobreNombre").ToString)
             Case 278
                 Dim sql As String = "Select Descripcion, Placas From TVehiculos Where NumVehiculo = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -683,8 +683,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Suspender el Vehiculo"
-                Label2.Text = "Descripcion: " + dr("Descripcion")
-                Label3.Text = "Placas: " + dr("Placas")
+                Label2.Text = "Descripcion: " + Server.HtmlEncode(dr("Descripcion").ToString)
+                Label3.Text = "Placas: " + Server.HtmlEncode(dr("Placas").ToString)
             Case 279
                 Dim sql As String = "Select Descripcion, Placas From TVehiculos Where NumVehiculo = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -694,8 +694,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Activar el Vehiculo"
-                Label2.Text = "Descripcion: " + dr("Descripcion")
-                Label3.Text = "Placas: " + dr("Placas")
+                Label2.Text = "Descripcion: " + Server.HtmlEncode(dr("Descripcion").ToString)
+                Label3.Text = "Placas: " + Server.HtmlEncode(dr("Placas").ToString)
             Case 280
                 Dim sql As String = "Select Descripcion, Placas From TVehiculos Where NumVehiculo = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -705,8 +705,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo terminar la Transaccion de Suspender el Vehiculo"
-                Label2.Text = "Descripcion: " + dr("Descripcion")
-                Label3.Text = "Placas: " + dr("Placas")
+                Label2.Text = "Descripcion: " + Server.HtmlEncode(dr("Descripcion").ToString)
+                Label3.Text = "Placas: " + Server.HtmlEncode(dr("Placas").ToString)
             Case 281
                 Dim sql As String = "Select Descripcion, Placas From TVehiculos Where NumVehiculo = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -716,8 +716,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo terminar la Transaccion de Activar el Vehiculo"
-                Label2.Text = "Descripcion: " + dr("Descripcion")
-                Label3.Text = "Placas: " + dr("Placas")
+                Label2.Text = "Descripcion: " + Server.HtmlEncode(dr("Descripcion").ToString)
+                Label3.Text = "Placas: " + Server.HtmlEncode(dr("Placas").ToString)
             Case 286
                 Dim sql As String = "Select Nombre, SobreNombre From TUsuarios Where NumUsuario = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -727,8 +727,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Suspender el Usuario"
-                Label2.Text = "Nombre: " + dr("Nombre")
-                Label3.Text = "Nombre Corto: " + dr("SobreNombre")
+                Label2.Text = "Nombre: " + Server.HtmlEncode(dr("Nombre").ToString)
+                Label3.Text = "Nombre Corto: " + Server.HtmlEncode(dr("SobreNombre").ToString)
             Case 287
                 Dim sql As String = "Select Nombre, SobreNombre From TUsuarios Where NumUsuario = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -738,8 +738,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo Activar el Usuario"
-                Label2.Text = "Nombre: " + dr("Nombre")
-                Label3.Text = "Nombre Corto: " + dr("SobreNombre")
+                Label2.Text = "Nombre: " + Server.HtmlEncode(dr("Nombre").ToString)
+                Label3.Text = "Nombre Corto: " + Server.HtmlEncode(dr("SobreNombre").ToString)
             Case 288
                 Dim sql As String = "Select Nombre, SobreNombre From TUsuarios Where NumUsuario = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -749,8 +749,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo terminar la Transaccion de Suspender el Usuario"
-                Label2.Text = "Nombre: " + dr("Nombre")
-                Label3.Text = "Nombre Corto: " + dr("SobreNombre")
+                Label2.Text = "Nombre: " + Server.HtmlEncode(dr("Nombre").ToString)
+                Label3.Text = "Nombre Corto: " + Server.HtmlEncode(dr("SobreNombre").ToString)
             Case 289
                 Dim sql As String = "Select Nombre, SobreNombre From TUsuarios Where NumUsuario = @ref"
                 cnn = New SqlConnection(cnn2)
@@ -760,8 +760,8 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Label1.Text = "No se pudo terminar la Transaccion de Activar el Usuario"
-                Label2.Text = "Nombre: " + dr("Nombre")
-                Label3.Text = "Nombre Corto: " + dr("SobreNombre")
+                Label2.Text = "Nombre: " + Server.HtmlEncode(dr("Nombre").ToString)
+                Label3.Text = "Nombre Corto: " + Server.HtmlEncode(dr("SobreNombre").ToString)
 
                 'Errores de Identificadores de las Tablas (siempre es el numero 35)
             Case 359
@@ -775,7 +775,7 @@ Partial Public Class _error
                     cms.Parameters.AddWithValue("@ref", If(ref, ""))
                     Dim drr As SqlDataReader = cms.ExecuteReader
                     drr.Read()
-                    Label3.Text = "Nombre Conductor: " + drr("Nombre") + ", " + drr("SobreNombre")
+                    Label3.Text = "Nombre Conductor: " + Server.HtmlEncode(drr("Nombre").ToString) + ", " + Server.HtmlEncode(drr("SobreNombre").ToString)
                     drr.Close()
                 Catch
                     Label3.Text = "Identificador No Existe"
@@ -789,7 +789,7 @@ Partial Public Class _error
                     cms.Parameters.AddWithValue("@ref", If(ref, ""))
                     Dim drr As SqlDataReader = cms.ExecuteReader
                     drr.Read()
-                    Label3.Text = "Vehiculo: " + drr("Descripcion") + "," + drr("Placas")
+                    Label3.Text = "Vehiculo: " + Server.HtmlEncode(drr("Descripcion").ToString) + "," + Server.HtmlEncode(drr("Placas").ToString)
                     drr.Close()
                 Catch
                 End Try
@@ -802,7 +802,7 @@ Partial Public Class _error
                     cms.Parameters.AddWithValue("@ref", If(ref, ""))
                     Dim drr As SqlDataReader = cms.ExecuteReader
                     drr.Read()
-                    Label3.Text = "Usuario: " + drr("Nombre") + "," + drr("SobreNombre")
+                    Label3.Text = "Usuario: " + Server.HtmlEncode(drr("Nombre").ToString) + "," + Server.HtmlEncode(drr("SobreNombre").ToString)
                     drr.Close()
                 Catch
                 End Try
@@ -960,9 +960,9 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Try
-                    Label2.Text = "Estacion: " + dr("Estacion")
-                    Label3.Text = "Nombre: " + dr("Nombre")
-                    Label4.Text = "Nombre Corto: " + dr("SobreNombre")
+                    Label2.Text = "Estacion: " + Server.HtmlEncode(dr("Estacion").ToString)
+                    Label3.Text = "Nombre: " + Server.HtmlEncode(dr("Nombre").ToString)
+                    Label4.Text = "Nombre Corto: " + Server.HtmlEncode(dr("SobreNombre").ToString)
                     Label4.Font.Bold = True
                     Label1.Text = Label1.Text & "<br>Nombre Corto ya Existe"
                 Catch
@@ -977,9 +977,9 @@ Partial Public Class _error
                 Dim dr As SqlDataReader = cms.ExecuteReader
                 dr.Read()
                 Try
-                    Label2.Text = "Estacion: " + dr("Estacion")
-                    Label3.Text = "Nombre: " + dr("Nombre")
-                    Label4.Text = "Nombre Corto: " + dr("SobreNombre")
+                    Label2.Text = "Estacion: " + Server.HtmlEncode(dr("Estacion").ToString)
+                    Label3.Text = "Nombre: " + Server.HtmlEncode(dr("Nombre").ToString)
+                    Label4.Text = "Nombre Corto: " + Server.HtmlEncode(dr("SobreNombre").ToString)
                     Label4.Font.Bold = True
                     Label1.Text = Label1.Text & "<br>Nombre Corto ya Existe"
                 Catch

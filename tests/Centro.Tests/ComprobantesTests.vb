@@ -1,5 +1,5 @@
 ' 065: printable receipts (comprobante_cargo_abono, comprobante_presupuesto, comprobante_modificacion)
-' and the error page's Aceptar button.
+' and the error page (its Aceptar button, the names it shows).
 <Collection("sitio")>
 Public Class ComprobantesTests
     Private ReadOnly S As Sitio
@@ -139,5 +139,14 @@ Public Class ComprobantesTests
         Assert.Matches("<input onclick=""history.go\(-2\)"" type=""button"" value=""Aceptar""", b.Html)
         b.Abrir("comunes/error.aspx?back=0&err=0&ref=X&error=falla")
         Assert.Contains("<input onclick=""location='/centro/selvoto.aspx';"" type=""button""", b.Html)
+    End Sub
+
+    <Fact>
+    Public Sub LaPaginaDeErrorMuestraElNombreGuardadoComoTexto()
+        ' a name imported from a company file keeps its '<' and '&'; modifica_empresa sends err=3 for a repeated RFC
+        Dim empresa = NuevaEmpresa("FLETES <NORTE> & CIA")
+        Dim b As New Navegador(S)
+        b.Abrir("comunes/error.aspx?back=-1&err=3&ref=" & empresa)
+        Assert.Contains("Raz&oacute;n Social: FLETES &lt;NORTE&gt; &amp; CIA", b.Html)
     End Sub
 End Class
