@@ -35,8 +35,8 @@ Public Class global_asax
         Application("BD") = BD
         ' Both connection strings use the same database, so ConexionFEC matches Conexion.
         Application("BD_FEC") = Application("BD")
-        Application("Usuario") = "SQLAdmin"
-        Application("Password") = "<password>"
+        Application("Usuario") = Leer("UsuarioSQL")
+        Application("Password") = Leer("PasswordSQL")
         Application("Servidor") = Leer("ServidorSQL")
         Application("PaginaError") = "/centro/comunes/error.aspx"
         ' Servidor, BD, Usuario and Password must already be set above, because they are
