@@ -56,7 +56,7 @@ Public Class modifica_vehiculo_remoto
                 Cn.Open()
                 Comando.Connection = Cn
             Catch
-                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Sql)
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=0")
             End Try
 
             If Not Me.Page.IsPostBack Then
@@ -282,7 +282,7 @@ Public Class modifica_vehiculo_remoto
             Comando.Connection = Cn
             Comando.Transaction = T
         Catch
-            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description + "&sql=" + Sql)
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0")
         End Try
 
         'Aqui se Verifica que No se Haya Cambiado el Departamento del Vehiculo

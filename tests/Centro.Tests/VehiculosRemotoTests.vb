@@ -170,4 +170,24 @@ Public Class VehiculosRemotoTests
         b.Abrir(Carpeta & "modifica_vehiculo_remoto.aspx?NumVehiculo=" & otra.Vehiculo)
         Assert.Contains("err=161", b.Redireccion)
     End Sub
+
+    ' With the database out of reach the page goes to the error page with the error's number alone:
+    ' neither the database, the server nor the error's text is in the address.
+    <Fact>
+    Public Sub SinBaseDeDatosVaALaPaginaDeErrorSinSusDatos()
+        Dim e = NuevaEmpresa()
+        Dim b = Entrar(e)
+        Dim registro = IO.Path.Combine(S.Carpeta, "registry", "LocalMachine", "software", "vellaro", "vellaro", "values.xml")
+        Dim valores = IO.File.ReadAllText(registro)
+        Try
+            ' The site's own port answers, but not as a database; a new session reads the settings again.
+            IO.File.WriteAllText(registro, valores.Replace("127.0.0.1," & S.PuertoSql & "<", "127.0.0.1," & S.PuertoHttp & "<"))
+            Call New Navegador(S).Abrir("BD.aspx")
+            b.Abrir(Carpeta & "modifica_vehiculo_remoto.aspx?NumVehiculo=" & e.Vehiculo)
+        Finally
+            IO.File.WriteAllText(registro, valores)
+            Call New Navegador(S).Abrir("BD.aspx")
+        End Try
+        Assert.Equal("/centro/comunes/error.aspx?back=-1&err=0", b.Redireccion)
+    End Sub
 End Class
