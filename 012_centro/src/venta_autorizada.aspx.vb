@@ -34,6 +34,9 @@ Public Class venta_autorizada
         Dim Sql As String
         Dim NumVentaPendiente As Integer
         Dim NumVentaPorAutorizar As Integer
+        If Session("NumUsuarioRemoto") <= 0 Then
+            Exit Sub
+        End If
         SQLTotal = New SqlClient.SqlCommand()
         Cnnstr = CType(Application("Conexion"), String)
         Try
@@ -46,11 +49,12 @@ Public Class venta_autorizada
         NumVentaPorAutorizar = CType(Request("NumVentaPorAutorizar"), Integer)
         NumVentaPendiente = CType(Request("NumVentaPendiente"), Integer)
         Try
-            Sql = "Select CodAut, NumVentaPendiente, MontoAut, RazonSocial, NumPosCarga From TVentasPendientes Where NumVentaPorAutorizar = " + NumVentaPorAutorizar.ToString
+            Sql = "Select CodAut, NumVentaPendiente, MontoAut, RazonSocial, NumPosCarga From TVentasPendientes Where NumEs = @NumEs and NumVentaPorAutorizar = " + NumVentaPorAutorizar.ToString
             If NumVentaPendiente > "0" Then
                 Sql = Sql + " and NumVentaPendiente = " + NumVentaPendiente.ToString
             End If
             SQLTotal.CommandText = Sql
+            SQLTotal.Parameters.AddWithValue("@NumEs", Session("NumEs"))
             dr = SQLTotal.ExecuteReader
             dr.Read()
             CodAut.Text = CType(dr("CodAut"), String)

@@ -125,10 +125,10 @@ Public Class FinalizarVentaManualTests
         Assert.Matches("^\d{5}$", cod)
         Assert.Equal(0, CInt(S.Valor("Select count(*) From TVentasPorAutorizar Where NumVentaPorAutorizar = @p0", num)))
 
-        Dim popup As New Navegador(S)
-        popup.Abrir("remotogas/ventasmanuales/venta_autorizada.aspx?NumVentaPorAutorizar=" & num)
-        Assert.Equal(cod, popup.Texto("CodAut"))
-        Assert.Equal("$600.00", popup.Texto("MontoAut"))
+        ' The window opens in the station's browser, with its session.
+        estacion.Abrir("remotogas/ventasmanuales/venta_autorizada.aspx?NumVentaPorAutorizar=" & num)
+        Assert.Equal(cod, estacion.Texto("CodAut"))
+        Assert.Equal("$600.00", estacion.Texto("MontoAut"))
         estacion.Abrir("remotogas/ventasmanuales/finalizar_venta_manual_remoto_real.aspx")
         estacion.Publicar(New Dictionary(Of String, String) From {{"CCodAut", cod}}, "BtnBuscar")
         estacion.Publicar(New Dictionary(Of String, String) From {{"CMonto", "100"}}, "BtnFinaliza")
@@ -149,6 +149,7 @@ Public Class FinalizarVentaManualTests
         Assert.Equal("/centro/jalvero/operacion/ventascombustibles/autorizacion_venta_manual2.aspx", b.Redireccion)
         Assert.Equal(0, CInt(S.Valor("Select count(*) From TVentasPorAutorizar Where NumVentaPorAutorizar = @p0", num)))
         Dim popup As New Navegador(S)
+        popup.Abrir("remotogas/ventasmanuales/autorizacion_venta_manual.aspx?Bandera=1&CNumEs=" & es & "&CSobreNombre=" & S.NuevoUsuario())
         popup.Abrir("remotogas/ventasmanuales/venta_autorizada.aspx?NumVentaPorAutorizar=" & num)
         Assert.Equal("Se Rechazo la Solicitud de Venta Manual", popup.Texto("CodAut"))
         Assert.Equal("RECHAZADA", popup.Texto("LRazonSocial"))

@@ -62,9 +62,9 @@ Public Class VentasManualesRemotoTests
     <Fact>
     Public Sub LaVentanaEsperaHastaQueLaEstacionAutoriza()
         Dim es As Integer
-        Entrar("autorizacion_venta_manual.aspx", es)
+        ' The window opens in the station's browser, with its session.
+        Dim b = Entrar("autorizacion_venta_manual.aspx", es)
         Dim num = S.Valor("Insert TVentasPorAutorizar(NumEs, RazonSocial, NumPosCarga) Values(@p0, 'EMPRESA MANUAL', 3) Select @@IDENTITY", es)
-        Dim b As New Navegador(S)
         Dim url = Carpeta & "venta_autorizada.aspx?NumVentaPorAutorizar=" & num & "&RazonSocial=EMPRESA&Nombre=JUAN&Descripcion=TSURU&NumPosCarga=3"
         b.Abrir(url)
         Assert.Contains("setTimeout('refrescar()',1000)", b.Html)
@@ -82,13 +82,29 @@ Public Class VentasManualesRemotoTests
     <Fact>
     Public Sub UnaSolicitudRechazadaSeBorra()
         Dim es As Integer
-        Entrar("autorizacion_venta_manual.aspx", es)
+        Dim b = Entrar("autorizacion_venta_manual.aspx", es)
         Dim cod = NuevaVenta(es, porAutorizar:=-es)
         S.Valor("Update TVentasPendientes Set CodAut = '-1' Where CodAut = @p0", cod)
-        Dim b As New Navegador(S)
         b.Abrir(Carpeta & "venta_autorizada.aspx?NumVentaPorAutorizar=" & -es)
         Assert.Equal("Se Rechazo la Solicitud de Venta Manual", b.Texto("CodAut"))
         Assert.Equal(0, CInt(S.Valor("Select count(*) From TVentasPendientes Where NumEs = @p0", es)))
+    End Sub
+
+    <Fact>
+    Public Sub LaVentanaSoloMuestraLasVentasDeLaEstacion()
+        Dim es, otra As Integer
+        Entrar("autorizacion_venta_manual.aspx", es)
+        Dim b = Entrar("autorizacion_venta_manual.aspx", otra)
+        Dim cod = NuevaVenta(es, porAutorizar:=-es)
+        b.Abrir(Carpeta & "venta_autorizada.aspx?NumVentaPorAutorizar=" & -es)
+        Assert.Equal("Espere", b.Texto("CodAut"))
+        S.Valor("Update TVentasPendientes Set CodAut = '-1' Where CodAut = @p0", cod)
+        b.Abrir(Carpeta & "venta_autorizada.aspx?NumVentaPorAutorizar=" & -es)
+        Assert.Equal(1, CInt(S.Valor("Select count(*) From TVentasPendientes Where NumEs = @p0", es)))
+        Dim sinSesion As New Navegador(S)
+        sinSesion.Abrir(Carpeta & "venta_autorizada.aspx?NumVentaPorAutorizar=" & -es)
+        Assert.Equal("Espere", sinSesion.Texto("CodAut"))
+        Assert.Equal(1, CInt(S.Valor("Select count(*) From TVentasPendientes Where NumEs = @p0", es)))
     End Sub
 
     <Fact>
