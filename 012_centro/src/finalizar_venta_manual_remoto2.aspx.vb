@@ -59,9 +59,10 @@ Public Class finalizar_venta_manual_remoto2
         CNumVentaPendiente.Text = Request("NumVentaPendiente")
 
         Try
-            SQL = "Select NumVentaPendiente, NumEs, NumPoscarga, CodAut2, Monto, FechaMov, RazonSocial=(Select RazonSocial From TEmpresas Where NumEmpresa = TVentasPendientes.NumEmpresa) From TVentasPendientes Where NumVentaPendiente = @NumVentaPendiente"
+            SQL = "Select NumVentaPendiente, NumEs, NumPoscarga, CodAut2, Monto, FechaMov, RazonSocial=(Select RazonSocial From TEmpresas Where NumEmpresa = TVentasPendientes.NumEmpresa) From TVentasPendientes Where NumVentaPendiente = @NumVentaPendiente and NumEs = @NumEs"
             RC.CommandText = SQL
             RC.Parameters.AddWithValue("@NumVentaPendiente", CNumVentaPendiente.Text)
+            RC.Parameters.AddWithValue("@NumEs", Session("NumEs"))
 
             RR = RC.ExecuteReader
             RR.Read()
@@ -108,9 +109,10 @@ Public Class finalizar_venta_manual_remoto2
         End Try
 
         Try
-            SQL = "Delete TVentasPendientes Where NumVentaPendiente = @NumVentaPendiente"
+            SQL = "Delete TVentasPendientes Where NumVentaPendiente = @NumVentaPendiente and NumEs = @NumEs"
             RC.CommandText = SQL
             RC.Parameters.AddWithValue("@NumVentaPendiente", CNumVentaPendiente.Text)
+            RC.Parameters.AddWithValue("@NumEs", Session("NumEs"))
             RC.ExecuteNonQuery()
         Catch
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + SQL)

@@ -232,6 +232,19 @@ Public Class VentasManualesRemotoTests
     End Sub
 
     <Fact>
+    Public Sub OtraEstacionNoVeNiDaPorFinalizadaLaVenta()
+        Dim es, otra As Integer
+        Entrar("finalizar_venta_manual_remoto2.aspx", es)
+        Dim b = Entrar("finalizar_venta_manual_remoto2.aspx", otra)
+        Dim cod = NuevaVenta(es, codAut2:="1234")
+        b.Abrir(Carpeta & "finalizar_venta_manual_remoto2.aspx?NumVentaPendiente=" & Venta(cod))
+        Assert.Equal("", b.Texto("LCodAut2"))
+        Assert.Equal("", b.Texto("LRazonSocial"))
+        b.Publicar(New Dictionary(Of String, String) From {{"hid_f", "1"}})
+        Assert.NotNull(Venta(cod))
+    End Sub
+
+    <Fact>
     Public Sub UnBorradoFallidoNoLaDaPorFinalizada()
         Dim es As Integer
         Dim b = Entrar("finalizar_venta_manual_remoto2.aspx", es)
