@@ -657,7 +657,7 @@ Public Class finalizar_ventas_basadas_en_tickets2
             End Try
         End If
 
-        If chkImprimirTicket.Checked And CDirIPConexion.Text.Trim <> "" Then
+        If Resultado And chkImprimirTicket.Checked And CDirIPConexion.Text.Trim <> "" Then
             URL = "http://" & CDirIPConexion.Text.Trim & "/radecred/gasolinera/operacion/ventascombustibles/imprimir_ticket_CR.aspx?FolioCR=" & FolioCR.ToString & "&NumMov=" & LFolio.Text & "&Imprimir=1"
             Informacion2 = Codificar.StringGetWebPage(URL, 3000)
             If UCase(Informacion2) = "OK" Then

@@ -536,7 +536,7 @@ Public Class finalizar_ventas_basadas_en_tickets3
             End Try
         End If
 
-        If chkImprimirTicket.Checked And Not CDirIPConexion.Text.Trim = "" Then
+        If Estado And chkImprimirTicket.Checked And Not CDirIPConexion.Text.Trim = "" Then
             str2 = "http://" & CDirIPConexion.Text.Trim & "/radecred/gasolinera/operacion/ventascombustibles/imprimir_ticket_CR.aspx?FolioCR=" & UltimoMov.ToString & _
             "&NumMov=" & LFolio.Text & _
             "&Imprimir=1"

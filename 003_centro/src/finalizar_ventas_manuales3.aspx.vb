@@ -522,7 +522,7 @@ Public Class finalizar_ventas_manuales3
             End Try
         End If
 
-        If chkImprimirTicket.Checked And Not CDirIPConexion.Text.Trim = "" Then
+        If Estado And chkImprimirTicket.Checked And Not CDirIPConexion.Text.Trim = "" Then
             str2 = "http://" & CDirIPConexion.Text.Trim & "/radecred/gasolinera/operacion/ventascombustibles/imprimir_ticket_CR.aspx?FolioCR=" & UltimoMov.ToString & _
             "&Imprimir=1"
             Respuesta = Codificar.StringGetWebPage(str2, 3000)

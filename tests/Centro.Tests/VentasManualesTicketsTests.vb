@@ -86,6 +86,25 @@ Public Class VentasManualesTicketsTests
     End Sub
 
     <Fact>
+    Public Sub UnaVentaDeshechaNoSeImprime()
+        Dim pedidas As New List(Of String)
+        Using l = Estacion("Folio ocupado", pedidas)
+            Dim nombre = "NO IMPRIME " & S.NuevoId("")
+            FinalizarVentasTicketsTests.NuevaEmpresa(S, nombre)
+            Dim folio = FinalizarVentasTicketsTests.NuevoTicket(S, "1100000000", Direccion(l))
+            Dim b = FinalizarVentasTicketsTests.Entrar(S)
+            b.Publicar(New Dictionary(Of String, String) From {{"CBusquedaNumMov", folio}}, "Button1")
+            b.Publicar(New Dictionary(Of String, String) From {{"chkImprimirTicket", "on"}, {"CBusqueda", nombre}}, "BtnBuscar")
+            b.Publicar(New Dictionary(Of String, String) From {{"chkImprimirTicket", "on"}, {"CMonto", "150"}, {"CDescripcion", "Venta Ticket"},
+                       {"CFecha", Date.Now.ToString("dd/MM/yyyy")}, {"CHora", "0930"}}, "BtnAceptar")
+            Assert.StartsWith("Error Venta Manual, Folio ocupado", b.Texto("LInfo"))
+            Assert.Null(S.Valor("Select NumMov From TMovs Where CodAut=@p0", folio))
+            Assert.Contains(pedidas, Function(p) p.Contains("/actualizar_folio_CR.aspx?"))
+            Assert.DoesNotContain(pedidas, Function(p) p.Contains("/imprimir_ticket_CR.aspx?"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SinConexionConLaEstacionNoSePuedeAceptar()
         Dim pedidas As New List(Of String)
         Using l = Estacion("OK", pedidas, verificar:="Fuera de linea")
