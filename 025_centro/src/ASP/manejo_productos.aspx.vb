@@ -832,7 +832,7 @@ Namespace Global.ASP
                 ' flag. Codes not listed here are ignored. A duplicate row only sets the same flag
                 ' again. The flag names do not follow the codes, so check this table before
                 ' reusing a flag below.
-                Select Case rs("opcion").value
+                Select Case If(IsDBNull(rs("opcion").value), 0, rs("opcion").value)
                     Case 11
                         Opcion2 = True
                     Case 12
