@@ -326,6 +326,7 @@ Public Class factura_credito
         Dim MontoIVA As Double
         Dim StrConexion As String
         Dim Campo As String
+        Dim TablaMovs As String = "TMovsEmpresa" & Session.SessionID
 
         Session("NumMovFacturar") = ""
 
@@ -384,8 +385,8 @@ Public Class factura_credito
             End If
         Next
 
-        StrQuery = "if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[TMovsEmpresa]') and OBJECTPROPERTY(id, N'IsUserTable') = 1) drop table [dbo].[TMovsEmpresa] " _
-                    & "Select * into dbo.TMovsEmpresa From TMovs Where NumEmpresa = @NumEmpresa and NumFactura = 0"
+        StrQuery = "if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[" & TablaMovs & "]') and OBJECTPROPERTY(id, N'IsUserTable') = 1) drop table [dbo].[" & TablaMovs & "] " _
+                    & "Select * into dbo." & TablaMovs & " From TMovs Where NumEmpresa = @NumEmpresa and NumFactura = 0"
 
         Try
             Comando.CommandText = StrQuery
@@ -399,10 +400,10 @@ Public Class factura_credito
             Try
                 Me.LinkReporte.NavigateUrl = Me.LinkReporte.NavigateUrl & "&CargosAbonos=1"
                 StrQuery = "Set DateFormat dmy Select Volumen=' ', IEPS = 0.00000, TotalIVA = 0.00000, TotalIEPS = 0.00000, Descripcion='Cargos', Precio=' ', PrecioDesglosado=' ', " _
-                            & "Importe=(isnull((  Select Sum(Monto) From TMovsEmpresa WHERE TipoMov = 1 AND NumEmpresa = @NumEmpresa AND NumFactura = 0 And FechaFact Between @FechaInicial AND @FechaFinal),0)" _
-                                    & " -isnull((   Select Sum(Monto) From TMovsEmpresa WHERE TipoMov = 0 AND NumEmpresa = @NumEmpresa AND NumFactura = 0 AND FechaFact Between @FechaInicial AND @FechaFinal),0)), " _
-                             & "ImporteDesglosado=(isnull((  Select Sum(Monto) From TMovsEmpresa WHERE TipoMov = 1 AND NumEmpresa = @NumEmpresa AND NumFactura = 0 And FechaFact Between @FechaInicial AND @FechaFinal),0)" _
-                                    & " -isnull((   Select Sum(Monto) From TMovsEmpresa WHERE TipoMov = 0 AND NumEmpresa = @NumEmpresa AND NumFactura = 0 AND FechaFact Between @FechaInicial AND @FechaFinal),0))/1." & CIVA.Text _
+                            & "Importe=(isnull((  Select Sum(Monto) From " & TablaMovs & " WHERE TipoMov = 1 AND NumEmpresa = @NumEmpresa AND NumFactura = 0 And FechaFact Between @FechaInicial AND @FechaFinal),0)" _
+                                    & " -isnull((   Select Sum(Monto) From " & TablaMovs & " WHERE TipoMov = 0 AND NumEmpresa = @NumEmpresa AND NumFactura = 0 AND FechaFact Between @FechaInicial AND @FechaFinal),0)), " _
+                             & "ImporteDesglosado=(isnull((  Select Sum(Monto) From " & TablaMovs & " WHERE TipoMov = 1 AND NumEmpresa = @NumEmpresa AND NumFactura = 0 And FechaFact Between @FechaInicial AND @FechaFinal),0)" _
+                                    & " -isnull((   Select Sum(Monto) From " & TablaMovs & " WHERE TipoMov = 0 AND NumEmpresa = @NumEmpresa AND NumFactura = 0 AND FechaFact Between @FechaInicial AND @FechaFinal),0))/1." & CIVA.Text _
                              & " into #Temporal " _
                              & "Select * From #Temporal Where ImporteDesglosado <> 0"
                 Comando.CommandText = StrQuery
@@ -435,7 +436,7 @@ Public Class factura_credito
                        & "ImporteDesglosado = " & strImporteFC & ", TotalIEPS = SUM(TMovsEmpresa.Volumen) * TMovsEmpresa.IEPS, " _
                        & "TotalIVA  = dbo.MontoIVA(Sum(TMovsEmpresa.Monto), SUM(TMovsEmpresa.Volumen), TMovsEmpresa.IEPS, @FechaEmision)  " _
                        & "into #FC  " _
-                       & "FROM TMovsEmpresa INNER JOIN TProductos ON TMovsEmpresa.Producto = TProductos.Producto WHERE 	" _
+                       & "FROM " & TablaMovs & " TMovsEmpresa INNER JOIN TProductos ON TMovsEmpresa.Producto = TProductos.Producto WHERE 	" _
                            & "TMovsEmpresa.TipoMov = 3 AND TMovsEmpresa.NumEmpresa = @NumEmpresa" _
                            & " AND TMovsEmpresa.NumFactura = 0 AND TProductos.Producto > 0 AND TProductos.Producto in (" & ProductosSql.Text & ")" _
                            & " AND TMovsEmpresa.NumDepto in (" & DeptosSql.Text & ") AND TMovsEmpresa.NumEs in (" & EstacionesSQL.Text & ")" _
@@ -471,7 +472,7 @@ Public Class factura_credito
 
         Try
             StrQuery = "Set DateFormat dmy " _
-                       & "Select Count(*) as Cuantos From TMovsEmpresa " _
+                       & "Select Count(*) as Cuantos From " & TablaMovs & " " _
                            & "WHERE TipoMov in (" & Campo & ") AND NumEmpresa = @NumEmpresa" _
                            & " AND NumFactura = 0 AND NumEs > 0 AND Producto in (0," & ProductosSql.Text & ")" _
                            & " AND NumDepto in (0," & DeptosSql.Text & ") AND NumEs in (0," & EstacionesSQL.Text & ")" _
@@ -482,7 +483,7 @@ Public Class factura_credito
             Desde = LeerDatos("Cuantos")
             LeerDatos.Close()
 
-            StrQuery = "Set DateFormat dmy Select NumMov From TMovsEmpresa " _
+            StrQuery = "Set DateFormat dmy Select NumMov From " & TablaMovs & " " _
                            & "Where TipoMov in (" & Campo & ") AND NumEmpresa = @NumEmpresa" _
                            & " AND NumFactura = 0 AND NumEs > 0 AND Producto in (0," & ProductosSql.Text & ")" _
                            & " AND NumDepto in (0," & DeptosSql.Text & ") AND NumEs in (0," & EstacionesSQL.Text & ")" _
@@ -496,6 +497,8 @@ Public Class factura_credito
                 Session("NumMovFacturar") = Session("NumMovFacturar") + LeerDatos("NumMov").ToString
             End While
             LeerDatos.Close()
+            Comando.CommandText = "drop table [dbo].[" & TablaMovs & "]"
+            Comando.ExecuteNonQuery()
         Catch
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, StrQuery))
         End Try

@@ -285,6 +285,7 @@ Partial Class factura_credito1
         Dim Conexion As SqlClient.SqlConnection
         Dim i, j As Integer
         Dim Total As Double
+        Dim TablaMovs As String = "TMovsEmpresa" & Session.SessionID
 
         Session("NumMovFacturar") = ""
 
@@ -347,8 +348,8 @@ Partial Class factura_credito1
 
         Try
             'Crear la Tabla Temporal
-            Sql = "if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[TMovsEmpresa]') and OBJECTPROPERTY(id, N'IsUserTable') = 1) drop table [dbo].[TMovsEmpresa] " + _
-                    "Select * into dbo.TMovsEmpresa From TMovs Where NumEmpresa = @NumEmpresa and NumFactura = 0"
+            Sql = "if exists (select * from dbo.sysobjects where id = object_id(N'[dbo].[" + TablaMovs + "]') and OBJECTPROPERTY(id, N'IsUserTable') = 1) drop table [dbo].[" + TablaMovs + "] " + _
+                    "Select * into dbo." + TablaMovs + " From TMovs Where NumEmpresa = @NumEmpresa and NumFactura = 0"
             Comando.CommandText = Sql
             Comando.ExecuteNonQuery()
         Catch
@@ -366,15 +367,15 @@ Partial Class factura_credito1
                 Comando.Parameters.AddWithValue("@DivisorIVA", 1D + Decimal.Parse(Me.CIVA.Text, System.Globalization.CultureInfo.InvariantCulture) / 100D)
                 Sql = "Set DateFormat dmy " + _
                     "Select Volumen=' ', IEPS = 0.00000, TotalIVA = 0.00000, TotalIEPS = 0.00000, Descripcion='Cargos', Precio=' ', PrecioDesglosado=' ', " + _
-                    "Importe=(isnull((  Select Sum(Monto) From TMovsEmpresa " + _
+                    "Importe=(isnull((  Select Sum(Monto) From " + TablaMovs + " " + _
                     "WHERE TipoMov = 1 " + _
                     "AND NumEmpresa = @NumEmpresa AND NumFactura = 0 And NumEs > 0 AND FechaFact Between @FechaInicial AND @FechaFinal),0) -isnull(" + _
-                    "(   Select Sum(Monto) From TMovsEmpresa " + _
+                    "(   Select Sum(Monto) From " + TablaMovs + " " + _
                     "WHERE TipoMov = 0 " + _
                     "AND NumEmpresa = @NumEmpresa AND NumFactura = 0 AND NumEs > 0 AND FechaFact Between @FechaInicial AND @FechaFinal),0)), " + _
-                    "ImporteDesglosado=(isnull((  Select Sum(Monto) From TMovsEmpresa " + _
+                    "ImporteDesglosado=(isnull((  Select Sum(Monto) From " + TablaMovs + " " + _
                     "WHERE TipoMov = 1 AND NumEmpresa = @NumEmpresa AND NumFactura = 0 And NumEs > 0 AND FechaFact Between @FechaInicial AND @FechaFinal),0) -isnull(" + _
-                    "(   Select Sum(Monto) From TMovsEmpresa " + _
+                    "(   Select Sum(Monto) From " + TablaMovs + " " + _
                     "WHERE TipoMov = 0 AND NumEmpresa = @NumEmpresa AND NumFactura = 0 AND NumEs > 0 AND FechaFact Between @FechaInicial AND @FechaFinal),0))/@DivisorIVA into #Temporal " + _
                     "Select * From #Temporal Where ImporteDesglosado <> 0"
                 Comando.CommandText = Sql
@@ -401,7 +402,7 @@ Partial Class factura_credito1
                 "TotalIEPS = SUM(TMovsEmpresa.Volumen) * TMovsEmpresa.IEPS, " + _
                 "TotalIVA  = dbo.MontoIVA1(Sum(TMovsEmpresa.Monto), SUM(TMovsEmpresa.Volumen), TMovsEmpresa.IEPS, @IVA) " + _
             " into #FC " + _
-                " FROM TMovsEmpresa INNER JOIN TProductos ON TMovsEmpresa.Producto = TProductos.Producto WHERE 	TMovsEmpresa.TipoMov = 3 AND TMovsEmpresa.NumEmpresa = @NumEmpresa AND TMovsEmpresa.NumFactura = 0 AND TProductos.Producto > 0 AND TProductos.Producto in (" & ListaProductos & ") AND TMovsEmpresa.NumDepto in (" & ListaDeptos & ") AND TMovsEmpresa.NumEs in (" & ListaEstaciones & ") AND TMovsEmpresa.NumEs > 0 AND TMovsEmpresa.FechaFact Between @FechaInicial AND @FechaFinal GROUP BY TProductos.Producto, TMovsEmpresa.Precio, TMovsEmpresa.IEPS, TProductos.Descripcion Order By TProductos.Descripcion "
+                " FROM " + TablaMovs + " TMovsEmpresa INNER JOIN TProductos ON TMovsEmpresa.Producto = TProductos.Producto WHERE 	TMovsEmpresa.TipoMov = 3 AND TMovsEmpresa.NumEmpresa = @NumEmpresa AND TMovsEmpresa.NumFactura = 0 AND TProductos.Producto > 0 AND TProductos.Producto in (" & ListaProductos & ") AND TMovsEmpresa.NumDepto in (" & ListaDeptos & ") AND TMovsEmpresa.NumEs in (" & ListaEstaciones & ") AND TMovsEmpresa.NumEs > 0 AND TMovsEmpresa.FechaFact Between @FechaInicial AND @FechaFinal GROUP BY TProductos.Producto, TMovsEmpresa.Precio, TMovsEmpresa.IEPS, TProductos.Descripcion Order By TProductos.Descripcion "
 
             Sql = Sql + "SELECT 	Descripcion, Precio, IEPS, TotalIEPS = Sum(TotalIEPS), TotalIVA = Sum(TotalIVA), PrecioDesglosado, " + _
                 "Volumen = SUM(Volumen), " + _
@@ -444,7 +445,7 @@ Partial Class factura_credito1
 
         Try
             Sql = "Set DateFormat dmy " + _
-                "Select Count(*) as Cuantos From TMovsEmpresa " + _
+                "Select Count(*) as Cuantos From " + TablaMovs + " " + _
                 "WHERE TipoMov in (" + TipoMovs + ") " + _
                 "AND NumEmpresa = @NumEmpresa AND NumFactura = 0 AND NumEs > 0 AND Producto in (0," & ListaProductos & ") AND NumDepto in (0," & ListaDeptos & ") AND NumEs in (0," & ListaEstaciones & ") AND FechaFact Between @FechaInicial AND @FechaFinal"
             Comando.CommandText = Sql
@@ -454,7 +455,7 @@ Partial Class factura_credito1
             Reader.Close()
 
             Sql = "Set DateFormat dmy " + _
-                "Select NumMov From TMovsEmpresa " + _
+                "Select NumMov From " + TablaMovs + " " + _
                 "Where TipoMov in (" + TipoMovs + ") " + _
                 "AND NumEmpresa = @NumEmpresa AND NumFactura = 0 AND NumEs > 0 AND Producto in (0," & ListaProductos & ") AND NumDepto in (0," & ListaDeptos & ") AND NumEs in (0," & ListaEstaciones & ") AND FechaFact Between @FechaInicial AND @FechaFinal"
 
@@ -467,6 +468,8 @@ Partial Class factura_credito1
                 Session("NumMovFacturar") = Session("NumMovFacturar") + Reader.Item("NumMov").ToString
             End While
             Reader.Close()
+            Comando.CommandText = "drop table [dbo].[" + TablaMovs + "]"
+            Comando.ExecuteNonQuery()
 
         Catch
             Conexion.Close()

@@ -137,6 +137,29 @@ Public Class FacturaCreditoTests
         Assert.Equal("0|10", Valor("Select NumFactura From TMovs Where NumMov = @p0", norte) & "|" & Valor("Select NumFactura From TMovs Where NumMov = @p0", deSur))
     End Sub
 
+    ' Two users preview at once, each his own company: each sees his company's sales every time.
+    <Fact>
+    Public Sub CreditoDosUsuariosALaVezVenCadaUnoSuEmpresa()
+        Dim montos = {300D, 500D}
+        Dim navegadores(1) As Navegador
+        For k = 0 To 1
+            Dim clave = S.NuevoId(), num = Empresa(clave)
+            Mov(num, 3, montos(k), 60, 10)
+            navegadores(k) = Credito(clave, num)
+        Next
+        Dim totales = {0, 1}.Select(Function(k) Task.Run(Function()
+                                                              Dim b = navegadores(k), forma = b.Html, vistos As New List(Of String)
+                                                              For ronda = 1 To 20
+                                                                  b.Html = forma
+                                                                  b.Publicar(Nothing, "BtnAceptar")
+                                                                  vistos.Add(If(b.Redireccion, b.Texto("LTotal")))
+                                                              Next
+                                                              Return vistos
+                                                          End Function)).ToArray()
+        Assert.All(totales(0).Result, Sub(t) Assert.Equal("$300.00", t))
+        Assert.All(totales(1).Result, Sub(t) Assert.Equal("$500.00", t))
+    End Sub
+
     <Fact>
     Public Sub CreditoConCargosYAbonos()
         Dim clave = S.NuevoId()
