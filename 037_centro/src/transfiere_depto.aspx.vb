@@ -254,7 +254,7 @@ Public Class transfiere_depto
         End Try
 
         Try
-            sql = "Update TMovs set NumConductor = (Select NumConductor From TConductores Where SobreNombre = 'borrado.') Where NumConductor > 0 and NumEmpresa=@NumEmpresaOrigen and NumDepto=@NumDeptoOrigen"
+            sql = "Update TMovs set NumConductor = (Select NumConductor From TConductores Where SobreNombre = 'borrado.') Where NumConductor > 0 and NumEmpresa=@NumEmpresaOrigen and NumDepto=@NumDeptoOrigen and NumEmpresa<>(Select NumEmpresa From TDeptos Where NumDepto=@NumDeptoOrigen)"
             command.CommandText = sql
             command.Parameters.Clear()
             command.Parameters.AddWithValue("@NumEmpresaOrigen", EmpresaOrigen.SelectedItem.Value)
@@ -266,7 +266,7 @@ Public Class transfiere_depto
         End Try
 
         Try
-            sql = "Update TMovs set NumVehiculo = (Select NumVehiculo From TVehiculos Where Placas = 'borrado.') Where NumVehiculo > 0 and NumEmpresa=@NumEmpresaOrigen and NumDepto=@NumDeptoOrigen"
+            sql = "Update TMovs set NumVehiculo = (Select NumVehiculo From TVehiculos Where Placas = 'borrado.') Where NumVehiculo > 0 and NumEmpresa=@NumEmpresaOrigen and NumDepto=@NumDeptoOrigen and NumEmpresa<>(Select NumEmpresa From TDeptos Where NumDepto=@NumDeptoOrigen)"
             command.CommandText = sql
             command.Parameters.Clear()
             command.Parameters.AddWithValue("@NumEmpresaOrigen", EmpresaOrigen.SelectedItem.Value)
@@ -278,7 +278,7 @@ Public Class transfiere_depto
         End Try
 
         Try
-            sql = "Declare @NumDepto int Select top 1 @NumDepto = NumDepto From TDeptos Where NumEmpresa = @NumEmpresaOrigen If @NumDepto is null Begin Insert Into TDeptos (Descripcion, NumEmpresa) Values ('General', @NumEmpresaOrigen) Set @NumDepto = @@IDENTITY End Update TMovs set NumDepto = @NumDepto Where NumEmpresa=@NumEmpresaOrigen and NumDepto=@NumDeptoOrigen"
+            sql = "Declare @NumDepto int Select top 1 @NumDepto = NumDepto From TDeptos Where NumEmpresa = @NumEmpresaOrigen If @NumDepto is null Begin Insert Into TDeptos (Descripcion, NumEmpresa) Values ('General', @NumEmpresaOrigen) Set @NumDepto = @@IDENTITY End Update TMovs set NumDepto = @NumDepto Where NumEmpresa=@NumEmpresaOrigen and NumDepto=@NumDeptoOrigen and NumEmpresa<>(Select NumEmpresa From TDeptos Where NumDepto=@NumDeptoOrigen)"
             command.CommandText = sql
             command.Parameters.Clear()
             command.Parameters.AddWithValue("@NumEmpresaOrigen", EmpresaOrigen.SelectedItem.Value)

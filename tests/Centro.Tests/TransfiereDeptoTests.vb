@@ -128,6 +128,22 @@ Public Class TransfiereDeptoTests
         Assert.Equal(1, Cuenta("Select Count(*) From TMovs Where NumMov = @p0 and NumEmpresa = @p1 and NumDepto = @p2 and NumVehiculo = 0", mov, origen, general))
     End Sub
 
+    ' The same company as origin and destination: the movements keep their driver, vehicle and department.
+    <Fact>
+    Public Sub AceptarALaMismaEmpresaDejaLosMovimientos()
+        Dim empresa = NuevaEmpresa("MISMA " & S.NuevoId())
+        Dim otro = NuevoDepto(empresa, "ANTES"), depto = NuevoDepto(empresa, "REPARTO")
+        Dim conductor = NuevoConductor(empresa, depto, "ROSA"), vehiculo = NuevoVehiculo(empresa, depto, "VAN")
+        Dim mov = NuevoMov(empresa, depto, conductor, vehiculo)
+        Dim b = Entrar()
+        Elegir(b, empresa, depto)
+        b.Publicar(New Dictionary(Of String, String) From {{"EmpresaDestino", empresa.ToString()}}, "BtnAceptar")
+        Assert.Equal("/centro/selvoto.asp?mensaje=1", b.Redireccion)
+        Assert.Equal(empresa, Cuenta("Select NumEmpresa From TDeptos Where NumDepto = @p0", depto))
+        Assert.Equal(1, Cuenta("Select Count(*) From TMovs Where NumMov = @p0 and NumEmpresa = @p1 and NumDepto = @p2 and NumConductor = @p3 and NumVehiculo = @p4",
+                               mov, empresa, depto, conductor, vehiculo))
+    End Sub
+
     <Fact>
     Public Sub SinLaOpcion95NoEntra()
         Dim b = New Navegador(S).Entrar(S.NuevoId("81"), S.NuevoUsuario(91))
