@@ -448,6 +448,7 @@ Public Class vehiculos_modifica_vehiculos2
         Dim Conexion As SqlConnection
         Dim ConexionBD As String = Application("Conexion")
         Dim sql As String = ""
+        Dim Donde As String = ""
 
         Try
             Conexion = New SqlConnection(ConexionBD)
@@ -502,11 +503,6 @@ Public Class vehiculos_modifica_vehiculos2
                 objCommand.Parameters.AddWithValue("@HorasAut", Session("HorasAut").ToString())
             End If
 
-            If Session("ProductosAut") <> "-1" Then
-                sql = sql & ", SecDespacho = @SecDespProductos"
-                objCommand.Parameters.AddWithValue("@SecDespProductos", Session("SecDespVehi").ToString())
-            End If
-
             If Session("Opciones") <> "-1" Then
                 sql = sql & ", Opciones = @Opciones"
                 objCommand.Parameters.AddWithValue("@Opciones", Session("Opciones").ToString())
@@ -520,15 +516,21 @@ Public Class vehiculos_modifica_vehiculos2
             Select Case ChkDeptos.SelectedItem.Value
 
                 Case 1
-                    sql = sql & " Where NumEmpresa = @NumEmpresa"
+                    Donde = " Where NumEmpresa = @NumEmpresa"
                     objCommand.Parameters.AddWithValue("@NumEmpresa", Request("NumEmpresa").ToString())
                 Case 2
-                    sql = sql & " Where NumEmpresa = @NumEmpresa" & " and  NumDepto in (" & AgregarParametrosLista(objCommand, "Depto", ListaDeptos) & ")"
+                    Donde = " Where NumEmpresa = @NumEmpresa" & " and  NumDepto in (" & AgregarParametrosLista(objCommand, "Depto", ListaDeptos) & ")"
                     objCommand.Parameters.AddWithValue("@NumEmpresa", Request("NumEmpresa").ToString())
                 Case 3
-                    sql = sql & " Where NumEmpresa = @NumEmpresa" & " and  NumVehiculo in (" & AgregarParametrosLista(objCommand, "Vehi", ListaVehiculos) & ")"
+                    Donde = " Where NumEmpresa = @NumEmpresa" & " and  NumVehiculo in (" & AgregarParametrosLista(objCommand, "Vehi", ListaVehiculos) & ")"
                     objCommand.Parameters.AddWithValue("@NumEmpresa", Request("NumEmpresa").ToString())
             End Select
+            sql = sql & Donde
+
+            If Session("ProductosAut") <> "-1" Then
+                sql = sql & " Delete TProductosAut Where TipoRegistro = 'v' and NumRegistro in (Select NumVehiculo From TVehiculos" & Donde & ")"
+                If Session("ProductosAut") <> "-2" Then sql = sql & " Insert Into TProductosAut Select 'v', NumVehiculo, Producto From TVehiculos, TProductos" & Donde & " and Producto in (" & AgregarParametrosLista(objCommand, "Prod", Session("ProductosAut")) & ")"
+            End If
 
             objCommand.CommandText = sql
             objCommand.ExecuteNonQuery()

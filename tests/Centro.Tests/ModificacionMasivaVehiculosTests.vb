@@ -102,6 +102,24 @@ Public Class ModificacionMasivaVehiculosTests
         Assert.Equal(10D, CargaMax(v2))
     End Sub
 
+    ' Authorised products chosen alone: the vehicle gets them in place of its own and keeps its dispatch sequence.
+    <Fact>
+    Public Sub AceptarGuardaLosProductosAutorizados()
+        Dim num = Empresa("PRODUCTOS")
+        Dim v = Vehiculo(num, Depto(num, "PIPAS"), "PR1")
+        Dim magna = S.Valor("Insert TProductos(Descripcion, Tipo) Values('MAGNA MASIVA', 0) Select @@IDENTITY")
+        Dim diesel = S.Valor("Insert TProductos(Descripcion, Tipo) Values('DIESEL MASIVA', 0) Select @@IDENTITY")
+        For Each autorizado In {({"e", num, magna}), ({"e", num, diesel}), ({"v", v, magna})}
+            S.Valor("Insert TProductosAut(TipoRegistro, NumRegistro, Producto) Values(@p0, @p1, @p2)", autorizado)
+        Next
+        S.Valor("Update TVehiculos Set SecDespacho = 3 Where NumVehiculo = @p0", v)
+        Dim b = Confirmacion(num, New Dictionary(Of String, String) From {{"CheckBox8", "on"}, {"ProductosAut", diesel.ToString()}})
+        b.Publicar(Nothing, "BtnAceptar")
+        Assert.Equal("/centro/vehiculos/listar_empresas_vehiculo.aspx?opcion=32&M=1", b.Redireccion)
+        Assert.Equal(CInt(diesel), CInt(S.Valor("Select Min(Producto) From TProductosAut Where TipoRegistro = 'v' and NumRegistro = @p0 Having Count(*) = 1", v)))
+        Assert.Equal(3, CInt(S.Valor("Select SecDespacho From TVehiculos Where NumVehiculo = @p0", v)))
+    End Sub
+
     <Fact>
     Public Sub SinLaOpcionNoSeEntra()
         Dim b = New Navegador(S).Entrar(S.NuevoId("81"), S.NuevoUsuario(91, 34))
