@@ -85,11 +85,6 @@ Public Class EstacionesServicioTests
         Dim b = Sesion(113)
         b.Abrir(Carpeta & "listar_estaciones.aspx?opcion=111")
         Assert.Equal("/centro/selvoto.asp?mensaje=1", b.Redireccion)
-    End Sub
-
-    <Fact>
-    Public Sub ListaConOtraOpcionSinPrivilegioVuelveAlMenu()
-        Dim b = Sesion(113)
         b.Abrir(Carpeta & "listar_estaciones.aspx?opcion=5")
         Assert.Equal("/centro/selvoto.asp?mensaje=1", b.Redireccion)
     End Sub

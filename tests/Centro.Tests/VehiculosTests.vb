@@ -203,18 +203,11 @@ Public Class VehiculosTests
     <Fact>
     Public Sub SinLaOpcionNoSeEntra()
         Dim b = Sesion(91, 34)
-        For Each pagina In {"listar_empresas_vehiculo.aspx?opcion=31", "listar_vehiculos.aspx?opcion=33&NumEmpresa=1",
+        For Each pagina In {"listar_empresas_vehiculo.aspx?opcion=31", "listar_empresas_vehiculo.aspx?opcion=5", "listar_vehiculos.aspx?opcion=33&NumEmpresa=1",
                             "listar_solo_vehiculos.aspx?opcion=5", "listar_alta_vehiculo.aspx", "modifica_vehiculos.aspx?NumEmpresa=1"}
             b.Abrir("vehiculos/" & pagina)
             Assert.Equal("/centro/selvoto.asp?mensaje=1", b.Redireccion)
         Next
-    End Sub
-
-    <Fact>
-    Public Sub ListaDeEmpresasConOtraOpcionSinPrivilegioVuelveAlMenu()
-        Dim b = Sesion(91, 34)
-        b.Abrir("vehiculos/listar_empresas_vehiculo.aspx?opcion=5")
-        Assert.Equal("/centro/selvoto.asp?mensaje=1", b.Redireccion)
     End Sub
 
     <Fact>
