@@ -1263,6 +1263,7 @@ SaltoAPU:
             SQLCmdSt.CommandText = CmdStr
             SQLCmdSt.ExecuteNonQuery()
         Catch ex As Exception
+            ConnectionSt.Close()
             CancelarFacturaElectronica = "1 " & CmdStr
             Exit Function
         End Try
@@ -1276,6 +1277,7 @@ SaltoAPU:
             Renglon = RSTemp.Item("ident")
             RSTemp.Close()
         Catch ex As Exception
+            ConnectionSt.Close()
             CancelarFacturaElectronica = "2"
             Exit Function
         End Try
@@ -1299,12 +1301,14 @@ SaltoAPU:
                 RSTemp.Close()
                 System.Threading.Thread.Sleep(500)
             Catch ex As Exception
+                ConnectionSt.Close()
                 CancelarFacturaElectronica = "1"
                 Exit Function
             End Try
         Loop
 
         '============================Fin de la transaccion
+        ConnectionSt.Close()
         CancelarFacturaElectronica = "unknokw"
 
     End Function
