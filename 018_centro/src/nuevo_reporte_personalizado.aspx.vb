@@ -215,17 +215,15 @@ Partial Public Class nuevo_reporte_personalizado
                 End Try
             End If
         Next
-        'Eliminando las columnas que no se dieron de alta
-        If dbcComando <> "" Then
-            Try
-                Query = "Delete TFormatosReportesColumnas Where NumFormatoReporte = " & Me.CNumFormatoReporte.Text & _
-                        " and NumColumnaReporte not in (" & dbcComando & ") and Reporteada = 1 "
-                comando.CommandText = Query
-                comando.ExecuteNonQuery()
-            Catch
-                Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Query))
-            End Try
-        End If
+        'Eliminando las columnas que no se dieron de alta (todas las reportadas si no se conservó ninguna)
+        Try
+            Query = "Delete TFormatosReportesColumnas Where NumFormatoReporte = " & Me.CNumFormatoReporte.Text & _
+                    IIf(dbcComando <> "", " and NumColumnaReporte not in (" & dbcComando & ")", "") & " and Reporteada = 1 "
+            comando.CommandText = Query
+            comando.ExecuteNonQuery()
+        Catch
+            Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&error=" & Codificar.QuitarCambioDeLinea(Err.Description, Query))
+        End Try
         ' The inserts run after the delete. New rows get ids that are not in the kept list, so
         ' running the delete afterwards would remove them.
         If Insert <> "" Then
