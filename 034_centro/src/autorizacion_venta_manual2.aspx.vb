@@ -193,11 +193,16 @@ Public Class autorizacion_venta_manual2
 
             ' Cell indexes follow the grid's column order. Cell 7 is not passed, so reordering
             ' columns changes what the next page receives.
-            Response.Redirect("/centro/jalvero/operacion/ventascombustibles/autorizacion_venta_manual3.aspx?NumVentaPorAutorizar=" & e.Item.Cells(0).Text & "&NumEs=" & e.Item.Cells(1).Text & "&RazonSocial=" & e.Item.Cells(2).Text & "&Conductor=" & e.Item.Cells(3).Text & "&Vehiculo=" & e.Item.Cells(4).Text & "&NumPosCarga=" & e.Item.Cells(5).Text & "&SecDespachoD=" & e.Item.Cells(6).Text & "&SecDespacho=" & e.Item.Cells(8).Text & "&Producto=" & e.Item.Cells(9).Text & "&Precio=" & e.Item.Cells(10).Text)
+            Response.Redirect("/centro/jalvero/operacion/ventascombustibles/autorizacion_venta_manual3.aspx?NumVentaPorAutorizar=" & Valor(e.Item.Cells(0)) & "&NumEs=" & Valor(e.Item.Cells(1)) & "&RazonSocial=" & Valor(e.Item.Cells(2)) & "&Conductor=" & Valor(e.Item.Cells(3)) & "&Vehiculo=" & Valor(e.Item.Cells(4)) & "&NumPosCarga=" & Valor(e.Item.Cells(5)) & "&SecDespachoD=" & Valor(e.Item.Cells(6)) & "&SecDespacho=" & Valor(e.Item.Cells(8)) & "&Producto=" & Valor(e.Item.Cells(9)) & "&Precio=" & Valor(e.Item.Cells(10)))
 
         End If
 
     End Sub
+
+    ' A cell's text as a query string value; the grid shows an empty value as "&nbsp;".
+    Private Function Valor(ByVal Celda As System.Web.UI.WebControls.TableCell) As String
+        Return Server.UrlEncode(IIf(Celda.Text = "&nbsp;", "", Celda.Text))
+    End Function
 
     Private Sub BtnNuevaVenta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnNuevaVenta.Click
         ' With no query string, the authorization page starts a new sale.

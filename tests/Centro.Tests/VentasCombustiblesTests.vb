@@ -50,6 +50,13 @@ Public Class VentasCombustiblesTests
         Assert.Equal("/centro/jalvero/operacion/ventascombustibles/autorizacion_venta_manual3.aspx?NumVentaPorAutorizar=" & num &
                      "&NumEs=7&RazonSocial=AUTORIZAR UNO&Conductor=JUAN&Vehiculo=ABC-1&NumPosCarga=3&SecDespachoD=CONDUCTOR&SecDespacho=1&Producto=1&Precio=" & precio.ToString("0.0000"),
                      WebUtility.UrlDecode(b.Redireccion))
+        ' A name with "&" and "#" and an empty vehicle reach the next page as they are.
+        Dim otra = NuevaVenta("PEREZ & HIJOS #2", 7)
+        S.Valor("Update TVentasPorAutorizar Set Vehiculo = NULL Where NumVentaPorAutorizar = @p0", otra)
+        b.Abrir(Carpeta & "autorizacion_venta_manual2.aspx")
+        b.Publicar(Nothing, Fila(b, otra), evento:=True)
+        Dim q = System.Web.HttpUtility.ParseQueryString(b.Redireccion.Substring(b.Redireccion.IndexOf("?"c)))
+        Assert.Equal({"PEREZ & HIJOS #2", "JUAN", "", "1"}, {q("RazonSocial"), q("Conductor"), q("Vehiculo"), q("Producto")})
     End Sub
 
     <Fact>
