@@ -178,8 +178,9 @@ Partial Class facturacion_estacion_remoto
         Next
 
         Try
+            cm.Parameters.AddWithValue("@DivisorIVA", 1D + Decimal.Parse(CIVA.Text, System.Globalization.CultureInfo.InvariantCulture) / 100D)
             strSQL = "Set DateFormat dmy " & _
-                "SELECT " & vbTab & " Volumen = SUM(TMovs.Volumen), Descripcion = TProductos.Descripcion, Precio = Round(TMovs.Precio,2), PrecioDesglosado = Round(TMovs.Precio,2) /1." & SqlDigitos(CIVA.Text) & ", Importe = SUM(TMovs.Monto),ImporteDesglosado = SUM(TMovs.Monto)/1." & SqlDigitos(CIVA.Text) & " " & _
+                "SELECT " & vbTab & " Volumen = SUM(TMovs.Volumen), Descripcion = TProductos.Descripcion, Precio = Round(TMovs.Precio,2), PrecioDesglosado = Round(TMovs.Precio,2) /@DivisorIVA, Importe = SUM(TMovs.Monto),ImporteDesglosado = SUM(TMovs.Monto)/@DivisorIVA " & _
                 "into #FC " & _
                 " FROM TMovs INNER JOIN TProductos ON TMovs.Producto = TProductos.Producto " & _
                 "WHERE " & vbTab & "TMovs.TipoMov = 3 AND " & _

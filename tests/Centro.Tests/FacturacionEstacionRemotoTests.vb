@@ -81,6 +81,19 @@ Public Class FacturacionEstacionRemotoTests
         b.Abrir(Net.WebUtility.HtmlDecode(Regex.Match(b.Html, "id=""LinkReporte"" href=""([^""]*)""").Groups(1).Value).Replace(" ", "%20"))
         Assert.Equal("398", CDbl(b.Texto("LTVentas")).ToString())
         Assert.Contains("<td>" & e.M1 & "</td>", b.Html)
+
+        ' With an IVA of 8 the amounts without it are divided by 1.08.
+        Dim centro = S.Valor("Select Top 1 NumCentro From TCentrosSelvoto Where NumCentro > 0 Order By NumCentro")
+        Dim iva = S.Valor("Select IVA From TCentrosSelvoto Where NumCentro = @p0", centro)
+        S.Valor("Update TCentrosSelvoto Set IVA = 8 Where NumCentro = @p0", centro)
+        Try
+            b = Abrir(e.Es, e.Empresa)
+            b.Publicar(campos, "BtnAceptar")
+            Assert.Matches("<td>15\.00</td><td>MAGNA</td><td>[^<]*</td><td>348[.,]0*</td><td>\$322\.22</td>", b.Html)
+            Assert.Equal("$368.52", b.Texto("LSubtotal"))
+        Finally
+            S.Valor("Update TCentrosSelvoto Set IVA = @p0 Where NumCentro = @p1", iva, centro)
+        End Try
     End Sub
 
     <Fact>
