@@ -81,12 +81,14 @@ Partial Class factura_deposito
         Select Case validacion_permisos
             Case 0
                 'Hubo bronca al validar el permiso
+                conexion.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
             Case -1
                 'Error: el usuario no tiene permisos a esta opcion
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Factura Deposito"
                 Session("mensaje3") = "Opcion: Facturacion Total"
+                conexion.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
             Case 1
                 'El usuario tiene permiso y esta ok
@@ -97,6 +99,7 @@ Partial Class factura_deposito
                 Session("mensaje1") = "Usuario Suspendido"
                 Session("mensaje2") = "Pongase en Contacto con"
                 Session("mensaje3") = "el Administrador del Sistema"
+                conexion.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
         End Select
 
@@ -125,6 +128,7 @@ Partial Class factura_deposito
             reader.Close()
         Catch
             Session("Regresar") = "/centro/facturacion/factura_deposito/factura_deposito.aspx?opcion=2&NumEmpresa=" & Request("NumEmpresa")
+            conexion.Close()
             Response.Redirect("/centro/facturacion/selecciona_serie.aspx")
         End Try
 
@@ -144,6 +148,7 @@ Partial Class factura_deposito
             reader.Close()
 
         Catch
+            conexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=407&error=" + Err.Description + "&sql=" + cadSQL)
         End Try
 
@@ -186,6 +191,7 @@ Partial Class factura_deposito
                 CTipoPago.DataBind()
 
             Catch
+                conexion.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=68&error=" + Err.Description + "&sql=" + cadSQL)
             End Try
 
@@ -205,6 +211,7 @@ Partial Class factura_deposito
                 CProducto.DataBind()
 
             Catch
+                conexion.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=-1" + _
                     "&error=" + Codificar.QuitarCambioDeLinea(Err.Description, cadSQL))
             End Try
@@ -249,6 +256,7 @@ Partial Class factura_deposito
                 CambioTipoPago()
 
             Catch
+                conexion.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=160&ref=" + CNumEmpresa.Text + "&error=" + Err.Description + "&sql=" + cadSQL)
             Finally
                 reader.Close()
