@@ -255,6 +255,7 @@ Partial Public Class estacionservicio
             cmd.ExecuteNonQuery()
         Catch
             trans.Rollback()
+            conn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=251&ref=&error=" + Err.Description + "&sql=" + sql)
         End Try
 
