@@ -295,6 +295,7 @@ Public Class modifica_vehiculo_remoto
             NumDepto = Dr.Item("NumDepto")
             Dr.Close()
         Catch
+            Cn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=161&ref2=No se Encontro el Departamento del Vehiculo&error=" + Err.Description() + "&sql=" + Sql)
         End Try
 
@@ -309,6 +310,7 @@ Public Class modifica_vehiculo_remoto
                     Comando.ExecuteNonQuery()
                 Catch
                     T.Rollback()
+                    Cn.Close()
                     Response.Redirect(Application("PaginaError") + "?back=-1&err=400&ref=Movimientos del Vehiculo no Actualizados, por cambio de Departamento&error=" + Err.Description() + "&sql=" + Sql)
                 End Try
             End If
@@ -356,6 +358,7 @@ Public Class modifica_vehiculo_remoto
                 Comando.ExecuteNonQuery()
             Catch
                 T.Rollback()
+                Cn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=241&ref=" + CNumVehiculo.Text() + "&error=" + Err.Description() + "&sql=" + Sql)
             End Try
 
@@ -385,6 +388,7 @@ Public Class modifica_vehiculo_remoto
                             Comando.ExecuteNonQuery()
                         Catch
                             T.Rollback()
+                            Cn.Close()
                             Response.Redirect(Application("PaginaError") + "?back=-1&err=119&ref=" + ProdA.GetValue(i).ToString() + "&error=" + Err.Description() + "&sql=" + Sql)
                         End Try
                     End If
@@ -401,6 +405,7 @@ Public Class modifica_vehiculo_remoto
                     Comando.ExecuteNonQuery()
                 Catch
                     T.Rollback()
+                    Cn.Close()
                     Response.Redirect(Application("PaginaError") + "?back=-1&err=207&ref=1&ref2=" + CNumVehiculo.Text() + "&error=" + Err.Description() + "&sql=" + Sql)
                 End Try
             Else
@@ -409,6 +414,7 @@ Public Class modifica_vehiculo_remoto
                     Comando.ExecuteNonQuery()
                 Catch
                     T.Rollback()
+                    Cn.Close()
                     Response.Redirect(Application("PaginaError") + "?back=-1&err=207&ref=" + strProducto.ToString() + "&ref2=" + CNumVehiculo.Text + "&error=" + Err.Description() + "&sql=" + Sql)
                 End Try
             End If
@@ -432,6 +438,7 @@ Public Class modifica_vehiculo_remoto
                 MasBitacora = Replace(Dr.Item("MasBitacora"), " ", "")
             Catch
                 T.Rollback()
+                Cn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, Sql))
             Finally
                 Dr.Close()
@@ -445,6 +452,7 @@ Public Class modifica_vehiculo_remoto
                 Comando.ExecuteNonQuery()
             Catch
                 T.Rollback()
+                Cn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=118&ref=Modificar Vehiculo: " + CDescripcion.Text + "&error=" + Err.Description.ToString() + "&sql=" + Sql)
             End Try
 
