@@ -399,11 +399,12 @@ Public Class factura_credito
             'Abonos y Descargos
             Try
                 Me.LinkReporte.NavigateUrl = Me.LinkReporte.NavigateUrl & "&CargosAbonos=1"
+                Comando.Parameters.AddWithValue("@DivisorIVA", 1D + Decimal.Parse(CIVA.Text, System.Globalization.CultureInfo.InvariantCulture) / 100D)
                 StrQuery = "Set DateFormat dmy Select Volumen=' ', IEPS = 0.00000, TotalIVA = 0.00000, TotalIEPS = 0.00000, Descripcion='Cargos', Precio=' ', PrecioDesglosado=' ', " _
                             & "Importe=(isnull((  Select Sum(Monto) From " & TablaMovs & " WHERE TipoMov = 1 AND NumEmpresa = @NumEmpresa AND NumFactura = 0 And FechaFact Between @FechaInicial AND @FechaFinal),0)" _
                                     & " -isnull((   Select Sum(Monto) From " & TablaMovs & " WHERE TipoMov = 0 AND NumEmpresa = @NumEmpresa AND NumFactura = 0 AND FechaFact Between @FechaInicial AND @FechaFinal),0)), " _
                              & "ImporteDesglosado=(isnull((  Select Sum(Monto) From " & TablaMovs & " WHERE TipoMov = 1 AND NumEmpresa = @NumEmpresa AND NumFactura = 0 And FechaFact Between @FechaInicial AND @FechaFinal),0)" _
-                                    & " -isnull((   Select Sum(Monto) From " & TablaMovs & " WHERE TipoMov = 0 AND NumEmpresa = @NumEmpresa AND NumFactura = 0 AND FechaFact Between @FechaInicial AND @FechaFinal),0))/1." & CIVA.Text _
+                                    & " -isnull((   Select Sum(Monto) From " & TablaMovs & " WHERE TipoMov = 0 AND NumEmpresa = @NumEmpresa AND NumFactura = 0 AND FechaFact Between @FechaInicial AND @FechaFinal),0))/@DivisorIVA" _
                              & " into #Temporal " _
                              & "Select * From #Temporal Where ImporteDesglosado <> 0"
                 Comando.CommandText = StrQuery

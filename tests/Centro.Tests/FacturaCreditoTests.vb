@@ -160,16 +160,23 @@ Public Class FacturaCreditoTests
         Assert.All(totales(1).Result, Sub(t) Assert.Equal("$500.00", t))
     End Sub
 
+    ' Previewed with an IVA of 8: the charges without IVA are 30 / 1.08.
     <Fact>
     Public Sub CreditoConCargosYAbonos()
         Dim clave = S.NuevoId()
         Dim num = Empresa(clave)
         Mov(num, 3, 200, 60, 10)
         Dim cargo = Mov(num, 1, 50, 40), abono = Mov(num, 0, 20, 30)
-        Dim b = Credito(clave, num)
-        b.Publicar(Campos("ChkCargosAbonos", "on"), "ChkCargosAbonos", evento:=True)
-        b.Publicar(Nothing, "BtnAceptar")
-        Assert.Matches("<td>Cargos</td><td>\s*</td><td>30\.0000</td>", b.Html)
+        Dim iva = S.Valor("Select IVA From TCentrosSelvoto Where NumCentro = 1"), b As Navegador
+        S.Valor("Update TCentrosSelvoto Set IVA = 8 Where NumCentro = 1")
+        Try
+            b = Credito(clave, num)
+            b.Publicar(Campos("ChkCargosAbonos", "on"), "ChkCargosAbonos", evento:=True)
+            b.Publicar(Nothing, "BtnAceptar")
+        Finally
+            S.Valor("Update TCentrosSelvoto Set IVA = @p0 Where NumCentro = 1", iva)
+        End Try
+        Assert.Matches("<td>Cargos</td><td>\s*</td><td>30\.0000</td><td>\s*</td><td>27\.777778</td>", b.Html)
         Assert.Equal("$230.00", b.Texto("LTotal"))
         Assert.Contains("&amp;CargosAbonos=1&amp;", b.Html)
         b.Publicar(Nothing, "BtnRealizarFactura")
