@@ -292,6 +292,8 @@ Public Class alta_formato
                     Comando.Parameters.AddWithValue("@NumElementoFact", DatosElementosFact.Items(i).Cells(0).Text)
                     Comando.ExecuteNonQuery()
                 Catch
+                    Transaccion.Rollback()
+                    Conex.Close()
                     Response.Redirect(Application("PaginaError") & "?back=-1&err=-1" & "&error=" & Err.Description & "&sql=" & SqlCmd)
                 End Try
             End If

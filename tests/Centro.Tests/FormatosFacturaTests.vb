@@ -59,10 +59,16 @@ Public Class FormatosFacturaTests
         b.Abrir(Carpeta & "alta_formato.aspx")
         Dim nombre = "ALTA" & S.NuevoId()
         Dim f1 = Fila(b.Html, 1), f2 = Fila(b.Html, 2)
-        b.Publicar(New Dictionary(Of String, String) From {
+        Dim campos As New Dictionary(Of String, String) From {
             {"CFormatoFactura", nombre}, {"CTamanoFact", "10"}, {"CNumArtFact", "3"}, {"CInicio", ""}, {"CRenglonesTickets", "0"},
-            {f1 & "ChkAgregarElemento", "on"}, {f1 & "CRenglon", "1"}, {f1 & "CColumna", "0"}, {f1 & "CTamano", "20"}, {f1 & "CAlineacion", "2"},
-            {f2 & "CRenglon", "2"}, {f2 & "CColumna", "0"}, {f2 & "CTamano", "13"}}, "BtnAceptar")
+            {f1 & "ChkAgregarElemento", "on"}, {f1 & "CRenglon", ""}, {f1 & "CColumna", "0"}, {f1 & "CTamano", "20"}, {f1 & "CAlineacion", "2"},
+            {f2 & "CRenglon", "2"}, {f2 & "CColumna", "0"}, {f2 & "CTamano", "13"}}
+        ' A ticked element with no row goes to the error page and rolls the header back, holding nothing for the next save.
+        b.Publicar(campos, "BtnAceptar")
+        Assert.Contains("/centro/comunes/error.aspx?back=-1&err=-1&", b.Redireccion)
+        b.Abrir(Carpeta & "alta_formato.aspx")
+        campos(f1 & "CRenglon") = "1"
+        b.Publicar(campos, "BtnAceptar")
         Assert.Contains("/centro/facturacion/formatos/formatos.aspx?idenvalidar=", b.Redireccion)
         Dim num = S.Valor("Select NumFormatoFactura From TTFormatoFactura Where Descripcion = @p0 and NumCentro = 1 and NumArtFact = 3 and TamañoFact = 10", nombre)
         Assert.Equal(27, CInt(S.Valor("Select Inicio From TTFormatoFactura Where NumFormatoFactura = @p0", num)))
