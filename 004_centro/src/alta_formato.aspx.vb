@@ -135,6 +135,7 @@ Public Class alta_formato
             CNumCentro.Text = Registro("NumCentro")
             Registro.Close()
         Catch
+            Conex.Close()
             Response.Redirect("/centro/jalvero/configuracion/estaciontrabajo/alta_estacion_trabajo.aspx")
         End Try
         Conex.Close()

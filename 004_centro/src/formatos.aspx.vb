@@ -191,6 +191,7 @@ Public Class formatos
             Me.LRazonSocialCentro.Text = dtrElementos.Item("RazonSocial")
             dtrElementos.Close()
         Catch
+            cnnConexion.Close()
             Me.Response.Redirect("/centro/gasolinera/configuracion/estaciontrabajo/alta_estacion_trabajo.aspx")
         End Try
 
