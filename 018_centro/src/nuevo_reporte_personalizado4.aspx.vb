@@ -216,6 +216,7 @@ Partial Public Class nuevo_reporte_personalizado4
                 Cmd.Parameters.AddWithValue("@NumColumnaReporte", DatosColumnasChar.Items(i).Cells(0).Text)
                 Cmd.ExecuteNonQuery()
             Catch
+                Cn1.Close()
                 Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, cModificar))
             End Try
         Next
@@ -230,6 +231,7 @@ Partial Public Class nuevo_reporte_personalizado4
                 Cmd.Parameters.AddWithValue("@NumColumnaReporte", DatosColumnasFloat.Items(i).Cells(0).Text)
                 Cmd.ExecuteNonQuery()
             Catch
+                Cn1.Close()
                 Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, cModificar))
             End Try
         Next
@@ -244,6 +246,7 @@ Partial Public Class nuevo_reporte_personalizado4
                 Cmd.Parameters.AddWithValue("@NumColumnaReporte", DatosColumnasDateTime.Items(i).Cells(0).Text)
                 Cmd.ExecuteNonQuery()
             Catch
+                Cn1.Close()
                 Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, cModificar))
             End Try
         Next
