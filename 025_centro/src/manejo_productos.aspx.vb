@@ -228,6 +228,7 @@ Partial Public Class manejo_productos
             cmd.ExecuteNonQuery()
         Catch
             trans.Rollback()
+            con.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=251" + _
                         "&ref=" + CDescripcion.Text + _
                         "&error=" + Codificar.QuitarCambioDeLinea(Err.Description, sql))
@@ -245,6 +246,7 @@ Partial Public Class manejo_productos
             cmd.ExecuteNonQuery()
         Catch
             trans.Rollback()
+            con.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=118" + "&ref=Modificar Producto: " + CDescripcion.Text + "&error=" + Codificar.QuitarCambioDeLinea(Err.Description, sql))
         End Try
 
