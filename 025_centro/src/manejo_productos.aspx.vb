@@ -293,6 +293,8 @@ Partial Public Class manejo_productos
             cmd.Parameters.AddWithValue("@Producto", CProducto.Text.ToString)
             cmd.ExecuteNonQuery()
         Catch
+            trans.Rollback()
+            con.Close()
             Response.Redirect(Application("PaginaError") + "?back=-2&err=210" + "&ref=" + LDescripcion.Text + "&error=" + Codificar.QuitarCambioDeLinea(Err.Description, sql))
         End Try
 
@@ -306,6 +308,8 @@ Partial Public Class manejo_productos
             cmd.Parameters.AddWithValue("@Descripcion", "Elimino Producto: " & Left(CDescripcion.Text, 42))
             cmd.ExecuteNonQuery()
         Catch
+            trans.Rollback()
+            con.Close()
             Response.Redirect(Application("PaginaError") + "?back=-2&err=118" + "&ref=Eliminar Producto: " + LDescripcion.Text + "&error=" + Codificar.QuitarCambioDeLinea(Err.Description, sql))
         End Try
 
