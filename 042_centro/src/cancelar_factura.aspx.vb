@@ -88,12 +88,14 @@ Partial Class Cancelar_Factura
             ' and only code 1 sets NumUsuario for the calls below.
             Select Case o_selvoto.Permiso(Application("Conexion"), Session("idenvalidar"), 81)
                 Case 0 'error  
+                    Conexion.Close()
                     Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & Err.Description)
                 Case -1 'no tiene permiso
                     Session("mensaje1") = "Usuario no tiene Privilegios"
                     Session("mensaje2") = "Privilegio Denegado: Cancelar Factura"
                     Session("mensaje3") = "Opcion: Cancelar Facturas"
                     Session("mensaje4") = ""
+                    Conexion.Close()
                     Response.Redirect("/centro/selvoto.asp?mensaje=1")
                 Case 1 'tiene permiso
                     NumUsuario = o_selvoto.NumUsuario
@@ -102,6 +104,7 @@ Partial Class Cancelar_Factura
                     Session("mensaje2") = "Pongase en Contacto con"
                     Session("mensaje3") = "el Administrador del Sistema"
                     Session("mensaje4") = ""
+                    Conexion.Close()
                     Response.Redirect("/centro/selvoto.asp?mensaje=1")
             End Select
 
@@ -140,6 +143,8 @@ Partial Class Cancelar_Factura
                     Comando.Parameters.AddWithValue("@DescripcionCancelacion", If(DescripcionCancelacion, ""))
                 Else
                     If Otra_Factura = "" Then
+                        Transaccion.Rollback()
+                        Conexion.Close()
                         Response.Redirect(Application("PaginaError") & "?back=-1&err=922&ref=La Factura Sustituta no se ha especificado&error=" & Err.Description & "&sql=" & Sql)
                     End If
                     ParteFacturas = Split(Otra_Factura, ",")
@@ -158,6 +163,9 @@ Partial Class Cancelar_Factura
                             Sql = Lector("NumFactura")
                             Lector.Close()
                         Catch
+                            Lector.Close()
+                            Transaccion.Rollback()
+                            Conexion.Close()
                             Response.Redirect(Application("PaginaError") & "?back=-1&err=922&ref=La Factura Sustituta " & ParteFacturas(Contador).ToString & "no existe o esta cancelada&error=" & Err.Description & "&sql=" & Sql)
                         End Try
                     Next
@@ -186,6 +194,8 @@ Partial Class Cancelar_Factura
                 Comando.CommandText = Sql
                 Comando.ExecuteNonQuery()
             Catch
+                Transaccion.Rollback()
+                Conexion.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=922&error=" & Err.Description & "&sql=" & Sql)
             End Try
 
@@ -201,6 +211,7 @@ Partial Class Cancelar_Factura
                 Comando.ExecuteNonQuery()
             Catch
                 Transaccion.Rollback()
+                Conexion.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=118&ref=Cancelacion de Factura: " & serie_factura & "&error=" & Err.Description & "&sql=" & Sql)
             End Try
 
