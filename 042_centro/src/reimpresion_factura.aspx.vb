@@ -173,11 +173,13 @@ Public Class reimpresion_factura
         Select Case (clase_selvoto.Permiso(Application("Conexion"), Session("idenvalidar"), 83))
 
             Case 0
+                connSucursal.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: ReImprimir Factura"
                 Session("mensaje3") = "Opcion: ReImprimir Facturas"
+                connSucursal.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
             Case 1
                 NumUsuario = clase_selvoto.NumUsuario
@@ -185,6 +187,7 @@ Public Class reimpresion_factura
                 Session("mensaje1") = "Usuario Suspendido"
                 Session("mensaje2") = "Pongase en Contacto con"
                 Session("mensaje3") = "el Administrador del Sistema"
+                connSucursal.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
         End Select
 
@@ -223,6 +226,9 @@ Public Class reimpresion_factura
                 readerestaciones.Close()
             Catch
                 Session("Regresar") = "/centro/facturacion/mantenimiento_facturas/reimpresion_factura.aspx?NumEmpresa=" & Request("NumEmpresa") & "&NumFactura=" & NumFactura.ToString() & "&NumSerie=" & NumSerie.ToString() & "&NuevoFolio=" & Request("NuevoFolio") & "&TipoBusqueda=" & Request("TipoBusqueda")
+                readerestaciones.Close()
+                TransaccionBD.Rollback()
+                connSucursal.Close()
                 Response.Redirect("/centro/facturacion/selecciona_impresora.aspx")
             End Try
 
@@ -302,6 +308,9 @@ Public Class reimpresion_factura
                 sqlestaciones.Parameters.Clear()
 
             Catch
+                readerestaciones.Close()
+                TransaccionBD.Rollback()
+                connSucursal.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=251&ref=&error=" + Err.Description + "&sql=" + sqlstringBD)
             End Try
             Try
@@ -316,6 +325,7 @@ Public Class reimpresion_factura
 
             Catch
                 TransaccionBD.Rollback()
+                connSucursal.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=118&error=" + Err.Description + "&sql=" + sqlstringBD)
             End Try
             Try
@@ -328,6 +338,7 @@ Public Class reimpresion_factura
 
             Catch
                 TransaccionBD.Rollback()
+                connSucursal.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=118&error=" + Err.Description + "&sql=" + sqlstringBD)
             End Try
 
@@ -340,6 +351,7 @@ Public Class reimpresion_factura
 
             Catch
                 TransaccionBD.Rollback()
+                connSucursal.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=118&error=" + Err.Description + "&sql=" + sqlstringBD)
             End Try
 
@@ -369,6 +381,7 @@ Public Class reimpresion_factura
                 sqlestaciones.Parameters.Clear()
             Catch
                 TransaccionBD.Rollback()
+                connSucursal.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=118&error=" + Err.Description + "&sql=" + sqlstringBD)
             End Try
 
@@ -414,6 +427,7 @@ Public Class reimpresion_factura
                 sqlestaciones.Parameters.Clear()
             Catch ex As Exception
                 TransaccionBD.Rollback()
+                connSucursal.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + sqlstringBD)
             End Try
 
@@ -425,6 +439,7 @@ Public Class reimpresion_factura
                 sqlestaciones.ExecuteNonQuery()
             Catch
                 TransaccionBD.Rollback()
+                connSucursal.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=118&error=" + Err.Description + "&sql=" + sqlstringBD)
             End Try
 
@@ -439,6 +454,9 @@ Public Class reimpresion_factura
                 CDescripcionSerie.Text = readerestaciones.Item("Descripcion")
                 readerestaciones.Close()
             Catch
+                readerestaciones.Close()
+                TransaccionBD.Rollback()
+                connSucursal.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + sqlstringBD)
             End Try
             Try
@@ -451,6 +469,9 @@ Public Class reimpresion_factura
                 fechahora = FormatDateTime(readerestaciones.Item("Fecha_Emision"), DateFormat.ShortDate) & " " & FormatDateTime(readerestaciones.Item("Fecha_Emision"), DateFormat.ShortTime)
                 readerestaciones.Close()
             Catch
+                readerestaciones.Close()
+                TransaccionBD.Rollback()
+                connSucursal.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, sqlstringBD))
             End Try
             ' 2003-10-22
@@ -473,6 +494,7 @@ Public Class reimpresion_factura
         Catch
             TransaccionBD.Rollback()
 
+            connSucursal.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=118&ref=ReImpresion de Factura: " + SerieFactura + "&error=" + Err.Description + "&sql=" + sqlstringBD)
         End Try
         Try

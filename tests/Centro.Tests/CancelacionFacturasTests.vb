@@ -180,7 +180,13 @@ Public Class CancelacionFacturasTests
         For Each p In {New Object() {100, 0}, New Object() {200, 1}, New Object() {300, 0}, New Object() {400, 0}}
             S.Valor("Insert TMovs(TipoMov, Descripcion, Monto, NumEmpresa, NumFactura, NumSerie, FechaFact, Cancelado) Values(7, 'PAGO', @p0, @p1, 10, @p2, '2026-03-06 09:00', @p3)", p(0), empresa, serie, p(1))
         Next
+        ' A series whose next number is already taken: the new invoice's insert fails and is rolled
+        ' back, holding nothing, so the series can be set right and the reprint done again.
+        S.Valor("Update TSeriesFact Set NumFacturaSerie = 10 Where NumSerie = @p0", serie)
         Dim b = Reimprimir(serie, Consulta(serie, 10, empresa, 2) & "&NuevoFolio=1")
+        Assert.Equal(0, CInt(S.Valor("Select Cancelada From TFacturas Where NumFactura = 10 and NumSerie = @p0", serie)))
+        S.Valor("Update TSeriesFact Set NumFacturaSerie = 20 Where NumSerie = @p0", serie)
+        b.Abrir(Ruta & "reimpresion_factura.aspx" & Consulta(serie, 10, empresa, 2) & "&NuevoFolio=1")
         Assert.Equal(Lista & "NombreArchivoFacturaElectronica=&sql=&FacturaInicial=10&FacturaFinal=10", b.Redireccion)
         Assert.Equal(1, CInt(S.Valor("Select Cancelada From TFacturas Where NumFactura = 10 and NumSerie = @p0", serie)))
         Assert.Equal("CONSUMO,0", CStr(S.Valor("Select Concepto + ',' + Convert(varchar, Cancelada) From TFacturas Where NumFactura = 20 and NumSerie = @p0", serie)))
