@@ -215,7 +215,7 @@ Public Class reimpresion_factura
             newfolio = True
 
             Try
-                sqlstringBD = "Select 	NumSerie, Descripcion, NumFacturaSerie From TSeriesFact " & _
+                sqlstringBD = "Select 	NumSerie, Descripcion, NumFacturaSerie From TSeriesFact With (UPDLOCK) " & _
                               "Where NumSerie = " + Session("NumSerie1")
                 sqlestaciones.CommandText = sqlstringBD
                 readerestaciones = sqlestaciones.ExecuteReader()
