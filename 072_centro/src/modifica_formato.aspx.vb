@@ -108,6 +108,7 @@ Public Class modifica_formato
                 Dim Inicio As Integer = 0
                 While Inicio > -1
                     Inicio = Formato.IndexOf("[", Inicio)
+                    If Inicio = -1 Then Exit While
                     Final = Formato.IndexOf("/]", Inicio)
                     If Final > 0 Then
                         Columnas.Items.Add(Formato.Substring(Inicio, (Final - Inicio + 2)))

@@ -33,6 +33,13 @@ Public Class FormatosTextoTests
         Assert.Equal("CAMBIADO", CStr(S.Valor("Select Nombre From TFormatosRepTexto Where NumFormato = @p0", num)))
         Assert.Equal("[Fecha/][Litros/][Monto/]", CStr(S.Valor("Select Formato From TFormatosRepTexto Where NumFormato = @p0", num)))
         Assert.Equal(1, CInt(S.Valor("Select Count(*) From TBitacora Where NumFormato = @p0 and Descripcion = 'Modif de Formato Reporte Archivo Texto: CAMBIADO'", num)))
+
+        ' A format saved with no columns selected has no "[" markers: it opens with its name and no columns.
+        Dim vacio = S.Valor("Insert TFormatosRepTexto(Nombre, Formato) Values('SINCOLUMNAS', '') Select @@IDENTITY")
+        b.Abrir(Pagina & "?NumFormato=" & vacio)
+        Assert.Null(b.Redireccion)
+        Assert.Contains("value=""SINCOLUMNAS""", b.Html)
+        Assert.DoesNotContain("<option", b.Html)
     End Sub
 
     <Fact>
