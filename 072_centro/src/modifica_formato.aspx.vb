@@ -72,11 +72,13 @@ Public Class modifica_formato
         Permiso = New ClassSelvoto
         Select Case Permiso.Permiso(Application("Conexion"), Session("idenvalidar"), 63)
             Case 0
+                Conexion.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
             Case -1
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Formatos Archivo Texto"
                 Session("mensaje3") = "Opcion: Reportes Texto"
+                Conexion.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
             Case 1
                 LUsuario.Text = Permiso.SobreNombre
@@ -85,6 +87,7 @@ Public Class modifica_formato
                 Session("mensaje1") = "Usuario Suspendido"
                 Session("mensaje2") = "Pongase en Contacto con"
                 Session("mensaje3") = "el Administrador del Sistema"
+                Conexion.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
         End Select
         '---- Fin de Sección de Permisos -----
@@ -100,6 +103,7 @@ Public Class modifica_formato
                 Formato = Trim(DR("Formato"))
                 DR.Close()
             Catch
+                Conexion.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=164&ref=" + CNumUsuario.Text + "&error=" + Err.Description + "&sql=" + SQL)
             End Try
             '-- Modulo para cargar las variabeles del formato a la lista de columnas
@@ -116,6 +120,7 @@ Public Class modifica_formato
                     Inicio = Formato.IndexOf("[", Final)
                 End While
             Catch
+                Conexion.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-2&err=172&ref=Opciones Autorizadas del Usuario Modificado&error=" + Codificar.QuitarCambioDeLinea(Err.Description, SQL))
             Finally
                 DR.Close()
@@ -167,6 +172,7 @@ Public Class modifica_formato
             End If
         Catch
             TrA.Rollback()
+            Conexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=244&ref=" + CNumUsuario.Text + "&error=" + Err.Description + "&sql=" + SQL)
         End Try
         Try
@@ -174,6 +180,7 @@ Public Class modifica_formato
             Comando.ExecuteNonQuery()
         Catch
             TrA.Rollback()
+            Conexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=118&ref=Modificar Usuario: " + CNombre.Text + "&error=" + Err.Description + "&sql=" + SQL)
         End Try
         Try
