@@ -160,6 +160,7 @@ Public Class estacion_trabajo
         Else
             If Request.Form("hid_f") = "1" Then
                 Request.Form("hid_f").Replace("1", "0")
+                conexion.Close()
                 EliminarEstacion()
             End If
         End If
