@@ -41,11 +41,13 @@ Public Class alta_estacion_trabajo
 
     Select Case P.Permiso(Application.Item("Conexion"), Session("idenvalidar"), 91)
       Case 0 'error
+        conexion.Close()
         Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=0" & "&ref=" & "Base Datos: " & Application.Item("BD") & ", Servidor: " & Application.Item("Servidor") & "&error=" & Err.Description)
       Case -1 'sin privilegios
         Session("mensaje1") = "Usuario no tiene Privilegios"
         Session("mensaje2") = "Privilegio Denegado: Datos de Estacion de Servicio"
         Session("mensaje3") = "Opcion: Configuracion de Estacion"
+        conexion.Close()
         Response.Redirect("/centro/selvoto.asp?mensaje=1")
       Case 1
         LUsuario.Text = P.SobreNombre
@@ -54,6 +56,7 @@ Public Class alta_estacion_trabajo
         Session("mensaje1") = "Usuario Suspendido"
         Session("mensaje2") = "Pongase en Contacto con"
         Session("mensaje3") = "el Administrador del Sistema"
+        conexion.Close()
         Response.Redirect("/centro/selvoto.asp?mensaje=1")
     End Select
 
@@ -72,6 +75,7 @@ Public Class alta_estacion_trabajo
         CNumCentro.DataSource = DSLlena.Tables("TCentrosSelvoto").DefaultView
         CNumCentro.DataBind()
       Catch
+        conexion.Close()
         Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=42" & "&error=" & Err.Description & "&sql=" & cadenasql)
       End Try
 
@@ -88,6 +92,7 @@ Public Class alta_estacion_trabajo
         CSerie2.DataSource = DSLlena.Tables("TSeriesFact").DefaultView
         CSerie2.DataBind()
       Catch
+        conexion.Close()
         Response.Redirect(Application.Item("PaginaError") & "?back=-1&err=59" & "&error=" & Err.Description & "&sql=" & cadenasql)
       End Try
     End If

@@ -62,11 +62,11 @@ Public Class estacion_trabajo
 
         'Llamada a método de ClassSelvoto para validar permiso y obtener sobrenombre de usuario
         Select Case _class.Permiso(Application("Conexion"), Session("idenvalidar"), 91)
-            Case 0 : Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
-            Case -1 : Session("mensaje1") = "Usuario no tiene Privilegios" : Session("mensaje2") = "Privilegio Denegado: Datos de Estacion de Servicio" : Session("mensaje3") = "Opcion: Configuracion de Estacion" : Response.Redirect("/centro/selvoto.asp?mensaje=1")
+            Case 0 : conexion.Close() : Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
+            Case -1 : Session("mensaje1") = "Usuario no tiene Privilegios" : Session("mensaje2") = "Privilegio Denegado: Datos de Estacion de Servicio" : Session("mensaje3") = "Opcion: Configuracion de Estacion" : conexion.Close() : Response.Redirect("/centro/selvoto.asp?mensaje=1")
             Case 1 : LUsuario.Text = _class.SobreNombre : CNumUsuario.Text = _class.NumUsuario
-            Case 2 : Session("mensaje1") = "Usuario Suspendido" : Session("mensaje2") = "Pongase en Contacto con" : Session("mensaje3") = "el Administrador del Sistema" : Response.Redirect("/centro/selvoto.asp?mensaje=1")
-            Case Else : Session("mensaje1") = "Usuario no tiene Privilegios" : Session("mensaje2") = "Privilegio Denegado: Datos de Estacion de Servicio" : Session("mensaje3") = "Opcion: Configuracion de Estacion" : Response.Redirect("/centro/selvoto.asp?mensaje=1")
+            Case 2 : Session("mensaje1") = "Usuario Suspendido" : Session("mensaje2") = "Pongase en Contacto con" : Session("mensaje3") = "el Administrador del Sistema" : conexion.Close() : Response.Redirect("/centro/selvoto.asp?mensaje=1")
+            Case Else : Session("mensaje1") = "Usuario no tiene Privilegios" : Session("mensaje2") = "Privilegio Denegado: Datos de Estacion de Servicio" : Session("mensaje3") = "Opcion: Configuracion de Estacion" : conexion.Close() : Response.Redirect("/centro/selvoto.asp?mensaje=1")
         End Select
 
         Try
@@ -80,6 +80,7 @@ Public Class estacion_trabajo
             LRazonSocialCentro.Text = Trim(registro("RazonSocial"))
             registro.Close()
         Catch
+            conexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + cadena)
         End Try
 
@@ -104,6 +105,7 @@ Public Class estacion_trabajo
                 CSerie2.DataSource = _dataSet.Tables("TSeriesFact").DefaultView
                 CSerie2.DataBind()
             Catch
+                conexion.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=59&error=" + Err.Description + "&sql=" + cadena)
             End Try
 
@@ -116,6 +118,7 @@ Public Class estacion_trabajo
                 CNumCentro.DataSource = _dataSet.Tables("TCentrosSelvoto").DefaultView
                 CNumCentro.DataBind()
             Catch
+                conexion.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=42&error=" + Err.Description + "&sql=" + cadena)
             End Try
 
@@ -154,6 +157,7 @@ Public Class estacion_trabajo
                 End If
                 registro.Close()
             Catch
+                conexion.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=173&ref=ref2=Probablemente haya sido Borrado&error=" + Err.Description + "&sql=" + cadena)
             End Try
 
