@@ -197,12 +197,14 @@ Public Class alta_conductor
         Dim Sesion As New ClassSelvoto
         Select Case Sesion.Permiso(Application("Conexion"), Session("idenvalidar"), 32)
             Case 0
+                sqlCnx.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + Err.Description)
             Case -1  'Usuario No Tiene Privilegios para esta Pagina
                 Session("mensaje1") = "Usuario no tiene Privilegios"
                 Session("mensaje2") = "Privilegio Denegado: Alta de Conductor"
                 Session("mensaje3") = "Opcion: Editar Conductor/Veh&iacute;culo"
                 Session("mensaje4") = ""
+                sqlCnx.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
             Case 1  'Usuario Autorizado
                 LUsuario.Text = Sesion.SobreNombre
@@ -212,6 +214,7 @@ Public Class alta_conductor
                 Session("mensaje2") = "Pongase en Contacto con"
                 Session("mensaje3") = "el Administrador del Sistema"
                 Session("mensaje4") = ""
+                sqlCnx.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
         End Select
 
@@ -224,6 +227,7 @@ Public Class alta_conductor
                 CEstadoOper.DataBind()
                 CEstadoOper.SelectedIndex = CEstadoOper.Items.IndexOf(CEstadoOper.Items.FindByText("ACTIVO"))
             Catch
+                sqlCnx.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=22&error=" + Err.Description + "&sql=" + sSql)
             End Try
 
@@ -236,6 +240,7 @@ Public Class alta_conductor
                 CDepto.DataSource = dsSet.Tables("TDeptos").DefaultView
                 CDepto.DataBind()
             Catch
+                sqlCnx.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=165&error=" + Err.Description + "&sql=" + sSql)
             End Try
 
@@ -248,6 +253,7 @@ Public Class alta_conductor
                 CSecDespCond.DataBind()
                 CSecDespCond.SelectedIndex = 1
             Catch
+                sqlCnx.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=23&error=" + Err.Description + "&sql=" + sSql)
             End Try
 
@@ -259,6 +265,7 @@ Public Class alta_conductor
                 CTipoPeriodo.DataSource = dsSet.Tables("TTipoPeriodo").DefaultView
                 CTipoPeriodo.DataBind()
             Catch
+                sqlCnx.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=25&error=" + Err.Description + "&sql=" + sSql)
             End Try
 
@@ -270,6 +277,7 @@ Public Class alta_conductor
                 CUnidadDeSaldo.DataSource = dsSet.Tables("TTUnidadDeSaldo").DefaultView
                 CUnidadDeSaldo.DataBind()
             Catch
+                sqlCnx.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=26&error=" + Err.Description + "&sql=" + sSql)
             End Try
 
@@ -283,6 +291,7 @@ Public Class alta_conductor
                 CTipoSaldo.Attributes("onchange") = "tipo_saldo(document.forma.CTipoPeriodo,document.forma.CCargaMaxPeriodo," & _
                     "document.forma.CUnidadDeSaldo,document.forma.CCreditoMax,document.forma.CTipoSaldo.value);"
             Catch
+                sqlCnx.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=27&error=" + Err.Description + "&sql=" + sSql)
             End Try
 
@@ -351,6 +360,7 @@ Public Class alta_conductor
                 Next
                 sdrCmd.Close()
             Catch
+                sqlCnx.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=169&ref=" + CNumEmpresa.Text + "&error=" + Err.Description + "&sql=" + sSql)
             End Try
 
@@ -365,6 +375,7 @@ Public Class alta_conductor
                 ProductosAut.DataSource = dsSet.Tables("Productos").DefaultView
                 ProductosAut.DataBind()
             Catch
+                sqlCnx.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-2&err=166&ref=" + CNumEmpresa.Text + "&error=" + Err.Description + "&sql=" + sSql)
             Finally
                 sdrCmd.Close()
@@ -379,6 +390,7 @@ Public Class alta_conductor
                 ProductosDisp.DataSource = dsSet.Tables("TProductos").DefaultView
                 ProductosDisp.DataBind()
             Catch
+                sqlCnx.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=28&error=" + Err.Description + "&sql=" + sSql)
             End Try
             Try
@@ -398,6 +410,7 @@ Public Class alta_conductor
                     CProducto.Text = sdrCmd("Precio")
                     sdrCmd.Close()
                 Catch
+                    sqlCnx.Close()
                     Response.Redirect(Application("PaginaError") + "?back=-2&err=28&error=" + Err.Description + "&sql=" + sSql)
                 End Try
             End Try
