@@ -464,7 +464,7 @@ Public Module Facturas
                                             StrTemp = Left(StrTemp5, RSTemp.Item("Tamaño"))
                                             RenglonSt = RenglonSt & Space(RSTemp.Item("Columna"))
 
-                                            Do While I2 < RSTemp.Item("Tamaño") And I3 < UBound(StrTemp4)
+                                            Do While I2 < RSTemp.Item("Tamaño") And I3 <= UBound(StrTemp4)
                                                 I2 = I2 + Len(StrTemp4(I3))
                                                 RenglonSt = RenglonSt + StrTemp4(I3) + " "
                                                 I3 = I3 + 1

@@ -89,8 +89,12 @@ Public Class FacturasDepositoDebitoTests
         Dim num = Empresa(clave)
         Dim producto = CInt(S.Valor("Insert TProductos(Descripcion, Tipo, PrecioFact, ClavePemex) Values(@p0, 1, 20, 'CP') Select @@IDENTITY", "P" & Right(clave, 8)))
         Dim b = Deposito(clave, num)
+        ' The layout prints the additional information on a third row.
+        S.Valor("If Not Exists (Select * From TElementosFact Where NumElementoFact = 16) Insert TElementosFact(NumElementoFact, Descripcion, Tipo, Seleccionar) Values(16, 'Informacion Adicional', 2, '')")
+        S.Valor("Update TTFormatoFactura Set TamañoFact = 3 Where NumFormatoFactura = (Select NumFormatoFactura From TSeriesFact Where Descripcion = @p0)", "D" & Right(clave, 6))
+        S.Valor("Insert TPosFactura(NumFormatoFactura, NumElementoFact, Renglon, Columna, Tamaño, Alineacion) Select NumFormatoFactura, 16, 3, 0, 30, 2 From TSeriesFact Where Descripcion = @p0", "D" & Right(clave, 6))
         Dim opcion = Regex.Match(b.Html, "<option value=""([^""]*)"">P" & Right(clave, 8) & "<").Groups(1).Value
-        b.Publicar(New Dictionary(Of String, String) From {{"CMonto", "200"}, {"CProducto", opcion}}, "BtnAceptar")
+        b.Publicar(New Dictionary(Of String, String) From {{"CMonto", "200"}, {"CProducto", opcion}, {"CInfoAdicional", "PAGO DEL MES"}}, "BtnAceptar")
         Assert.Equal("/centro/facturacion/listar_empresas_factura.aspx?CarpetaEnFE_PDF=" & Now.ToString("yyyyMM") & "&NombreArchivoFacturaElectronica=&opcion=2&idenvalidar=", Regex.Replace(b.Redireccion, "idenvalidar=\w+$", "idenvalidar="))
         Dim serie = Valor("Select NumSerie From TSeriesFact Where Descripcion = @p0", "D" & Right(clave, 6))
         Assert.Equal("200.0000|200.0000|1|1234|" & Now.ToString("dd/MM/yyyy"), Valor("Select Str(Monto, 8, 4) + '|' + Str(MontoPagado, 8, 4) + '|' + Str(TipoFactura, 1) + '|' + NumCtaPago + '|' + Convert(char(10), Fecha_Emision, 103) From TFacturas Where NumFactura = 10 and NumSerie = @p0", serie).Replace(" ", ""))
@@ -98,7 +102,9 @@ Public Class FacturasDepositoDebitoTests
         Assert.Equal("7|PagoF10|100.0000|300.0000", Valor("Select Str(TipoMov, 1) + '|' + Descripcion + '|' + Str(SaldoAnt, 9, 4) + '|' + Str(Saldo, 9, 4) From TMovs Where NumEmpresa = @p0", num).Replace(" ", ""))
         Assert.Equal("300", Valor("Select Str(Saldo, 5, 0) From TEmpresas Where NumEmpresa = @p0", num).Trim())
         Assert.Equal("11", Valor("Select NumFacturaSerie From TSeriesFact Where NumSerie = @p0", serie))
-        Assert.Contains(("EMPRESA " & clave).PadRight(30) & vbCrLf & "     " & "EDE010101AAA".PadLeft(15), b.Abrir("temporales/FD" & Right(clave, 6) & ".txt"))
+        Dim texto = b.Abrir("temporales/FD" & Right(clave, 6) & ".txt")
+        Assert.Contains(("EMPRESA " & clave).PadRight(30) & vbCrLf & "     " & "EDE010101AAA".PadLeft(15), texto)
+        Assert.Contains(vbCrLf & "PAGO DEL MES", texto)
     End Sub
 
     <Fact>
