@@ -357,6 +357,12 @@ Public Class cancelar_movimientos
                     Cnn1.Close()
                     Return False
                 End If
+                Sql = "Select " & _
+                "Nombre1=RazonSocial, " & _
+                "Saldo, " & _
+                "SaldoAnt1 = (Saldo+(@Monto)), " & _
+                "Nombre2 = 0, Saldo2 = 0, SaldoAnt2 = 0 " & _
+                "From TEmpresas Where NumEmpresa = @NumEmpresa"
                 LAfectado.Text = "Datos de Despachador"
                 CMensaje.Text = "Venta Contado"
                 LAfectadoNombre2.Text = ""

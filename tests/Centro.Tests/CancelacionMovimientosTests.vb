@@ -145,6 +145,13 @@ Public Class CancelacionMovimientosTests
         Dim b = Folio(Movimiento(Empresa("CONTADO " & S.NuevoId()), 2, 10, numEs:=5, posCarga:=2))
         Assert.Contains("alert(""Este movimiento no puede ser cancelado, ya que es una Venta de Contado hecha por un Despachador"")", b.Html)
         Assert.Null(b.Texto("PanelNota"))
+        ' Without a pump position the cash sale is shown with its company's balance.
+        Dim mov = Movimiento(Empresa("CONTADO SIN POS " & S.NuevoId()), 2, 10)
+        b = Folio(mov)
+        Assert.Null(b.Redireccion)
+        Assert.Equal(mov.ToString(), b.Texto("LNumMov"))
+        Assert.StartsWith("CONTADO SIN POS ", b.Texto("LAfectadoNombre"))
+        Assert.Equal("$500.00|$510.00", b.Texto("LSaldoAnt1") & "|" & b.Texto("LSaldo1"))
     End Sub
 
     <Fact>
