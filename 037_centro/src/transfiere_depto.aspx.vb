@@ -201,6 +201,7 @@ Public Class transfiere_depto
     End Sub
 
     Private Sub BtnAceptar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnAceptar.Click
+        If Not Page.IsValid Then Exit Sub
         Dim command As New SqlCommand
         Dim conexion As SqlConnection
         Dim sql As String

@@ -99,6 +99,11 @@ Public Class TransfiereDeptoTests
         Dim mov = NuevoMov(origen, depto, conductor, vehiculo)
         Dim b = Entrar()
         Elegir(b, origen, depto)
+        ' The blank destination, posted without the browser's own check, leaves the page with nothing moved.
+        b.Publicar(New Dictionary(Of String, String) From {{"EmpresaDestino", ""}}, "BtnAceptar")
+        Assert.Null(b.Redireccion)
+        Assert.Equal(origen, Cuenta("Select NumEmpresa From TDeptos Where NumDepto = @p0", depto))
+        Assert.Equal(origen, Cuenta("Select NumEmpresa From TConductores Where NumConductor = @p0", conductor))
         b.Publicar(New Dictionary(Of String, String) From {{"EmpresaDestino", destino.ToString()}}, "BtnAceptar")
         Assert.Equal("/centro/selvoto.asp?mensaje=1", b.Redireccion)
         Assert.Equal(destino, Cuenta("Select NumEmpresa From TDeptos Where NumDepto = @p0", depto))
