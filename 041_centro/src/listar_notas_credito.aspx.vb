@@ -429,9 +429,9 @@ Partial Class facturacion_mantenimiento_facturas_listar_notas_credito
                 CType(DatosNotasCredito.Items(I).FindControl("COpcion"), DropDownList).Items.Add(Li)
             Else
 
-                'Si No Puede Cancelar una factura que no es propia
-                If CCancelarFacturasTodas.Text.Trim = "0" And CCancelarFacturasPropias.Text.Trim = "1" Then
-                    If DatosNotasCredito.Items(I).Cells(17).Text.Trim = CNumUsuario.Text.Trim Then
+                'Puede Cancelar todas las notas, o si solo las propias, la del usuario
+                If CCancelarFacturasTodas.Text.Trim = "1" Or (CCancelarFacturasTodas.Text.Trim = "0" And CCancelarFacturasPropias.Text.Trim = "1") Then
+                    If CCancelarFacturasTodas.Text.Trim = "1" Or DatosNotasCredito.Items(I).Cells(17).Text.Trim = CNumUsuario.Text.Trim Then
                         Li = New ListItem("Cancelar", 81)
                         CType(DatosNotasCredito.Items(I).FindControl("COpcion"), DropDownList).Items.Add(Li)
                     End If

@@ -211,9 +211,12 @@ Public Class ListasFacturasTests
         Assert.Contains("<td>E41</td><td>NOTA</td><td>$0.00</td><td>$200.00</td>", f)
         Assert.Contains("combo(this,3," & nc & ",0,2,&#39;&#39;," & emp & ",0,0 );", f)
         Assert.False(Hay(b, "7", nc))
-        b.Publicar(New Dictionary(Of String, String) From {{"CNumSerieNC", nc.ToString()}, {"CNotaCreditoInicial", "6"}, {"CNotaCreditoFinal", "7"}}, "BtnBuscarNotaCredito")
+        Assert.DoesNotContain(">Cancelar<", f)
+        ' A user who may cancel every note gets Cancelar on another user's note.
+        b.Publicar(New Dictionary(Of String, String) From {{"CNumSerieNC", nc.ToString()}, {"CNotaCreditoInicial", "6"}, {"CNotaCreditoFinal", "7"}, {"CCancelarFacturasTodas", "1"}}, "BtnBuscarNotaCredito")
         Assert.True(Hay(b, "7", nc))
         Assert.False(Hay(b, "3", nc))
+        Assert.Contains("<option value=""81"">Cancelar</option>", Fila(b, "7</td><td>" & nc))
         ' The row's Facturas command opens the invoices of its company.
         Dim destino = Regex.Match(Fila(b, "7</td><td>" & nc), "__doPostBack\(&#39;([^&]*)&#39;").Groups(1).Value
         b.Publicar(Nothing, destino, evento:=True)
