@@ -306,6 +306,8 @@ Partial Class listar_solo_vehiculos
             oCommand.CommandText = Sql
             oCommand.ExecuteNonQuery()
         Catch
+            otransaction.Rollback()
+            oConnection.Close()
             Response.Redirect(CType(Application("PaginaError") + "?back=-2" _
             + "&err=202" _
             + "&ref=" + CNumVehiculo.Text.ToString _
@@ -318,6 +320,8 @@ Partial Class listar_solo_vehiculos
             oCommand.CommandText = Sql
             oCommand.ExecuteNonQuery()
         Catch
+            otransaction.Rollback()
+            oConnection.Close()
             Response.Redirect(CType(Application("PaginaError") + "?back=-2" _
             + "&err=374" _
             + "&ref2=" + CLocalizacion.Value _
@@ -331,6 +335,8 @@ Partial Class listar_solo_vehiculos
             oCommand.CommandText = Sql
             oCommand.ExecuteNonQuery()
         Catch
+            otransaction.Rollback()
+            oConnection.Close()
             Response.Redirect(CType(Application("PaginaError") + "?back=-2" _
             + "&err=118" _
             + "&ref=" + "Baja de Vehiculo: " + CDescripcion.Text _
@@ -408,6 +414,7 @@ Partial Class listar_solo_vehiculos
             Mensaje.alert(Descripcion)
         Catch
             otransaction.Rollback()
+            oConnection.Close()
             Response.Redirect(CType(Application("PaginaError") + "?back=-1" _
             + "&err=" + Stage.ToString _
             + "&ref=" + CNumVehiculo.Text _
@@ -420,6 +427,7 @@ Partial Class listar_solo_vehiculos
             oCommand.ExecuteNonQuery()
         Catch
             otransaction.Rollback()
+            oConnection.Close()
             Response.Redirect(CType(Application("PaginaError") + "?back=-1" _
             + "&err=118" _
             + "&ref=" + "Suspender o Activar de Vehiculo: " + CDescripcion.Text _

@@ -318,6 +318,7 @@ Partial Class listar_vehiculos
         Catch
 
             tnTrans.Rollback()
+            conBD.Close()
             Response.Redirect(Application("PaginaError") & "?back=-2&err=374&ref2=" & CLocalizacion.Value & "&error=" & Err.Description & "&sql=" & sql)
 
         End Try
@@ -330,6 +331,7 @@ Partial Class listar_vehiculos
             comBD.ExecuteNonQuery()
         Catch
             tnTrans.Rollback()
+            conBD.Close()
             Response.Redirect(Application("PaginaError") & "?back=-2&err=118&ref=" & "Baja de Vehiculo: " & CDescripcion.Text & "&error=" & Err.Description & "&sql=" & sql)
         End Try
 
@@ -408,6 +410,7 @@ Partial Class listar_vehiculos
             comBD.ExecuteNonQuery()
         Catch
             tnTrans.Rollback()
+            conBD.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=118&ref=" & "Suspender o Activar de Vehiculo: " & CDescripcion.Text & "&error=" & Err.Description & "&sql=" & sql2)
         End Try
 
