@@ -167,6 +167,7 @@ Partial Public Class reporte_personalizado
             Response.Redirect(Application("PaginaError") + "?back=-2&err=-2&error=" + Codificar.QuitarCambioDeLinea(Err.Description, strSQL))
         End Try
 
+        cmd.Transaction = Base.BeginTransaction()
 
         If TipoReporte = "SQL" Then
             If Session("ParametrosSQL") Is Nothing Then Session("ParametrosSQL") = ""
@@ -179,6 +180,8 @@ Partial Public Class reporte_personalizado
                 cmd.CommandText = strSQL
                 cmd.ExecuteNonQuery()
             Catch
+                cmd.Transaction.Rollback()
+                Base.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-2&err=-3&error=" + Codificar.QuitarCambioDeLinea(Err.Description, strSQL))
             End Try
 
@@ -211,12 +214,15 @@ Partial Public Class reporte_personalizado
                     cmd.CommandText = strSQL
                     cmd.ExecuteNonQuery()
                 Catch
+                    cmd.Transaction.Rollback()
+                    Base.Close()
                     Response.Redirect(Application("PaginaError") + "?back=-2&err=-3&error=" + Codificar.QuitarCambioDeLinea(Err.Description, strSQL))
                 Finally
                     reader.Close()
                 End Try
 
             Else
+                cmd.Transaction.Commit()
                 Dim rptReporte As New CrystalDecisions.CrystalReports.Engine.ReportDocument
                 Dim Parametros As CrystalDecisions.Shared.ParameterValues
                 Dim Empresa As CrystalDecisions.Shared.ParameterDiscreteValue
@@ -298,6 +304,8 @@ Partial Public Class reporte_personalizado
                 cmd.CommandText = strSQL
                 cmd.ExecuteNonQuery()
             Catch
+                cmd.Transaction.Rollback()
+                Base.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&error=" + Codificar.QuitarCambioDeLinea(Err.Description, strSQL))
             End Try
         End If
@@ -336,6 +344,8 @@ Partial Public Class reporte_personalizado
                     oFso = Nothing
             End Select
         Catch
+            cmd.Transaction.Rollback()
+            Base.Close()
             Response.Redirect(Application("PaginaError") + "?back=-2&err=-3&error=" + Codificar.QuitarCambioDeLinea(Err.Description, strSQL))
         Finally
             reader.Close()
@@ -351,6 +361,7 @@ Partial Public Class reporte_personalizado
         Finally
             reader.Close()
         End Try
+        cmd.Transaction.Commit()
 
         Base.Close()
         Base = Nothing
