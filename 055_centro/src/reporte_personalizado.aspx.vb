@@ -262,10 +262,10 @@ Partial Public Class reporte_personalizado
                     End If
 
                     Try
-                        rptReporte.ExportToDisk(CrystalDecisions.[Shared].ExportFormatType.PortableDocFormat, Server.MapPath("/centro/temporales/") & "ReportePersonalizado.pdf")
+                        rptReporte.ExportToDisk(CrystalDecisions.[Shared].ExportFormatType.PortableDocFormat, Server.MapPath("/centro/temporales/") & "ReportePersonalizado" & Session.SessionID & ".pdf")
                         rptReporte.Close()
                         rptReporte = Nothing
-                        lblEjecutar.Text = "<script>location='/centro/temporales/ReportePersonalizado.pdf';</script>"
+                        lblEjecutar.Text = "<script>location='/centro/temporales/ReportePersonalizado" & Session.SessionID & ".pdf';</script>"
                     Catch exReporte As Exception
 
                         lblEjecutar.Text = HttpUtility.HtmlEncode(exReporte.Message) & "<br>El reporte " & HttpUtility.HtmlEncode(strRpt) & " requiere los parametros:"
@@ -373,7 +373,7 @@ Partial Public Class reporte_personalizado
     End Sub
 
     Private Sub LinkTexto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkTexto.Click
-        Dim Archivo As String = "/centro/temporales/MovimientosGasolinera.txt"
+        Dim Archivo As String = "/centro/temporales/MovimientosGasolinera" & Session.SessionID & ".txt"
         Dim oFso, oFile
         Dim Renglon, Columna As Integer
         oFso = CreateObject("Scripting.FileSystemObject")

@@ -101,8 +101,14 @@ Public Class ReportePersonalizadoTests
             Dim fmt = Formato("SQL", "SP", rpt)
             Dim b = New Navegador(S)
             b.Abrir(Carpeta & "reporte_personalizado.aspx?NumCentro=1&TipoReporte=" & fmt & "&NumEmpresa=4321")
-            Assert.Contains("<script>location='/centro/temporales/ReportePersonalizado.pdf';</script>", b.Html)
-            Dim pdf = File.ReadAllText(Path.Combine(Sitio.Raiz, "site", "temporales", "ReportePersonalizado.pdf"))
+            Dim m = Regex.Match(b.Html, "<script>location='/centro/temporales/(ReportePersonalizado\w*\.pdf)';</script>")
+            Assert.True(m.Success)
+            ' Another user exporting meanwhile gets a file of its own and leaves this one as it was.
+            Dim otro = New Navegador(S)
+            otro.Abrir(Carpeta & "reporte_personalizado.aspx?NumCentro=1&TipoReporte=" & fmt & "&NumEmpresa=1234")
+            Assert.Contains("<script>location='/centro/temporales/ReportePersonalizado", otro.Html)
+            Assert.DoesNotContain("/centro/temporales/" & m.Groups(1).Value & "'", otro.Html)
+            Dim pdf = File.ReadAllText(Path.Combine(Sitio.Raiz, "site", "temporales", m.Groups(1).Value))
             Assert.Contains("(" & rpt & ")", pdf)
             Assert.Contains("(NumEmpresa: 4321)", pdf)
         Finally
@@ -132,8 +138,15 @@ Public Class ReportePersonalizadoTests
         Dim b = New Navegador(S)
         b.Abrir(Carpeta & "reporte_personalizado.aspx?NumCentro=1&TipoReporte=" & fmt & "&NumEmpresa=" & emp)
         b.Publicar(Nothing, "LinkTexto", evento:=True)
-        Assert.Contains("window.open('/centro/radecexe/wfm.dll/Archivo?archivo=", b.Html)
-        Dim texto = File.ReadAllText(Path.Combine(Sitio.Raiz, "site", "temporales", "MovimientosGasolinera.txt"))
+        Dim m = Regex.Match(b.Html, "window.open\('/centro/radecexe/wfm.dll/Archivo\?archivo=[^']*/(MovimientosGasolinera\w*\.txt)'")
+        Assert.True(m.Success)
+        ' Another user's text export meanwhile goes to a file of its own.
+        Dim otra = S.Valor("Insert TEmpresas(RazonSocial, Siglas) Values(@p0, 'RT') Select @@IDENTITY", "OTRO TXT " & S.NuevoId())
+        Dim otro = New Navegador(S)
+        otro.Abrir(Carpeta & "reporte_personalizado.aspx?NumCentro=1&TipoReporte=" & fmt & "&NumEmpresa=" & otra)
+        otro.Publicar(Nothing, "LinkTexto", evento:=True)
+        Assert.Contains("window.open('/centro/radecexe/wfm.dll/Archivo?archivo=", otro.Html)
+        Dim texto = File.ReadAllText(Path.Combine(Sitio.Raiz, "site", "temporales", m.Groups(1).Value))
         Assert.Contains(CStr(S.Valor("Select RazonSocial From TEmpresas Where NumEmpresa = @p0", emp)), texto)
     End Sub
 
