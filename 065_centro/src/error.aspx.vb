@@ -473,7 +473,7 @@ Partial Public Class _error
                 Dim drr As SqlDataReader = cms.ExecuteReader
                 Dim resultado As Boolean = drr.Read
                 If resultado Then
-                    Label2.Text = "NumCambioDePrecio: " + drr("NumCambioDePrecio")
+                    Label2.Text = "NumCambioDePrecio: " & drr("NumCambioDePrecio")
                     Label3.Text = "Fecha de Ejecucion: " + drr("FechaDeEjecucion")
                 End If
                 Label1.Text = "No se pudo Eliminar el Cambio de Precio"

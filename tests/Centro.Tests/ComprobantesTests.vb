@@ -148,5 +148,9 @@ Public Class ComprobantesTests
         Dim b As New Navegador(S)
         b.Abrir("comunes/error.aspx?back=-1&err=3&ref=" & empresa)
         Assert.Contains("Raz&oacute;n Social: FLETES &lt;NORTE&gt; &amp; CIA", b.Html)
+        ' err=212 names a price change by its number
+        Dim cambio = S.Valor("Insert TCambiosDePrecio(FechaDeEjecucion) Values('2026-12-01 10:00') Select @@IDENTITY")
+        b.Abrir("comunes/error.aspx?back=-2&err=212&ref=" & cambio)
+        Assert.Equal("NumCambioDePrecio: " & CStr(cambio), b.Texto("Label2"))
     End Sub
 End Class
