@@ -84,11 +84,13 @@ Public Class alta_usuario
         Dim Selvoto As New ClassSelvoto
         Select Case Selvoto.Permiso(Application.Item("Conexion"), Session.Item("idenvalidar"), 42)
             Case 0
+                CnxLet.Close()
                 Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application.Item("BD") + ", Servidor: " + Application.Item("Servidor") + "&error=" + Err.Description)
             Case -1
                 Session.Item("mensaje1") = "Usuario no tiene Privilegios"
                 Session.Item("mensaje2") = "Privilegio Denegado: Alta de Usuario"
                 Session.Item("mensaje3") = "Opcion: Editar Usuario"
+                CnxLet.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
             Case 1
                 LUsuario.Text = Selvoto.SobreNombre
@@ -97,6 +99,7 @@ Public Class alta_usuario
                 Session.Item("mensaje1") = "Usuario Suspendido"
                 Session.Item("mensaje2") = "Pongase en Contacto con"
                 Session.Item("mensaje3") = "el Administrador del Sistema"
+                CnxLet.Close()
                 Response.Redirect("/centro/selvoto.asp?mensaje=1")
         End Select
 
@@ -117,6 +120,7 @@ Public Class alta_usuario
                 CEstadoOper.DataBind()
                 CEstadoOper.SelectedIndex = CEstadoOper.Items.IndexOf(CEstadoOper.Items.FindByText("ACTIVO"))
             Catch
+                CnxLet.Close()
                 Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=22&error=" + Err.Description + "&sql=" + Sql)
             End Try
 
@@ -140,6 +144,7 @@ Public Class alta_usuario
                     OpcionesDisp.Items.Add(kx)
                 Loop
             Catch
+                CnxLet.Close()
                 Response.Redirect(Application.Item("PaginaError") + "?back=-2&err=172&ref=Usuario que esta Asigando Opciones: " + CNumUsuarioMaster.Text + "&error=" + Err.Description + "&sql=" + Sql)
             Finally
                 DRSelect.Close()
@@ -189,6 +194,7 @@ Public Class alta_usuario
             DRSelect.Close()
 
         Catch
+            CnxLet.Close()
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=359&ref=" + CIdentificador.Text + "&error=" + Err.Description + "&sql=" + Sql)
         End Try
         DRSelect.Close()
@@ -213,6 +219,7 @@ Public Class alta_usuario
             Comando.ExecuteNonQuery()
         Catch
             Trans.Rollback()
+            CnxLet.Close()
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=105&error=" + Err.Description + "&sql=" + Sql)
         End Try
 
@@ -225,6 +232,7 @@ Public Class alta_usuario
             DRSelect.Close()
         Catch
             Trans.Rollback()
+            CnxLet.Close()
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=1004&error=" + Err.Description + "&sql=" + Sql)
         End Try
 
@@ -238,6 +246,7 @@ Public Class alta_usuario
 
         Catch
             Trans.Rollback()
+            CnxLet.Close()
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=373&ref=" + CIdentificador.Text + "&error=" + Err.Description + "&sql=" + Sql)
         End Try
 
@@ -252,6 +261,7 @@ Public Class alta_usuario
                 Comando.ExecuteNonQuery()
             Catch
                 Trans.Rollback()
+                CnxLet.Close()
                 Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=11900&ref=" + ArregloOpc.GetValue(I).ToString + "&error=" + Err.Description + "&sql=" + Sql)
             End Try
         Next
@@ -267,6 +277,7 @@ Public Class alta_usuario
             Comando.ExecuteNonQuery()
         Catch
             Trans.Rollback()
+            CnxLet.Close()
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=118&ref=Alta de Usuario: " + CNombre.Text + "&error=" + Err.Description + "&sql=" + Sql)
         End Try
 
